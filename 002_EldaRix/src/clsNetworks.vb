@@ -1,0 +1,6 @@
+''' <summary>
+''' Empty class with no members or state.
+''' </summary>
+Public Class clsNetworks
+
+End Class

@@ -1,0 +1,94 @@
+Imports System.IO
+Imports System.Threading
+Imports System.Xml
+Public Class frmImportFromGroupsXML
+    'This is the interface to load a groups.xml file into the VNCScan DB.
+    Dim GroupsXML As String
+    Dim WithEvents MyGroupSettings As VNCScanSettings.clsGroupSettings
+    Dim th As Thread
+    Dim IsDomain As Boolean = False
+    Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
+
+        FindFile.InitialDirectory = PS.SettingsRoot & "\data"
+        FindFile.ShowDialog()
+        GroupsXML = FindFile.FileName
+        txtFilePath.Text = GroupsXML
+
+
+    End Sub
+
+    ''' <summary>
+    ''' Import is enabled only while the path names an existing file.
+    ''' </summary>
+    Private Sub txtFilePath_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFilePath.TextChanged
+
+        If File.Exists(txtFilePath.Text) Then
+            cmdImport.Enabled = True
+        Else
+            cmdImport.Enabled = False
+        End If
+
+    End Sub
+
+    Private Sub MyGroupSettings_ConvertingComputer(ByVal output As String) Handles MyGroupSettings.ConvertingComputer
+        lstOutput.Items.Add(output)
+        ' Keep the newest computer in view.
+        If lstOutput.Items.Count > 1 Then
+            lstOutput.Items(lstOutput.Items.Count - 1).EnsureVisible()
+        End If
+
+    End Sub
+
+    Private Sub MyGroupSettings_ConvertingGroup(ByVal GroupName As String) Handles MyGroupSettings.ConvertingGroup
+        lblProcessing.Visible = True
+        lblProcessing.Text = "Processing " & GroupName
+    End Sub
+
+    Private Sub MyGroupSettings_FinishedConverting() Handles MyGroupSettings.FinishedConverting
+        lblProcessing.Visible = False
+        cmdImport.Enabled = True
+        Me.Close()
+    End Sub
+
+    Private Sub cmdImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImport.Click
+
+        cmdImport.Enabled = False
+        ' The import runs off the UI thread so the window keeps repainting and Cancel stays
+        ' clickable.
+        th = New Thread(AddressOf Import)
+        th.Start()
+
+    End Sub
+    Private Sub Import()
+        MyGroupSettings.Groups_XML2MDB(txtFilePath.Text)
+    End Sub
+
+    Private Sub frmImportFromGroupsXML_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+
+        Try
+            Me.Dispose()
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+    Private Sub frmImportFromGroupsXML_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Events from the import thread update these controls directly, so the cross-thread check
+        ' is switched off to stop those updates from throwing.
+        Control.CheckForIllegalCrossThreadCalls = False
+        MyGroupSettings = New VNCScanSettings.clsGroupSettings
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+        Try
+            ' th is Nothing if no import was started, and the Catch absorbs that too, so Cancel
+            ' still closes the window.
+            th.Abort()
+        Catch ex As Exception
+
+        End Try
+
+        Me.Close()
+    End Sub
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Controls, theme styles and layout are built in the designer partial.
+''' </summary>
+Public Class frmNewComputer
+
+End Class

@@ -1,0 +1,28 @@
+Partial Class frmTest
+    Inherits System.Windows.Forms.Form
+
+    'Form überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(632, 534)
+        Me.IsMdiContainer = True
+        Me.Name = "frmTest"
+        Me.Text = "frmTest"
+
+    End Sub
+
+End Class
