@@ -256,7 +256,7 @@ Public Class MasterBrowseList
   ''' <addon>
   ''' http://www.vbforums.com/showthread.php?t=460336
   ''' </addon>
-  Public Shared Function GetDomains(ByVal Domain As String) As String()
+  Public Shared Function GetDomains(Optional ByVal Domain As String = "") As String()
       Dim pBuffer As IntPtr ' pointer used in call to NetServerEnum
       Dim cEntries As Integer   ' number of entries returned by NetServerEnum
       Dim si101 As SERVER_INFO_101 ' current record being examined

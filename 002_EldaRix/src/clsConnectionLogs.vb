@@ -128,17 +128,17 @@ Public Class clsConnectionLogs
 
     ''' <summary>
     ''' ConnectTime must be the same value given to ConnectAction, because the row is matched on
-    ''' exact equality. Any "#" is stripped before it is wrapped as a Jet date literal, e.g.
-    ''' 3/5/2020 10:00 becomes #3/5/2020 10:00#.
+    ''' exact equality; it is passed as a parameter, as ConnectAction stores it.
     ''' </summary>
     Public Sub DisconnectAction(ComputerName As String, GroupName As String, ConnectTime As String)
-        Dim sqlstring As String = "UPDATE tblConnectionLogs SET [DisconnectTime] = '" & Now.ToString & "' WHERE [ComputerName] = @ComputerName AND [GroupName] = @GroupName AND [ConnectTime] = #" & Replace(ConnectTime, "#", "") & "#"
+        Dim sqlstring As String = "UPDATE tblConnectionLogs SET [DisconnectTime] = '" & Now.ToString & "' WHERE [ComputerName] = @ComputerName AND [GroupName] = @GroupName AND [ConnectTime] = @ConnectTime"
 
         Dim oCMD As New OleDbCommand(sqlstring, oAccessConn)
-        ' Positional binding: ComputerName before GroupName, as in the WHERE clause. Nothing is
+        ' Positional binding: ComputerName, GroupName, ConnectTime, as in the WHERE clause. Nothing is
         ' sent as "".
         oCMD.Parameters.AddWithValue("@ComputerName", If(ComputerName, ""))
         oCMD.Parameters.AddWithValue("@GroupName", If(GroupName, ""))
+        oCMD.Parameters.AddWithValue("@ConnectTime", If(ConnectTime, ""))
 
         Try
 

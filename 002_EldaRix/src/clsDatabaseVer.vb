@@ -24,9 +24,9 @@ Public Class clsDatabaseVer
         DW("Getting database version")
         iVer = DataBaseVer()
         DW("Database Version = " & iVer)
-        ' Only databases below version 4 are offered an upgrade; version 4 and later pass straight
-        ' through.
-        If iVer < 4 Then
+        ' Databases from version 2 to 5 are offered an upgrade; version 0 (no readable database)
+        ' and version 6 pass straight through.
+        If iVer > 0 And iVer < 6 Then
             Try
                 Dim MsgBoxServerReply As MsgBoxResult
                 MsgBoxServerReply = MsgBox("Database Upgrade Required.  Press OK only after all other users have exited VNCScan.", MsgBoxStyle.OkCancel, "VNCScan Database Upgrade")
@@ -41,17 +41,25 @@ Public Class clsDatabaseVer
                             End
                         End If
                     End While
-                    ' Version 2 runs both older step sets, and version 3 runs the version 4 steps.
+                    ' Each version runs its own step set and every later one.
                     Select Case iVer
                         Case 2
                             Version2Upgrades()
                             Version3Upgrades()
+                            Version4Upgrades()
+                            Version5Upgrades()
+                            Version6Upgrades()
                         Case 3
                             Dim bUpgraded As Boolean
                             bUpgraded = Version4Upgrades()
                             SetDatabaseVer(5)
+                            Version5Upgrades()
+                            Version6Upgrades()
                         Case 4
+                            Version5Upgrades()
+                            Version6Upgrades()
                         Case 5
+                            Version6Upgrades()
                     End Select
                     ' The final version is written only if the strProgramFiles column exists in
                     ' tblComputers; otherwise the user is sent to the debug log.
@@ -74,7 +82,7 @@ Public Class clsDatabaseVer
 
     ''' <summary>
     ''' Returns the value in the first column of the first row of tblVer. An empty table or any
-    ''' exception yields the default of 0, which is below 4 and so triggers the upgrade prompt.
+    ''' exception yields the default of 0, for which DatabaseInit offers no upgrade.
     ''' </summary>
     Public Function DataBaseVer() As Integer
 

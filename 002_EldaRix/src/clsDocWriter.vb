@@ -209,7 +209,7 @@ Public Class ExportComputers
 
         DestFolder = _destFolder
         GroupName = _GroupName
-        If System.IO.File.Exists(DestFolder) = False Then
+        If DestFolder = "" Then
 
             DestFolder = Application.StartupPath & "\" & GroupName & " ComputerExport.xml"
 
@@ -239,7 +239,11 @@ Public Class ExportComputers
 
             For i = 0 To Computers.Count - 1
                 Computer = Computers.Item(i)
-                settings = clientsFile.GetSettingAll(Computer.HostName)
+                If AccessDb Then
+                    settings = GetSettingAllDB(Computer.HostName)
+                Else
+                    settings = clientsFile.GetSettingAll(Computer.HostName)
+                End If
                 For j = 0 To UBound(settings)
                     If settings(j, 0) <> "" And settings(j, 1) <> "" Then
                         ComputerSettings.SaveSettingStr(Computer.HostName, settings(j, 0), settings(j, 1))
@@ -266,6 +270,35 @@ Public Class ExportComputers
         Return destfile
 
 
+    End Function
+
+    ''' <summary>
+    ''' The computer's row of tblComputers as (column, value) pairs.
+    ''' </summary>
+    Private Function GetSettingAllDB(ByVal HostName As String) As String(,)
+        Dim cnn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & PS.databasepath & ";Persist Security Info=False")
+        Dim da As New System.Data.OleDb.OleDbDataAdapter()
+        da.SelectCommand = New System.Data.OleDb.OleDbCommand("SELECT * FROM tblComputers WHERE GroupName = ? AND HostName = ?", cnn)
+        da.SelectCommand.Parameters.AddWithValue("?", If(GroupName, ""))
+        da.SelectCommand.Parameters.AddWithValue("?", If(HostName, ""))
+        Dim dt As New DataTable
+        Try
+            da.Fill(dt)
+        Catch ex As Exception
+            DW(ex.ToString)
+        Finally
+            cnn.Close()
+        End Try
+        If dt.Rows.Count = 0 Then
+            Dim none(-1, 1) As String
+            Return none
+        End If
+        Dim values(dt.Columns.Count - 1, 1) As String
+        For f As Integer = 0 To dt.Columns.Count - 1
+            values(f, 0) = dt.Columns(f).ColumnName
+            values(f, 1) = dt.Rows(0)(f).ToString
+        Next
+        Return values
     End Function
 
     Public Function GetXML() As String

@@ -83,7 +83,7 @@ Public Class clsXML
             End Try
         End Sub
 
-        Public Function GetSettingStr(ByVal SectionName As String, ByVal KeyName As String, ByVal DefaultValue As String) As String
+        Public Function GetSettingStr(ByVal SectionName As String, ByVal KeyName As String, Optional ByVal DefaultValue As String = "") As String
             GetSettingStr = _GetSetting(SectionName, KeyName)
             If GetSettingStr = NOTFOUND Then
                 GetSettingStr = DefaultValue
@@ -148,9 +148,10 @@ Public Class clsXML
                 ' 3 sections with one empty name give 3 slots, the last Nothing. No sections give
                 ' an empty array.
                 ReDim GetSectionNames(sectionNodes.Count - 1)
+                Dim names As String() = GetSectionNames
                 For Each node In sectionNodes
                     If node.Attributes("Name").Value <> "" Then
-                        GetSectionNames(i) = node.Attributes("Name").Value
+                        names(i) = node.Attributes("Name").Value
                         i = i + 1
                     End If
                 Next

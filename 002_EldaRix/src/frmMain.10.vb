@@ -44,7 +44,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub mnuReboot_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuReboot_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Clients1_8.Click
         ' Passing 0 (False) builds the address list without authenticating.
         Dim strComputers As String() = GetSelectedComputers(0)
         Dim tmpA As New ArrayList(strComputers)
@@ -105,7 +105,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub mnuProperties_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuProperties_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Clients13.Click
 
         ' Uses only the first selected computer, and a group must be selected.
         If lstClients.SelectedItems.Count > 0 And SelectedGroup <> "" Then
@@ -263,7 +263,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub mnuBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Clients8_1.Click
         'Browse C$ on selected computers
         Dim strComputers As String() = GetSelectedComputers(1)
         Try
@@ -298,7 +298,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Try
             ' The window state is saved and the tray icon hidden before End. End terminates the
             ' process at once, so later cleanup and closing events do not run.
@@ -312,7 +312,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub mnuCloseTerminalSession_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuCloseTerminalSession_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Tabs3.Click
         ' The index is captured before switching, because SelectedIndex changes on the next steps.
         Dim intPage As Integer = RightTab.SelectedIndex
         Dim mDesc As String = RightTab.Pages(RightTab.SelectedIndex).AccessibleDescription
@@ -328,7 +328,7 @@ Partial Public Class frmMain
         RightTab.ResumeLayout(True)
     End Sub
 
-    Private Sub mnuFullScreen_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuFullScreen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Tabs1.Click
 
         ' Tab 0 is the computer list. Session pages start at index 1.
         If RightTab.SelectedIndex > 0 Then
@@ -357,7 +357,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub mnuReconnect_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuReconnect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Tabs2.Click
         Try
             Dim ctl As PureComponents.EntrySet.Controls.TabPage
             ctl = RightTab.Pages(RightTab.SelectedIndex)
@@ -487,7 +487,7 @@ Partial Public Class frmMain
         sp1.Text = ""
     End Function
 
-    Private Function GetSelectedComputers(ByVal Authenticate As Boolean) As String()
+    Private Function GetSelectedComputers(Optional ByVal Authenticate As Boolean = False) As String()
         Dim comps As String()
         Dim mHost As String
         Dim mGen As New clsGeneral  'general class name

@@ -361,7 +361,7 @@ Partial Public Class frmMain
     Private Sub mnuExitVNCScan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Task2.Click
         End
     End Sub
-    Private Sub mnuLaunchVncViewer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Task3.Click
+    Private Sub mnuLaunchVncViewer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Task3.Click, Tools6.Click
         Try
             System.Diagnostics.Process.Start(VNCPath)
         Catch
@@ -417,7 +417,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub mnuSystemInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuSystemInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Clients2_1.Click
 
         Dim pcNames() As String
         pcNames = GetSelectedComputers(True)

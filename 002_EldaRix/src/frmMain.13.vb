@@ -207,11 +207,11 @@ Partial Public Class frmMain
 #End Region
 #Region "Enumerate Domains"
     'End of Sub
-    Private Sub GroupsTree_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
+    Private Sub GroupsTree_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles GroupsTree.NodeMouseDoubleClick
         Form.CheckForIllegalCrossThreadCalls = False
 
         If e.Node.Text = "My Network Places" Then
-            DomainFiller = New ComponentModel.BackgroundWorker
+            DomainFiller = New System.ComponentModel.BackgroundWorker
             If Not DomainFiller.IsBusy Then
                 Cursor.Current = Cursors.WaitCursor
                 DomainFiller.RunWorkerAsync()
@@ -287,7 +287,7 @@ Partial Public Class frmMain
     'End of Sub 
     Private Sub EnumNetworks()
         Form.CheckForIllegalCrossThreadCalls = False
-        DomainFiller = New ComponentModel.BackgroundWorker
+        DomainFiller = New System.ComponentModel.BackgroundWorker
         If Not DomainFiller.IsBusy Then
             Cursor.Current = Cursors.WaitCursor
             DomainFiller.RunWorkerAsync()
@@ -455,7 +455,7 @@ Partial Public Class frmMain
         View4.Checked = False
         e.Checked = True
     End Sub
-    Private Sub FTPPort21ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FTPPort21ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Clients3_8.Click
         Try
             Dim Computer As String() = GetSelectedComputers(False)
             ' Only the first selected computer is opened. With no selection, the index error is
@@ -467,7 +467,7 @@ Partial Public Class frmMain
     End Sub
 
 #End Region
-    Private Sub TabsMenuStrip_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub TabsMenuStrip_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TabsMenuStrip.Opening
         ' Each tab page is identified by its AccessibleDescription, not by its index or title.
         Dim tabid As String = RightTab.Pages(RightTab.SelectedIndex).AccessibleDescription
         If tabid = "main" Then

@@ -88,7 +88,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub tbPreferences_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tbPreferences_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbPreferences.Click
         Me.MyProperties = New frmOptions
         Me.MyProperties.Show()
 
@@ -101,14 +101,14 @@ Partial Public Class frmMain
             End If
         End If
     End Sub
-    Private Sub StartupThread_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub StartupThread_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles StartupThread.RunWorkerCompleted
         ' AllSetUp becomes True only once the startup worker has completed.
         Me.AllSetUp = True
     End Sub
 
 #Region "clients"
 
-    Private Sub GetComputersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GetComputersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Domain1.Click
 
         Dim DomainName As String
         If Me.DomainSelected Then
@@ -229,7 +229,7 @@ Partial Public Class frmMain
 #End Region
 
 
-    Private Sub DomainsMenuStrip_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub DomainsMenuStrip_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles DomainsMenuStrip.Opening
         ' Only one of the two items is shown: Domain2 while an enumeration runs, Domain1
         ' otherwise.
         If Me.EnumeratingDomain <> "" Then
@@ -244,7 +244,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' EnumeratingDomain is cleared first so that FoundOne events still arriving are dropped.
     ''' </summary>
-    Private Sub StopImportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StopImportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Domain2.Click
         Me.EnumeratingDomain = ""
         Try
             ' CancelAsync only asks the worker to stop. Each cleanup step has its own Try, so a
@@ -271,7 +271,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub DeleteDomainToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DeleteDomainToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Domain3.Click
         Dim DomainName As String
         If Me.DomainSelected Then
             Try
@@ -299,7 +299,7 @@ Partial Public Class frmMain
         Me.ShouldRefresh = True
     End Sub
 
-    Private Sub Clients2_8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Clients2_8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Clients2_8.Click
         Dim SelectedComputer As lComputer
         Try
             Dim ar As New ArrayList
@@ -336,29 +336,29 @@ Partial Public Class frmMain
 
 
 
-    Private Sub Tools10_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Tools10_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tools10_1.Click
         ScriptEditForm = New frmEditScripts
         ScriptEditForm.Show()
     End Sub
 
-    Private Sub Tools10_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Tools10_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tools10_2.Click
         CustomCommandsEditor = New frmAddCommand
         CustomCommandsEditor.Show()
     End Sub
 
 
-    Private Sub Tools11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Tools11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tools11.Click
         Dim LogView As frmLogViewer
         LogView = New frmLogViewer
         LogView.Show()
     End Sub
-    Private Sub Clients14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Clients14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Clients14.Click
         If Me.lstClients.SelectedItems.Count < 1 Then Exit Sub
         Dim newE As frmNewEntry
         newE = New frmNewEntry(Me.lstClients.SelectedItems(0).Text, SelectedGroup)
         newE.Show()
     End Sub
-    Private Sub Groups12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Groups12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Groups12.Click
         ' The export always overwrites export.csv in the application folder, then opens it with
         ' whatever program is associated with .csv files.
         Dim OutFileName As String = Application.StartupPath & "\export.csv"
@@ -409,7 +409,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub ComputerAutoRunsEditorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComputerAutoRunsEditorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComputerAutoRunsEditorToolStripMenuItem.Click
         Dim form As New frmRemoteStartups
         Dim ar() As String
         ar = Me.GetSelectedComputers(True)
@@ -433,7 +433,7 @@ Partial Public Class frmMain
         Me.ShouldRefresh = True
     End Sub
 
-    Private Sub Groups5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Groups5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Groups5.Click
 
         If SelectedGroup <> "" Then
             Me.Cursor = Cursors.WaitCursor
@@ -444,7 +444,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub Groups1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Groups1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Groups1.Click
         If Me.GroupSelected Then
             If SelectedGroup <> "" Then
                 Me.StartScan(True, SelectedGroup)
@@ -485,7 +485,7 @@ Partial Public Class frmMain
         End Try
 
     End Sub
-    Private Sub cmdMinimizeToTray_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdMinimizeToTray_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMinimizeToTray.Click
         ' Size and state are saved before hiding so the window can be restored from the tray.
         PS.Window_Height = Me.Size.Height
         PS.Window_Width = Me.Size.Width
@@ -535,7 +535,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub SaveManagedListStateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveManagedListStateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveManagedListStateToolStripMenuItem.Click
         SaveListViewSettings()
     End Sub
 

@@ -62,7 +62,7 @@ Partial Public Class frmMain
                         ' The password is encrypted with the user name as key after its
                         ' backslashes are removed; for example "DOMAIN\admin" becomes
                         ' "DOMAINadmin". With no user name the password is passed on as read.
-                        pword = Encrypt(pword, Replace(uname, "\", ""))
+                        pword = Encrypt(pword, Strings.Replace(uname, "\", ""))
                     End If
 
                 Catch ex As Exception
@@ -169,7 +169,7 @@ Partial Public Class frmMain
                             If uname <> "" Then
                                 ' The same key rule as for an existing tab: the user name with
                                 ' every backslash removed.
-                                pword = Encrypt(pword, Replace(uname, "\", ""))
+                                pword = Encrypt(pword, Strings.Replace(uname, "\", ""))
                             End If
 
                         Catch ex As Exception
@@ -270,7 +270,7 @@ Partial Public Class frmMain
                         Try
 
                             If uname <> "" Then
-                                pword = Encrypt(pword, Replace(uname, "\", ""))
+                                pword = Encrypt(pword, Strings.Replace(uname, "\", ""))
                             End If
 
                         Catch ex As Exception
@@ -356,7 +356,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub cmdVNCDeployment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdVNCDeployment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Clients1_1.Click
 
         ' Stop and Start restart the cleanup countdown, so the five minutes (300000 ms) run from
         ' the latest deployment rather than from an earlier start.

@@ -329,7 +329,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub frmMain_SizeChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmMain_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.SizeChanged
         SplitContainer2.SuspendLayout()
         Try
             If PS.MinimizeToTray = True Then
@@ -360,7 +360,7 @@ Partial Public Class frmMain
         Form.Show()
     End Sub
 
-    Private Sub SSHToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSHToolStripMenuItem.Click
+    Private Sub SSHToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSHToolStripMenuItem.Click, Clients3_7.Click
         ConnectToSSH()
     End Sub
     Private Sub ConnectToSSH()
@@ -613,7 +613,7 @@ Partial Public Class frmMain
     ''' missing. Any exception leaves the result as an empty string. A missing value makes GetValue
     ''' return Nothing, which is passed back as is.
     ''' </summary>
-    Private Function InitialSettingsRoot() As String
+    Private Shared Function InitialSettingsRoot() As String
         Dim temp As String = ""
         Try
             Dim rKey As Microsoft.Win32.RegistryKey

@@ -293,7 +293,7 @@ Partial Public Class frmMain
     End Sub
 
 #Region "CreateVNCDesktopShortcutToolStripMenuItem_Click"
-    Private Sub CreateVNCDesktopShortcutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreateVNCDesktopShortcutToolStripMenuItem.Click
+    Private Sub CreateVNCDesktopShortcutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreateVNCDesktopShortcutToolStripMenuItem.Click, Clients3_4.Click
         CreateShortcut("", SelectedGroup)
     End Sub
 #End Region

@@ -317,7 +317,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' The VNC menu acts only when the first tab is selected.
     ''' </summary>
-    Private Sub VNCToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VNCToolStripMenuItem.Click
+    Private Sub VNCToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VNCToolStripMenuItem.Click, Clients3_1.Click
         Dim tb As Integer
         tb = Me.RightTab.SelectedIndex
         If tb = 0 Then
@@ -432,7 +432,7 @@ Partial Public Class frmMain
 
 
 
-    Private Sub tbNewComputer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tbNewComputer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Blank1.Click
         AddNewComputer()
     End Sub
 
@@ -666,7 +666,7 @@ Partial Public Class frmMain
         CaptureTermControl()
     End Sub
 
-    Private Sub TermTab_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles TermTab.Disposed
+    Private Sub TermTab_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles TermTab.Disposed, tPage.Disposed
         Me.RightTab.Visible = False
         Me.RightTab.SelectedIndex = 0
         Me.RightTab.Visible = True

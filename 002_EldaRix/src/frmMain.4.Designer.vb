@@ -60,5 +60,7 @@ Partial Public Class frmMain
     Friend WithEvents cmdPowerShell As System.Windows.Forms.ToolStripButton
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        MyBase.Dispose(disposing)
     End Sub
 End Class

@@ -14,7 +14,7 @@ Partial Public Class frmMain
 #End Region
 
 
-    Private Sub frmMain_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub frmMain_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
         lstClients.Focus()
     End Sub
 
@@ -517,7 +517,7 @@ Partial Public Class frmMain
         ' tPage is replaced on every call, so only the newest RDP page is tied to the field and
         ' its events.
         tPage = New PureComponents.EntrySet.Controls.TabPage
-        Dim MyTsClient As New MSTSCLib.MsRdpClient7
+        Dim MyTsClient As New AxMSTSCLib.AxMsRdpClient6NotSafeForScripting
         tPage.Controls.Add(MyTsClient)
         RightTab.Pages.Add(tPage)
         PS.Flush()
@@ -545,7 +545,7 @@ Partial Public Class frmMain
         ' Errors in these options are ignored, so a bad stored value still lets the connection go
         ' ahead.
         Try
-            MyTsClient.AdvancedSettings4.DisplayConnectionBr = True
+            MyTsClient.AdvancedSettings4.DisplayConnectionBar = True
             MyTsClient.AdvancedSettings2.SmartSizing = False
             MyTsClient.AdvancedSettings2.RedirectPorts = CBool(PS.RDP_RedirectPorts)
             MyTsClient.AdvancedSettings2.RedirectPrinters = CBool(PS.RDP_RedirectPrinters)

@@ -469,7 +469,7 @@ Partial Public Class frmMain
         End Select
     End Function
 
-    Private Sub frmMain_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmMain_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Errors while saving list settings are ignored so closing is never blocked.
         On Error Resume Next
         SaveListViewSettings()
@@ -577,7 +577,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Clients11.Click
         Dim i As Integer
         Dim SelComputers() As String
         Dim TheSelectedItemCount As Integer = lstClients.SelectedItems.Count
@@ -613,7 +613,7 @@ Partial Public Class frmMain
         ShouldRefresh = True
     End Sub
 
-    Private Sub mnuCdrive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuCdrive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CToolStripMenuItem.Click, DToolStripMenuItem.Click, EToolStripMenuItem.Click, FToolStripMenuItem.Click, GToolStripMenuItem.Click, HToolStripMenuItem.Click, IToolStripMenuItem.Click
         Dim browseThread As Thread = New Thread(New ThreadStart(AddressOf BrowseRemoteDrive))
         ' The menu item's text travels to the thread as its Name.
         browseThread.Name = sender.Text

@@ -9,7 +9,7 @@ Imports VelriRia
 
 Public Class frmSearchingForUser
     Public cancelled As Boolean
-    Dim Computers() As lists.XP.MasterBrowseList.MACHINE
+    Dim Computers() As MasterBrowseList.MACHINE
     Public UserName As String
     Dim Domains() As String
     Dim Groups(500) As String
@@ -108,7 +108,7 @@ Public Class frmSearchingForUser
         Windows.Forms.Cursor.Current = Cursors.Arrow
     End Sub
     Private Sub FillDomainsList()
-        Domains = lists.XP.MasterBrowseList.GetDomains("")
+        Domains = MasterBrowseList.GetDomains("")
         ' Domains is assigned before FillDone is set, so the waiting loop never reads the array
         ' before it is filled.
         FillDone = True
@@ -253,9 +253,9 @@ Public Class frmSearchingForUser
 
     End Sub
     Private Sub GetComputers()
-        Dim db As New lists.XP.MasterBrowseList
+        Dim db As New MasterBrowseList
         Try
-            Computers = lists.XP.MasterBrowseList.GetMasterBrowseList(cmbDomains.Text)
+            Computers = MasterBrowseList.GetMasterBrowseList(cmbDomains.Text)
 
         Catch ex As Exception
 

@@ -98,7 +98,25 @@ Namespace System.Management
         End Sub
     End Class
 
+    Public Class ObjectGetOptions
+    End Class
+
+    ''' <summary>A WMI class on a host, for its static methods (Win32_Process.Create).</summary>
+    Public Class ManagementClass
+        Inherits ManagementObject
+        Private ReadOnly mScope As ManagementScope
+        Public Sub New(ByVal scope As ManagementScope, ByVal path As ManagementPath, ByVal options As ObjectGetOptions)
+            MyBase.New(path.Path)
+            mScope = scope
+        End Sub
+        Public Overrides Function InvokeMethod(ByVal methodName As String, ByVal args As Object()) As Object
+            mScope.Connect()
+            Return MyBase.InvokeMethod(methodName, args)
+        End Function
+    End Class
+
     Public Class ManagementObject
+        Implements IDisposable
         Private ReadOnly mClass As String
         Public ReadOnly Property Properties As New PropertyDataCollection
 
@@ -116,13 +134,16 @@ Namespace System.Management
             Return Properties(name).Value
         End Function
 
-        Public Function InvokeMethod(ByVal methodName As String, ByVal args As Object()) As Object
+        Public Overridable Function InvokeMethod(ByVal methodName As String, ByVal args As Object()) As Object
             Return Wmi.Invoke(mClass, Me, methodName, args)
         End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ManagementObjectCollection
-        Implements IEnumerable
+        Implements IEnumerable, IDisposable
         Private ReadOnly mItems As List(Of ManagementObject)
         Friend Sub New(ByVal items As List(Of ManagementObject))
             mItems = items
@@ -135,9 +156,12 @@ Namespace System.Management
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return mItems.GetEnumerator()
         End Function
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ManagementObjectSearcher
+        Implements IDisposable
         Public Property Scope As ManagementScope
         Public Property Query As ObjectQuery
         Public Sub New(ByVal query As String)
@@ -162,6 +186,9 @@ Namespace System.Management
             Next
             Return New ManagementObjectCollection(result)
         End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Friend Module Wmi
@@ -289,6 +316,13 @@ Namespace System.Management
                     Catch ex As IOException
                         Return 8UI
                     End Try
+                Case "win32_process.create"
+                    ' The command line runs here through the shell, with the stand-in programs on PATH.
+                    Dim psi As New ProcessStartInfo("/bin/sh") With {.UseShellExecute = False}
+                    psi.Arguments = "-c '" & CStr(args(0)).Replace("'", "'\''") & "'"
+                    Dim p As Process = Process.Start(psi)
+                    If args.Length > 3 Then args(3) = CUInt(p.Id)
+                    Return 0UI
                 Case "win32_process.terminate"
                     Try
                         Process.GetProcessById(CInt(o("ProcessId"))).Kill()

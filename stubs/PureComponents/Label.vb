@@ -4,6 +4,7 @@ Imports System.ComponentModel
 
 Namespace PureComponents.EntrySet
     Public Enum FillStyle
+        None
         Solid
         GradientVertical
         GradientHorizontal

@@ -46,8 +46,7 @@ Public Class ClientSettings
     ''' <summary>
     ''' Renames only within GroupName, so rows with the same host name in other groups are
     ''' untouched. Nothing checks that ComputerName is free in the group, and an existing row with
-    ''' that name is left as it is. Unlike AddNewComputer, the new name is not passed through
-    ''' MakeNice.
+    ''' that name is left as it is.
     ''' </summary>
     Public Sub RenameComputerTo(ByVal ComputerName As String, ByVal FromComputerName As String, ByVal GroupName As String)
         If AccessDb Then
@@ -342,9 +341,6 @@ Public Class ClientSettings
     ''' pair adds another row unless the table forbids it.
     ''' </summary>
     Public Sub AddNewComputer(ByVal _ComputerName As String, ByVal _GroupName As String, Optional ByVal ipAddress As String = "", Optional ByVal Desc As String = "")
-        ' Only this insert path passes the name through MakeNice. The single-setting insert in
-        ' SetSetting stores the name as given.
-        _ComputerName = MakeNice(_ComputerName)
         ' With no address given, the IPAddress column is filled with the host name instead of
         ' being left empty.
         If ipAddress = "" Then
@@ -1438,6 +1434,13 @@ Public Class ClientSettings
             SetSetting("ServerPath", Value, cn, gn)
         End Set
     End Property
+    ''' <summary>
+    ''' True when the computer's stored OS name is Mac OS X.
+    ''' </summary>
+    Public Function IsOSX(ByVal cn As String, ByVal gn As String) As Boolean
+        Dim os As String = GetSetting("OSName", cn, gn)
+        Return InStr(os, "OS X", CompareMethod.Text) <> 0 Or InStr(os, "macOS", CompareMethod.Text) <> 0
+    End Function
     Private Sub oAccessConn_StateChange(ByVal sender As System.Object, ByVal e As System.Data.StateChangeEventArgs) Handles oAccessConn.StateChange
     End Sub
 End Class

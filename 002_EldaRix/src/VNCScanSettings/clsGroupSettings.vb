@@ -250,7 +250,7 @@ B:
         ' lComputers is a Structure, so each Add stores a copy, and reusing one variable across
         ' rows is safe. ScanName carries the GroupName column, and Address is never filled.
         Dim lComputer As lComputers
-        Dim SQL As String = "SELECT * FROM tblComputers WHERE HostName LIKE ? OR IPAddress LIKE ? OR Comment LIKE ?"
+        Dim SQL As String = "SELECT * FROM tblComputers WHERE HostName LIKE ? OR IPAddress LIKE ? OR Comments LIKE ?"
         oAccessComm = New OleDbCommand(SQL, oAccessConn)
         oAccessComm.Parameters.AddWithValue("?", "%" & Text & "%")
         oAccessComm.Parameters.AddWithValue("?", "%" & Text & "%")
@@ -266,7 +266,7 @@ B:
                 lComputer.HostName = oAccessReader.Item("HostName").ToString
                 lComputer.IPAddress = oAccessReader.Item("IPAddress").ToString
                 lComputer.ScanName = oAccessReader.Item("GroupName").ToString
-                lComputer.Comment = oAccessReader.Item("Comment").ToString
+                lComputer.Comment = oAccessReader.Item("Comments").ToString
                 arComputers.Add(lComputer)
             End While
         End If
@@ -1336,13 +1336,11 @@ B:
     End Sub
 
     ''' <summary>
-    ''' The row is inserted under MakeNice(Group). GroupExists, SetSetting and SetSettings look the
-    ''' group up by the name exactly as passed, so both forms must agree for later updates to find
-    ''' the row. An empty name inserts nothing.
+    ''' The row is inserted under the name as passed, which GroupExists, SetSetting and SetSettings
+    ''' also use. An empty name inserts nothing.
     ''' </summary>
     Public Sub AddGroup(ByVal Group As String)
         If Group = "" Then Exit Sub
-        Group = MakeNice(Group)
         Dim SQL As String = "INSERT INTO tblGroups (GroupName) VALUES(?)"
         Dim oAccessComm As New OleDbCommand(SQL, oAccessConn)
         oAccessComm.Parameters.AddWithValue("?", If(Group, ""))
@@ -1764,7 +1762,7 @@ B:
                 Case 5
                     orderText = "[LastUser]"
                 Case 6
-                    orderText = "[Comment]"
+                    orderText = "[Comments]"
                 Case 7
                     orderText = "[LastPolled]" 'LastPolled
                 Case 8

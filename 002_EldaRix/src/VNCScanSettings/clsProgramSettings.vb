@@ -1622,7 +1622,7 @@ Public Class clsProgramSettings
     End Property
 
     ''' <summary>
-    ''' Empty text is replaced by vncscan.mdb under Documents\VNCScan\Data, and that default is
+    ''' Empty text is replaced by vncscan.mdb under SettingsRoot\data, and that default is
     ''' written back. Reading this property can therefore change the settings document.
     ''' </summary>
     Public Property databasepath() As String
@@ -1632,8 +1632,7 @@ Public Class clsProgramSettings
             ret = GetSetting("databasepath")
 
             If ret = "" Then
-                Dim dirinfo As New System.IO.DirectoryInfo(System.Environment.GetFolderPath(Environment.SpecialFolder.Personal))
-                ret = dirinfo.FullName & "\VNCScan\Data\vncscan.mdb"
+                ret = Module1.SettingsRoot & "\data\vncscan.mdb"
                 SetSetting("databasepath", ret)
 
             End If

@@ -53,7 +53,7 @@ Public Class clsNoBackgroundScanner
                         ' A result equal to the host name is treated as no address found, and the
                         ' stored address is left as it was.
                         If tmpIPAddress <> tmp3.Item(loopx) Then
-                            gComputer.set_IPAddress(tmp3.Item(loopx), _Group, tmpIPAddress)
+                            gComputer.IPAddress(tmp3.Item(loopx), _Group) = tmpIPAddress
                             RaiseEvent UpdatedIP(tmp3.Item(loopx), tmpIPAddress, _Group, Computers.Item(loopx))
                         End If
 
@@ -116,7 +116,7 @@ Public Class clsNoBackgroundScanner
         Dim loopx As Integer
         Dim IgnoreGroupPortsNow As Boolean = False
         Try
-            UseDefaultPort = GroupSettings.RDPPort(GroupName)
+            UseDefaultPort = Val(GroupSettings.RDPPort(GroupName))
             UseGroupPort = GroupSettings.PortNum(GroupName)
             UseTimeOut = GroupSettings.TimeOut(GroupName)
             ' Unset or invalid settings fall back to 3389 for RDP and 5900 for VNC. A timeout
@@ -138,9 +138,9 @@ Public Class clsNoBackgroundScanner
                         Dim UseGroupPortsNow As Boolean = False
                         If (gComputer.InheritBackgroundScan(Computers.Item(loopx), GroupName) = False) And gComputer.NoBackgroundScan(Computers.Item(loopx), GroupName) Then IgnoreGroupPortsNow = True
 
-                        ' Only computers marked IsOSX are probed. Every other computer reaches the
-                        ' Offline event below with all flags False.
-                        If gComputer.IsOSX(Computers.Item(loopx), GroupName) Then
+                        ' Computers marked IsOSX are not probed and reach the Offline event
+                        ' below with all flags False.
+                        If Not gComputer.IsOSX(Computers.Item(loopx), GroupName) Then
                             ' A computer that does not inherit uses its own ping/VNC/RDP switches.
                             ' Ports and timeout still always come from the group.
                             If gComputer.InheritBackgroundScan(Computers.Item(loopx), GroupName) = False Then
