@@ -6,10 +6,16 @@ cd "$(dirname "$0")"
 dotnet build 002_EldaRix/src/EldaRix.vbproj -nologo -v:q || exit 1
 dotnet build tests/EldaRix.Tests.vbproj -nologo -v:q || exit 1
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
-runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-x=(); [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a)
-export MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH"
-"${x[@]}" mono "$runner" build/bin/EldaRix.Tests/Debug/EldaRix.Tests.dll -noshadow -parallel none | tee build/test.log
+out=build/bin/EldaRix.Tests/Debug
+# The runner is copied beside the tests so that the program finds its own files (the seed database, icons,
+# viewer) in Application.StartupPath, as when it runs from its folder.
+cp -n "$packages"/xunit.runner.console/2.9.3/tools/net48/* "$out"/
+cp build/bin/EldaRix/Debug/vncscan.mdb.bak "$out"/
+# A fresh home (registry, documents, data root) and stand-in state for every run.
+rm -rf build/testhome build/teststate && mkdir -p build/testhome build/teststate
+x=(); [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a -s "-screen 0 1280x1024x24")
+export MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" HOME="$PWD/build/testhome" ELDARIX_STUBS_STATE="$PWD/build/teststate"
+"${x[@]}" mono "$out"/xunit.console.exe "$out"/EldaRix.Tests.dll -noshadow -parallel none | tee build/test.log
 rc=${PIPESTATUS[0]}
 summary=$(grep -E "Total: [0-9]+" build/test.log | tail -1)
 total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$summary")

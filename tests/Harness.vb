@@ -1,0 +1,114 @@
+Imports System.Threading
+Imports EldaRix
+
+''' <summary>
+''' Starts the program once, as its start does (the splash, the data root, the main form's default instance
+''' with its trial dialog), on a UI thread of its own, and answers the dialogs the program opens: the trial
+''' dialog with "Continue the trial", message boxes with the answer a test queued, else their first button.
+''' Tests run program code on that thread through Ui.
+''' </summary>
+Public Module Harness
+    Private ReadOnly StartLock As New Object
+    Private Main As frmMain
+    Private Watcher As System.Windows.Forms.Timer
+
+    ''' <summary>Texts of the message boxes shown so far.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Button captions to press for the next message boxes, in order.</summary>
+    Public ReadOnly Answers As New Queue(Of String)
+    ''' <summary>Called on the UI thread for each other modal form that opens; True when it was handled.</summary>
+    Public Property FormHandler As Func(Of Form, Boolean)
+
+    Public ReadOnly Property MainForm As frmMain
+        Get
+            Start()
+            Return Main
+        End Get
+    End Property
+
+    Public Sub Start()
+        SyncLock StartLock
+            If Main IsNot Nothing Then Exit Sub
+            Dim ready As New ManualResetEventSlim
+            Dim failure As Exception = Nothing
+            Dim t As New Thread(Sub()
+                                    Try
+                                        Watcher = New System.Windows.Forms.Timer With {.Interval = 100}
+                                        AddHandler Watcher.Tick, AddressOf AnswerDialogs
+                                        Watcher.Start()
+                                        EldaRix.My.MyProject.Forms.PleaseWait.Start()
+                                        frmMain.InitDataRoot()
+                                        Main = EldaRix.My.MyProject.Forms.frmMain
+                                        AddHandler Main.Shown, Sub() ready.Set()
+                                        Application.Run(Main)
+                                    Catch ex As Exception
+                                        failure = ex
+                                        ready.Set()
+                                    End Try
+                                End Sub)
+            t.SetApartmentState(ApartmentState.STA)
+            t.IsBackground = True
+            t.Start()
+            If Not ready.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException("The main window did not open")
+            If failure IsNot Nothing Then Throw New Exception("The program did not start", failure)
+        End SyncLock
+    End Sub
+
+    Public Sub Ui(ByVal action As Action)
+        MainForm.Invoke(action)
+    End Sub
+
+    Public Function Ui(Of T)(ByVal func As Func(Of T)) As T
+        Return CType(MainForm.Invoke(func), T)
+    End Function
+
+    ''' <summary>Lets the UI thread handle what is pending (timers, posted events).</summary>
+    Public Sub Pump(Optional ByVal milliseconds As Integer = 200)
+        Dim until As Date = Date.Now.AddMilliseconds(milliseconds)
+        Do
+            Ui(Sub() Application.DoEvents())
+            Thread.Sleep(20)
+        Loop While Date.Now < until
+    End Sub
+
+    ''' <summary>Waits until condition (checked on the UI thread) holds.</summary>
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20)
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until Ui(condition)
+            If Date.Now > until Then Throw New TimeoutException("Condition not met in " & seconds & " s")
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>The open forms of a type (on the UI thread).</summary>
+    Public Function OpenForms(Of T As Form)() As List(Of T)
+        Return Ui(Function() Application.OpenForms.OfType(Of T)().ToList())
+    End Function
+
+    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If TypeOf f Is frmPleaseRegister Then
+                Dim reg As frmPleaseRegister = CType(f, frmPleaseRegister)
+                If Not reg.Visible Then Continue For
+                reg.R_Continue.Checked = True
+                reg.cmdOK.PerformClick()
+            ElseIf f.GetType().FullName = "System.Windows.Forms.MessageBox+MessageBoxForm" Then
+                Dim buttons = f.Controls.OfType(Of Button)().ToList()
+                Messages.Add(f.Text & ": " & MessageText(f))
+                Dim answer As String = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+                Dim b As Button = If(buttons.FirstOrDefault(Function(x) x.Text = answer), buttons.FirstOrDefault())
+                If b IsNot Nothing Then b.PerformClick() Else f.Close()
+            ElseIf f.Modal AndAlso FormHandler IsNot Nothing Then
+                FormHandler.Invoke(f)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The text of a message box form (Mono draws it; it is kept in a private field).</summary>
+    Private Function MessageText(ByVal f As Form) As String
+        For Each fld In f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If fld.FieldType Is GetType(String) AndAlso fld.Name.ToLower().Contains("text") Then Return CStr(fld.GetValue(f))
+        Next
+        Return ""
+    End Function
+End Module
