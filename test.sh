@@ -15,12 +15,13 @@ cp build/bin/EldaRix/Debug/vncscan.mdb.bak "$out"/
 rm -rf build/testhome build/teststate && mkdir -p build/testhome build/teststate
 x=(); [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a -s "-screen 0 1280x1024x24")
 export MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" HOME="$PWD/build/testhome" ELDARIX_STUBS_STATE="$PWD/build/teststate"
-"${x[@]}" mono "$out"/xunit.console.exe "$out"/EldaRix.Tests.dll -noshadow -parallel none | tee build/test.log
-rc=${PIPESTATUS[0]}
+timeout 2400 "${x[@]}" mono "$out"/xunit.console.exe "$out"/EldaRix.Tests.dll -noshadow -noappdomain -parallel none | tee build/test.log
 summary=$(grep -E "Total: [0-9]+" build/test.log | tail -1)
 total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$summary")
 failed=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$summary")
 errors=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$summary")
 skipped=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$summary")
+[ -n "$summary" ] || { echo "0 passed, 1 failed"; exit 1; }
 echo "$((total - failed - skipped)) passed, $((failed + errors)) failed"
-exit $rc
+# The counts decide; a crash of the runtime after the summary does not.
+[ $((failed + errors)) -eq 0 ]

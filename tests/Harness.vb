@@ -49,6 +49,21 @@ Public Module Harness
             t.SetApartmentState(ApartmentState.STA)
             t.IsBackground = True
             t.Start()
+            ' The window is closed and its thread ended before the process exits, so that no control is
+            ' painted or finalized while the runtime shuts down.
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                                Try
+                                                                    Main.Invoke(Sub()
+                                                                                    Watcher.Stop()
+                                                                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                                                        f.Dispose()
+                                                                                    Next
+                                                                                    Application.ExitThread()
+                                                                                End Sub)
+                                                                    t.Join(10000)
+                                                                Catch ex As Exception
+                                                                End Try
+                                                            End Sub
             If Not ready.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException("The main window did not open")
             If failure IsNot Nothing Then Throw New Exception("The program did not start", failure)
         End SyncLock
