@@ -73,6 +73,11 @@ Public Module Harness
         MainForm.Invoke(action)
     End Sub
 
+    ''' <summary>Starts action on the UI thread without waiting (for paths that open a modal dialog).</summary>
+    Public Sub UiPost(ByVal action As Action)
+        MainForm.BeginInvoke(action)
+    End Sub
+
     Public Function Ui(Of T)(ByVal func As Func(Of T)) As T
         Return CType(MainForm.Invoke(func), T)
     End Function
