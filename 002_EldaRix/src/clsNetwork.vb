@@ -141,9 +141,11 @@ Public Class LanWaker
 
     ''' <summary>
     ''' Sends the magic packet (6 bytes FF, then the MAC 16 times) for Mac, given as 12 hex digits,
-    ''' by UDP broadcast to port 9. Returns "Done" when it was sent, otherwise the reason.
+    ''' by UDP to port 9 of Address (e.g. a subnet's broadcast address or the computer's last known
+    ''' address), or as a broadcast when Address is empty. Returns "Done" when it was sent,
+    ''' otherwise the reason.
     ''' </summary>
-    Public Shared Function SendWOL(ByVal Mac As String) As String
+    Public Shared Function SendWOL(ByVal Mac As String, Optional ByVal Address As String = "") As String
         Dim hex As String = Replace(Replace(Trim(Mac), "-", ""), ":", "")
         If hex.Length <> 12 Then Return "Invalid MAC address: " & Mac
         Dim macBytes(5) As Byte
@@ -169,7 +171,9 @@ Public Class LanWaker
         Try
             client = New UdpClient
             client.EnableBroadcast = True
-            client.Send(packet, packet.Length, New IPEndPoint(IPAddress.Broadcast, WolPort))
+            Dim target As IPAddress = IPAddress.Broadcast
+            If Address <> "" Then target = IPAddress.Parse(Trim(Address))
+            client.Send(packet, packet.Length, New IPEndPoint(target, WolPort))
             Return "Done"
         Catch ex As Exception
             Return ex.Message
