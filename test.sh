@@ -17,6 +17,9 @@ cp "$root/bin/EldaRix/Debug/vncscan.mdb.bak" "$out"/
 rm -rf "$root/testhome" "$root/teststate" && mkdir -p "$root/testhome" "$root/teststate"
 x=(); [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a -s "-screen 0 1280x1024x24")
 export MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" HOME="$root/testhome" ELDARIX_STUBS_STATE="$root/teststate"
+# The directory (slapd) and mail (aiosmtpd) stand-ins run while the tests do.
+trap 'kill $(cat "$ELDARIX_STUBS_STATE"/ldap/slapd.pid "$ELDARIX_STUBS_STATE"/smtp/smtpd.pid 2>/dev/null) 2>/dev/null' EXIT
+for s in ldap smtp; do bash "stubs/$s/start.sh" || echo "stubs/$s did not start" >&2; done
 timeout 2400 "${x[@]}" mono "$out"/xunit.console.exe "$out"/EldaRix.Tests.dll -noshadow -noappdomain -parallel none "$@" | tee "$root/test.log"
 summary=$(grep -E "Total: [0-9]+" "$root/test.log" | tail -1)
 [ -n "$summary" ] || { echo "0 passed, 1 failed"; exit 1; }

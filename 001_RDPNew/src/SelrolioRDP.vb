@@ -28,9 +28,15 @@ Public Class SelrolioRDP
         Me.Controls(1).Focus()
         RDP.Select()
     End Sub
+    ' Selecting RDP from Enter can raise Enter on this panel again before the selection is made
+    ' (Mono's Windows Forms); the inner call is left out.
+    Dim Entering As Boolean
     Private Sub SelrolioRDP_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
+        If Entering Then Exit Sub
+        Entering = True
         Me.Controls(1).Focus()
         RDP.Select()
+        Entering = False
     End Sub
     Private Sub SelrolioRDP_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
         Me.Controls(1).Focus()

@@ -484,7 +484,7 @@ Public Module Module1
             PS.NextUpdate = Now.AddDays(1).ToString
             Dim newVer As Version = Nothing
             If Version.TryParse(latest, newVer) Then
-                If newVer > New Version(Application.ProductVersion) And PS.ShowUpdateNotice Then
+                If newVer > My.Application.Info.Version And PS.ShowUpdateNotice Then
                     NotifiedOfUpdates = True
                     MsgBox("A new version (" & latest & ") is available.", MsgBoxStyle.Information, "Update")
                 End If

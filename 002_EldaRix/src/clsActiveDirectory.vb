@@ -65,7 +65,7 @@ Public Class clsActiveDirectory
 
         For Each sr In mysearcher.FindAll()
             ' If several objects match, the last non-empty description wins.
-            If (sr.Properties("description")(0) <> "") Then
+            If sr.Properties.Contains("description") AndAlso sr.Properties("description")(0) <> "" Then
                 GetADDesc = sr.Properties("description")(0)
             End If
         Next

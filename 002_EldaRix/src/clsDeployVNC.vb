@@ -86,7 +86,7 @@ Public Class clsDeployVNC
         Try
             Dim pushScript As String = PushPath
             If Not File.Exists(pushScript) Then
-                Post(Sub() RaiseEvent StatusText("Push script not found: " & pushScript))
+                Report("Push script not found: " & pushScript)
             Else
                 Dim pushDir As String = Path.GetDirectoryName(pushScript)
                 RemoteCommand.CopyProfile(PS.ProfilePath & "\" & Profile, pushDir & "\common")
@@ -99,7 +99,7 @@ Public Class clsDeployVNC
             End If
         Catch ex As Exception
             DW("Deploy - " & ex.ToString)
-            Post(Sub() RaiseEvent StatusText("Deployment failed: " & ex.Message))
+            Report("Deployment failed: " & ex.Message)
         Finally
             Post(Sub() RaiseEvent EndWait())
             Post(Sub() RaiseEvent Finished(Profile))
@@ -107,7 +107,7 @@ Public Class clsDeployVNC
     End Sub
 
     Private Sub DeployTo(ByVal Host As String, ByVal PushScript As String, ByVal PushDir As String)
-        Post(Sub() RaiseEvent StatusText("Deploying VNC to " & Host))
+        Report("Deploying VNC to " & Host)
         Dim batFile As String = PushDir & "\deploy_" & RemoteCommand.SafeName(Host) & ".cmd"
         Try
             Dim sw As New StreamWriter(batFile, False)
@@ -142,13 +142,13 @@ Public Class clsDeployVNC
             End SyncLock
             p.Close()
             If Cancelled Then
-                Post(Sub() RaiseEvent StatusText("Deployment to " & Host & " stopped"))
+                Report("Deployment to " & Host & " stopped")
             Else
-                Post(Sub() RaiseEvent StatusText("Deployment to " & Host & " ended (exit code " & code & ")"))
+                Report("Deployment to " & Host & " ended (exit code " & code & ")")
             End If
         Catch ex As Exception
             DW("Deploy to " & Host & " - " & ex.ToString)
-            Post(Sub() RaiseEvent StatusText("Could not run the push script for " & Host & ": " & ex.Message))
+            Report("Could not run the push script for " & Host & ": " & ex.Message)
         Finally
             Try
                 If File.Exists(batFile) Then File.Delete(batFile)
@@ -175,6 +175,17 @@ Public Class clsDeployVNC
         value = Replace(value, "%", "%%")
         Return value
     End Function
+
+    ''' <summary>
+    ''' A line about the run itself: shown in the status bar and, among the script's own lines, in
+    ''' the output.
+    ''' </summary>
+    Private Sub Report(ByVal text As String)
+        Post(Sub()
+                 RaiseEvent StatusText(text)
+                 RaiseEvent ScriptText(text)
+             End Sub)
+    End Sub
 
     Private Sub Post(ByVal action As Action)
         If Context IsNot Nothing Then

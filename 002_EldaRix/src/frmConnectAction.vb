@@ -23,8 +23,11 @@ Public Class frmConnectAction
         For Each ComputerName As String In ComputerNames
 
             If ComputerName <> "" Then
-                ' Blank entries are skipped; every item uses image 0, the list's only icon.
-                lstComputers.Items.Add(Module1.GroupSettings.GetHostNameFromIP(ComputerName, Groupname), 0)
+                ' Blank entries are skipped; an address is shown as its computer's name. Every
+                ' item uses image 0, the list's only icon.
+                Dim HostName As String = Module1.GroupSettings.GetHostNameFromIP(ComputerName, Groupname)
+                If HostName = "" Then HostName = ComputerName
+                lstComputers.Items.Add(HostName, 0)
             End If
 
         Next

@@ -33,8 +33,8 @@ Public Class frmConnectStatus
     Private WithEvents ConnectionStatusTimer As System.Timers.Timer
     Public Sub ConnectTo(ByVal LaunchPath As String, ByVal args As String, ByVal WOL As Boolean, ByVal MAC As String, ByVal IPAddress As String, ByVal PortNum As String, ByVal TimeOut As Integer, ByVal _tempPath As String, ByVal _AfterAction As String, ByVal _CheckFirst As Boolean, ByVal _HostName As String, ByVal _LogEntry As Boolean, ByVal _VNCPath As String, ByVal _GroupName As String)
         ConnectionStatusTimer = New System.Timers.Timer
-        ' AutoReset is left at its default, so every 60 seconds the elapsed handler logs a
-        ' DisconnectAction with the current StartTime.
+        ' AutoReset is left at its default, so every 60 seconds until the viewer exits the
+        ' elapsed handler logs a DisconnectAction with the current StartTime.
         ConnectionStatusTimer.Interval = 60000
         ConnectionStatusTimer.Start()
         GroupName = _GroupName
@@ -142,6 +142,7 @@ Public Class frmConnectStatus
                 Catch e As System.Exception
                     DW("Error deleting: " & e.ToString)
                 End Try
+                ConnectionStatusTimer.Stop()
                 cLog.DisconnectAction(HostName, GroupName, StartTime)
                 Try
                     ' AfterAction must match one of these strings exactly; any other value does

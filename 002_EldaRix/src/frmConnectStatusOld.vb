@@ -128,6 +128,7 @@ Public Class frmConnectStatusOld
                     DW("Deleting " & BatFile & " " & ex.ToString)
                 End Try
 
+                ConnectionStatusTimer.Stop()
                 cLog.DisconnectAction(HostName, GroupName, StartTime)
                 Try
                     Select Case AfterAction

@@ -170,24 +170,24 @@ Partial Public Class frmDeployEditor
             End Select
             If inputs_chkAcceptClipboard.Checked Then
                 AppendSetting("AcceptClipboard", "reg_dword", "1")
-                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "AcceptClipboard", "0", UltraIni)
+                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "AcceptClipboard", "1", UltraIni)
             Else
                 AppendSetting("AcceptClipboard", "reg_dword", "0")
-                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "AcceptClipboard", "1", UltraIni)
+                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "AcceptClipboard", "0", UltraIni)
             End If
             If inputs_chkAcceptKeyboard.Checked Then
                 AppendSetting("AcceptKeyboard", "reg_dword", "1")
-                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "AcceptKeyboard", "0", UltraIni)
+                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "AcceptKeyboard", "1", UltraIni)
             Else
                 AppendSetting("AcceptKeyboard", "reg_dword", "0")
-                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "AcceptKeyboard", "1", UltraIni)
+                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "AcceptKeyboard", "0", UltraIni)
             End If
             If inputs_chkAcceptPointerEvents.Checked Then
                 AppendSetting("AcceptPointerEvents", "reg_dword", "1")
-                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "inputs_chkAcceptPointerEvents", "0", UltraIni)
+                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "AcceptPointerEvents", "1", UltraIni)
             Else
                 AppendSetting("AcceptPointerEvents", "reg_dword", "0")
-                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "inputs_chkAcceptPointerEvents", "1", UltraIni)
+                If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "AcceptPointerEvents", "0", UltraIni)
             End If
             If inputs_chkAffectScreenSaver.Checked Then
                 AppendSetting("AffectScreenSaver", "reg_dword", "1")

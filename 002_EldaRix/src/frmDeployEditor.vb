@@ -50,7 +50,7 @@ Partial Public Class frmDeployEditor
 
             End Try
         End If
-        PushPathFolder = Path.GetDirectoryName(PS.PushPath)
+        If PS.PushPath <> "" Then PushPathFolder = Path.GetDirectoryName(PS.PushPath)
         FillVNCFlavors()
         FillKeys()
         Try
@@ -170,7 +170,7 @@ Partial Public Class frmDeployEditor
             'connections tab
 
             txtPassword.Text = SettingsFile.GetSettingStr("Settings", "Password", "")
-            txtPassword.Text = Decrypt(txtPassword.Text, "YOUR_PROFILE_KEY")
+            txtPassword.Text = Decrypt(txtPassword.Text, "ENCRYPTION_KEY_PLACEHOLDER")
             connections_txtAcceptPort.Text = SettingsFile.GetSettingStr("Settings", "PortNumber", "")
             connections_txtJavaPort.Text = SettingsFile.GetSettingStr("Settings", "HTTPPortNumber", "")
             desktop_chkRemoveWallpaper.Checked = CBool(SettingsFile.GetSettingStr("Settings", "RemoveWallpaper", "False"))
@@ -305,9 +305,9 @@ Partial Public Class frmDeployEditor
                 chkTightVNCAuth.Checked = CBool(SettingsFile.GetSettingStr("Settings", "UseVncAuthentication", "False"))
                 chktvncfiletransfers.Checked = CBool(SettingsFile.GetSettingStr("Settings", "EnableFileTransfers", "False"))
                 txtControlPanelPassword.Text = SettingsFile.GetSettingStr("Settings", "ControlPassword", "False")
-                txtControlPanelPassword.Text = Decrypt(txtControlPanelPassword.Text, "YOUR_PROFILE_KEY")
+                txtControlPanelPassword.Text = Decrypt(txtControlPanelPassword.Text, "ENCRYPTION_KEY_PLACEHOLDER")
                 Try
-                    txtROPassword.Text = Decrypt(SettingsFile.GetSettingStr("Settings", "ControlPassword", "False"), "YOUR_PROFILE_KEY")
+                    txtROPassword.Text = Decrypt(SettingsFile.GetSettingStr("Settings", "ControlPassword", "False"), "ENCRYPTION_KEY_PLACEHOLDER")
                 Catch ex As Exception
                     DW(ex.ToString)
                 End Try

@@ -49,11 +49,13 @@ Public Class frmDeployVNC
         If Password <> "" Then
             Dim temp As String = Password
             ' Cmd-style caret escaping. "^" must be doubled first, or the carets added for "|",
-            ' ">" and "<" would be doubled again. Example: a|b^ becomes a^|b^^.
+            ' ">", "<" and "&" would be doubled again; "%" is doubled. Example: a|b^ becomes a^|b^^.
             temp = Replace(temp, "^", "^^")
             temp = Replace(temp, "|", "^|")
             temp = Replace(temp, ">", "^>")
             temp = Replace(temp, "<", "^<")
+            temp = Replace(temp, "&", "^&")
+            temp = Replace(temp, "%", "%%")
             Password = temp
 
         End If

@@ -178,7 +178,7 @@ Public Class frmEnableRDP
 
         Try
             Me.lstEnableStatus.Items.Add("Stopping Terminal Services")
-            Dim TSMan As New ServiceController("Terminal Services", MyComputer)
+            Dim TSMan As New ServiceController("TermService", MyComputer)
             Try
                 TSMan.Stop()
                 ' Wait for RDP for stop

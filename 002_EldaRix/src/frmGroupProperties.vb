@@ -433,12 +433,6 @@ Public Class frmGroupProperties
 #End Region
 
     Private Sub WriteSettings()
-        ' CurrentGroup is fixed here from the name as typed, before the empty-name fallback to
-        ' "Default" below. Every write in this method goes to CurrentGroup.
-        Dim CurrentGroup As String = MakeNice(txtGroupName.Text)
-        If Not GroupSettings.GroupExists(CurrentGroup) Then
-            GroupSettings.AddGroup(CurrentGroup)
-        End If
         Me.UseWaitCursor = True
 
         If OrigScanName = "" And txtGroupName.Text = "" Then
@@ -448,10 +442,16 @@ Public Class frmGroupProperties
         If txtGroupName.Text = "" Then
             txtGroupName.Text = "Default"
         End If
+        ' CurrentGroup is the cleaned name after the fallback to "Default"; every write in this
+        ' method goes to it. A renamed group's row is renamed before a missing row is added.
+        Dim CurrentGroup As String = MakeNice(txtGroupName.Text)
         Dim newgroupname As String = ipStart.Text
         Dim endrange As String = ipEnd.Text
-        If txtGroupName.Text <> OrigScanName Then
-            GroupSettings.RenameGroup(OrigScanName, txtGroupName.Text)
+        If OrigScanName <> "" And CurrentGroup <> OrigScanName Then
+            GroupSettings.RenameGroup(OrigScanName, CurrentGroup)
+        End If
+        If Not GroupSettings.GroupExists(CurrentGroup) Then
+            GroupSettings.AddGroup(CurrentGroup)
         End If
         GroupSettings.StartIP(CurrentGroup) = ipStart.Text
         GroupSettings.EndIP(CurrentGroup) = ipEnd.Text

@@ -99,7 +99,7 @@ Public Class frmImportAD
                     Dim ip As String = bt.ResolveToIP(rst.Properties("Name")(0))
                     ' Finish reads SubItems(1) as the address and SubItems(2) as the description,
                     ' so the column order matters.
-                    If ip <> rst.Properties("Name")(0) Then q.SubItems.Add(ip)
+                    If ip <> rst.Properties("Name")(0) Then q.SubItems.Add(ip) Else q.SubItems.Add("0.0.0.0")
                 Else
                     ' Placeholder that keeps the description in the third column when names are
                     ' not resolved.

@@ -38,7 +38,7 @@ Public Class frmImportTSV
         Dim GroupXML As New clsXML.Settings("Groups", GP)
         GroupXML.XMLFileName = GP
         Try
-            Return GroupXML.GetSectionNames
+            Return CType(PS.GetGroupsSimpleAL().ToArray(GetType(String)), String())
         Catch ex As Exception
         End Try
     End Function
@@ -71,7 +71,7 @@ Public Class frmImportTSV
                             tvalues = Split(line, vbTab)
 
                             Dim desc As String
-                            Dim ip As String
+                            Dim ip As String = ""
 
                             Dim resolvedip As String
 
@@ -100,15 +100,15 @@ Public Class frmImportTSV
                                     ' Names that fail to resolve are still added, with 0.0.0.0.
                                     If resolvedip = "" Then resolvedip = "0.0.0.0"
                                     SB1.Text = "Adding " & tvalues(0)
-                                    x2.SaveSettingStr(tvalues(0), "IPAddress", resolvedip)
+                                    gComputer.IPAddress(tvalues(0), TargetGroup) = resolvedip
                                 Catch ex As Exception
                                 End Try
 
                             Else
                                 SB1.Text = "Adding " & tvalues(0)
-                                x2.SaveSettingStr(tvalues(0), "IPAddress", tvalues(1))
+                                gComputer.IPAddress(tvalues(0), TargetGroup) = tvalues(1)
                                 ' UseIP is set only for rows that gave their own address.
-                                x2.SaveSettingStr(tvalues(0), "UseIP", "True")
+                                gComputer.UseIP(tvalues(0), TargetGroup) = True
                             End If
 
 

@@ -300,8 +300,9 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Try
-            ' The window state is saved and the tray icon hidden before End. End terminates the
-            ' process at once, so later cleanup and closing events do not run.
+            ' The list layout and window state are saved and the tray icon hidden before End. End
+            ' terminates the process at once, so the FormClosing event that follows does not run.
+            SaveListViewSettings()
             PS.WindowState = CStr(WindowState)
             TrayIcon.Visible = False
         Catch ex As Exception
@@ -332,11 +333,11 @@ Partial Public Class frmMain
 
         ' Tab 0 is the computer list. Session pages start at index 1.
         If RightTab.SelectedIndex > 0 Then
-            ' SP() decides which RDP ActiveX type the page holds. The client must be the first
-            ' control on the page.
+            ' SP() decides which RDP ActiveX type the page holds. The client is the first control
+            ' on the page, or the RDP control of the panel there.
             If SP() = True Then
                 Dim mVNCAX As AxMSTSCLib.AxMsRdpClient6NotSafeForScripting
-                mVNCAX = RightTab.Pages(RightTab.SelectedIndex).Controls(0)
+                mVNCAX = If(TypeOf RightTab.Pages(RightTab.SelectedIndex).Controls(0) Is RDPNew.SelrolioRDP, CType(RightTab.Pages(RightTab.SelectedIndex).Controls(0), RDPNew.SelrolioRDP).RDP, RightTab.Pages(RightTab.SelectedIndex).Controls(0))
                 mVNCAX.FullScreen = True
             Else
                 Dim mVNCAX As AxMSTSCLib.AxMsRdpClient3
@@ -363,10 +364,10 @@ Partial Public Class frmMain
             ctl = RightTab.Pages(RightTab.SelectedIndex)
 
             ' Same control type rule as full screen: the session client is Controls(0) of the
-            ' selected page.
+            ' selected page, or the RDP control of the panel there.
             If SP() = True Then
                 Dim mVNCAX As AxMSTSCLib.AxMsRdpClient6NotSafeForScripting
-                mVNCAX = RightTab.Pages(RightTab.SelectedIndex).Controls(0)
+                mVNCAX = If(TypeOf RightTab.Pages(RightTab.SelectedIndex).Controls(0) Is RDPNew.SelrolioRDP, CType(RightTab.Pages(RightTab.SelectedIndex).Controls(0), RDPNew.SelrolioRDP).RDP, RightTab.Pages(RightTab.SelectedIndex).Controls(0))
                 mVNCAX.Connect()
             Else
                 Dim mVNCAX As AxMSTSCLib.AxMsRdpClient3
@@ -450,8 +451,8 @@ Partial Public Class frmMain
             mHost = tcomp.HostName
 
 
-            ' Address is only set when an IP is stored, so a host with no IP keeps an empty
-            ' Address.
+            ' A host with no stored IP is addressed by its name.
+            tcomp.Address = tcomp.HostName
             If tcomp.IPAddress <> "" Then
                 Dim sets As New VNCScanSettings.ClientSettings
                 If sets.ShouldUseIP(tcomp.HostName, SelectedGroup) = True Then
@@ -466,8 +467,7 @@ Partial Public Class frmMain
 
             If PS.PingFirst = True Then
                 sp1.Text = "Pinging " + tcomp.Address
-                ' The ping always goes to the stored IP, whichever address was chosen above.
-                tcomp.Pinged = sPing(tcomp.IPAddress)
+                tcomp.Pinged = sPing(tcomp.Address)
 
             Else
                 tcomp.Pinged = True

@@ -28,7 +28,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuRebootSafemode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRebootSafemode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRebootSafemode.Click
 
         Dim ComputerName As String
         Dim Message As String
@@ -83,7 +83,7 @@ Partial Public Class frmMain
 
                         ' Failures in this step are swallowed, and the registry and script steps
                         ' still run.
-                        ini.AddToINI(defaultBootLoader, "operating systems", softwareDefault, BootFile)
+                        ini.AddToINI("operating systems", defaultBootLoader, softwareDefault, BootFile)
                     Catch ex As Exception
                     End Try
 
@@ -183,7 +183,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub mnuUndoSafemode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuUndoSafemode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUndoSafemode.Click
         Dim ComputerName As String
 
         Try
@@ -216,7 +216,7 @@ Partial Public Class frmMain
                         ' text with its leading space, as the safe-mode command appends it.
                         softwareDefault = Replace(softwareDefault, " /safeboot:network", "")
                     End If
-                    ini.AddToINI(defaultBootLoader, "operating systems", softwareDefault, BootFile)
+                    ini.AddToINI("operating systems", defaultBootLoader, softwareDefault, BootFile)
                 Catch ex As Exception
                 End Try
                 ' This confirmation is shown even if the removal step above failed silently.

@@ -54,8 +54,9 @@ Partial Public Class frmMain
 
     'End of Sub 
     Private Sub GroupPropertiesForm_ExitScan(ByVal Group As String) Handles GroupPropertiesForm.ExitScan
-        ' The properties form asks for a scan of the group it just edited.
-        Me.StartScan(True, Group)
+        ' The properties form asks for a scan of the group it just edited; the scan starts once the
+        ' form has saved the group.
+        Me.BeginInvoke(New MethodInvoker(Sub() Me.StartScan(True, Group)))
     End Sub
 
     'End of Sub 
@@ -245,6 +246,9 @@ Partial Public Class frmMain
     'End of Sub 
     Private Sub DomainFiller_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles DomainFiller.RunWorkerCompleted
         Cursor.Current = Cursors.Default
+        ' A failed browse (no NetBIOS browser to ask) is logged; the tree shows the stored domains.
+        If e.Error IsNot Nothing Then DW("Discovering networks failed: " & e.Error.Message)
+        FillDomains()
     End Sub
 
     'End of Sub 
@@ -569,7 +573,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub ResolveMACToIPToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ResolveMACToIPToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResolveMACToIPToolStripMenuItem.Click
         Dim mf As New frmResolveMac
         mf.Show()
     End Sub

@@ -152,7 +152,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub AddDomainToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AddDomainToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddDomainToolStripMenuItem.Click
         Dim dlg As New dlgGetDomainName
         dlg.ShowDialog()
         ' A cancelled dialog or an empty name adds nothing, but FillDomains below always runs and
@@ -179,6 +179,11 @@ Partial Public Class frmMain
     ''' import was stopped, so late results only clear the wait cursor and are dropped.
     ''' </summary>
     Private Sub EnumAD_FoundOne(ByVal ComputerName As String, ByVal IPAddress As String, ByVal DomainName As String, ByVal Comments As String) Handles EnumAD.FoundOne
+        ' The enumeration raises this on its worker thread; the list is changed on the window's own.
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New clsActiveDirectory.FoundOneEventHandler(AddressOf EnumAD_FoundOne), ComputerName, IPAddress, DomainName, Comments)
+            Exit Sub
+        End If
         Dim ch As ListViewItem
         If Me.EnumeratingDomain = "" Then
             Me.lstClients.UseWaitCursor = False

@@ -433,10 +433,10 @@ Partial Public Class frmMain
                                 Dim pno As New System.Diagnostics.Process
 
                                 Dim siusg As New ProcessStartInfo("mmc.exe", csleng & " /s /computer=" & client)
-                                ' Shell execution lets mmc.exe be found by name; the window style
-                                ' asks for a hidden window.
+                                ' Shell execution lets mmc.exe be found by name; the console
+                                ' window is shown.
                                 siusg.UseShellExecute = True
-                                siusg.WindowStyle = ProcessWindowStyle.Hidden
+                                siusg.WindowStyle = ProcessWindowStyle.Normal
                                 siusg.WorkingDirectory = System.Environment.SystemDirectory.ToString
                                 pno.StartInfo = siusg
                                 pno.Start()

@@ -224,7 +224,7 @@ Partial Public Class frmMain
         If System.IO.File.Exists(logLocation) = True Then
             Try
                 DW("Viewing " & logLocation)
-                Process.Start("notepad.exe", logLocation)
+                Process.Start("notepad.exe", """" & logLocation & """")
             Catch ex As Exception
 
             End Try
@@ -405,6 +405,14 @@ Partial Public Class frmMain
 
     Private Sub ProfileEditorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
+    End Sub
+
+    ''' <summary>
+    ''' Opens the form that saves a VNC password as a .reg file for the VNC servers.
+    ''' </summary>
+    Private Sub mnuVNCPasswordFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tools5.Click
+        Dim PassForm As New frmVNCPass
+        PassForm.Show()
     End Sub
     Private Function ProfilesExist() As Boolean
         Dim path As String = PS.ProfilePath

@@ -461,7 +461,7 @@ Partial Public Class frmMain
                                         ' /computer=.
                                         Dim psi As New ProcessStartInfo("mmc.exe", CMFile & " /s /computer=" & tmpCompName)
                                         psi.UseShellExecute = True
-                                        psi.WindowStyle = ProcessWindowStyle.Hidden
+                                        psi.WindowStyle = ProcessWindowStyle.Normal
                                         psi.WorkingDirectory = System.Environment.SystemDirectory.ToString()
                                         proc.StartInfo = psi
                                         proc.Start()
@@ -518,7 +518,7 @@ Partial Public Class frmMain
                                 ' Dashes are removed before sending, so "AA-BB-CC-DD-EE-FF"
                                 ' becomes "AABBCCDDEEFF".
                                 Mac = Replace(Mac, "-", "")
-                                Dim Response As String = clsNetwork.LanWaker.SendWOL(Mac)
+                                Dim Response As String = clsNetwork.LanWaker.SendWOL(Mac, WakeOnLANTarget(LVI.SubItems(1).Text))
                                 ' Only a "Done" response leads to the ping offer; any other
                                 ' response is silent.
                                 If Response = "Done" Then

@@ -231,8 +231,8 @@ Partial Public Class frmMain
                     sCommand = Replace(sCommand, "%progpath%", """" & Application.StartupPath & """")
                     sCommand = Replace(sCommand, "%GROUPSPATH%", GroupsPath)
                     sCommand = Replace(sCommand, "%groupspath%", GroupsPath)
-                    sCommand = Replace(sCommand, "%GROUP%", GroupsPath)
-                    sCommand = Replace(sCommand, "%group%", GroupsPath)
+                    sCommand = Replace(sCommand, "%GROUP%", EscapeBatchValue(SelectedGroup))
+                    sCommand = Replace(sCommand, "%group%", EscapeBatchValue(SelectedGroup))
 
                     m.WriteLine(sCommand)
 
@@ -248,9 +248,9 @@ Partial Public Class frmMain
         ' "pause" waits for the user before the delete. Otherwise it deletes and exits.
         If CommandWindowOpen Then
             m.WriteLine("pause")
-            m.WriteLine("del " & Application.StartupPath & "\tmpcmd.cmd")
+            m.WriteLine("del """ & Application.StartupPath & "\tmpcmd.cmd""")
         Else
-            m.WriteLine("del " & Application.StartupPath & "\tmpcmd.cmd")
+            m.WriteLine("del """ & Application.StartupPath & "\tmpcmd.cmd""")
             m.WriteLine("exit")
 
         End If
@@ -259,7 +259,7 @@ Partial Public Class frmMain
 
 
         ' Shell starts the script and returns without waiting for it to finish.
-        Shell(Application.StartupPath & "\tmpcmd.cmd", AppWinStyle.NormalFocus)
+        Shell("""" & Application.StartupPath & "\tmpcmd.cmd""", AppWinStyle.NormalFocus)
 
     End Sub
 
@@ -469,10 +469,12 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Turns the scan timer back on once a background scan reports it has finished.
+    ''' Turns the scan timer back on once a background scan reports it has finished, and has the
+    ''' list show what it stored.
     ''' </summary>
     Private Sub bgScanner_Finished() Handles bgScanner.Finished
         tmScan.Enabled = True
+        ShouldRefresh = True
 
     End Sub
 
@@ -510,8 +512,8 @@ Partial Public Class frmMain
     ''' Connections closed from the terminal tab and from both status sources all end up in the same
     ''' DisconnectAction log call.
     ''' </summary>
-    Private Sub TermTab_ConnectionUpdate(ByVal connected As Boolean, ByVal Address As String, ByVal Group As String, ByVal ConnectTime As String) Handles TermTab.ConnectionUpdate
-        Me.cLog.DisconnectAction(Address, Group, ConnectTime)
+    Private Sub TermTab_ConnectionUpdate(ByVal connected As Boolean, ByVal Address As String, ByVal Group As String, ByVal ConnectTime As String)
+        If Not connected Then Me.cLog.DisconnectAction(Address, Group, ConnectTime)
     End Sub
 
     Private Sub ConnectStatus_ConnectionEvent(ByVal Computer As String, ByVal Group As String, ByVal ConnectionTime As String) Handles ConnectStatusOld.ConnectionEvent, ConnectStatus.ConnectionEvent
@@ -573,7 +575,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub AddNewDomainGroupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AddNewDomainGroupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddNewDomainGroupToolStripMenuItem.Click
         Dim dlg As New dlgNewADGroup
         dlg.ShowDialog()
     End Sub

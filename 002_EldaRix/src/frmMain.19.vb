@@ -86,7 +86,11 @@ Partial Public Class frmMain
             mySearcher.SizeLimit = 100000
             mySearcher.PropertiesToLoad.Add("Name")
             mySearcher.PropertiesToLoad.Add("description")
-            mySearcher.Sort.PropertyName = "Name"
+            ' Not every directory client offers Sort; without it the search runs unsorted.
+            Try
+              mySearcher.Sort.PropertyName = "Name"
+            Catch ex As Exception
+            End Try
             Try
               For Each objComputer As System.DirectoryServices.SearchResult In mySearcher.FindAll
                 ' A computer without a description throws on Item(0). The inner Catch then leaves
@@ -392,7 +396,7 @@ Partial Public Class frmMain
                 Dim processMMC As New System.Diagnostics.Process
                 Dim stinfo As New System.Diagnostics.ProcessStartInfo("mmc.exe", mmc & " /s /computer=" & Computer)
                 stinfo.UseShellExecute = True
-                stinfo.WindowStyle = ProcessWindowStyle.Hidden
+                stinfo.WindowStyle = ProcessWindowStyle.Normal
                 stinfo.WorkingDirectory = Environment.SystemDirectory.ToString()
                 processMMC.StartInfo = stinfo
                 processMMC.Start()
@@ -514,7 +518,7 @@ Partial Public Class frmMain
       ' quote. For example, O'Brien-PC becomes 'O''Brien-PC'. Double quotes are removed because
       ' the whole argument is passed through the command line.
       Dim SafeAddress As String = Replace(Replace(computer.Address, """", ""), "'", "''")
-      ProcessInfo.Arguments = "invoke-command { enter-pssession '" & SafeAddress & "'}"
+      ProcessInfo.Arguments = "-NoExit -Command enter-pssession '" & SafeAddress & "'"
       Process.Start(ProcessInfo)
     End If
   End Sub

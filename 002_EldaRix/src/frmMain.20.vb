@@ -58,6 +58,9 @@ Partial Public Class frmMain
         InitGroupBox()
         RestoreListViewSettings()
         LoadExistingThumbnailTabs()
+        If PS.ShowDefaultHomepageOnStart Then
+            Navigate3()
+        End If
 
         Try
             LoggingEnabledToolStripMenuItem.Checked = ShouldDebug
@@ -98,11 +101,24 @@ Partial Public Class frmMain
         BackupDatabase()
     End Sub
 
+    ''' <summary>
+    ''' Opens the note form that mails a message to support.
+    ''' </summary>
+    Private Sub mnuContactSupport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Help1.Click
+        Dim Note As New frmSendNote
+        Note.Show()
+    End Sub
+
 #End Region
 
 #Region "Layout"
 
     Friend WithEvents MainMenu As System.Windows.Forms.MenuStrip
+    Friend WithEvents AddDomainToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddNewDomainGroupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ResolveMACToIPToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRebootSafemode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUndoSafemode As System.Windows.Forms.ToolStripMenuItem
 
     Private Function NewMenuItem(ByVal Name As String, ByVal Text As String) As System.Windows.Forms.ToolStripMenuItem
         Dim Item As New System.Windows.Forms.ToolStripMenuItem
@@ -167,6 +183,8 @@ Partial Public Class frmMain
         Me.Level4ToolStripMenuItem = NewMenuItem("Level4ToolStripMenuItem", "25%")
         Me.Clients9 = NewMenuItem("Clients9", "Computer Management")
         Me.DiscoverNetworksToolStripMenuItem = NewMenuItem("DiscoverNetworksToolStripMenuItem", "Discover Networks")
+        Me.AddDomainToolStripMenuItem = NewMenuItem("AddDomainToolStripMenuItem", "Add Domain...")
+        Me.AddNewDomainGroupToolStripMenuItem = NewMenuItem("AddNewDomainGroupToolStripMenuItem", "Add New Domain Group...")
         Me.mnuAddComputer = NewMenuItem("mnuAddComputer", "Add Computers")
         Me.ExecuteCommandToolStripMenuItem = NewMenuItem("ExecuteCommandToolStripMenuItem", "Execute Command")
         Me.NewToolStripMenuItem1 = NewMenuItem("NewToolStripMenuItem1", "New...")
@@ -207,6 +225,7 @@ Partial Public Class frmMain
         Me.ActiveDirectorySearrchToolStripMenuItem = NewMenuItem("ActiveDirectorySearrchToolStripMenuItem", "Active Directory Search...")
         Me.GetVerToolStripMenuItem = NewMenuItem("GetVerToolStripMenuItem", "Operating System Version")
         Me.IPNetworkScanToolStripMenuItem = NewMenuItem("IPNetworkScanToolStripMenuItem", "IP Network Scan of Group")
+        Me.ResolveMACToIPToolStripMenuItem = NewMenuItem("ResolveMACToIPToolStripMenuItem", "Resolve MAC to IP...")
         Me.View4 = NewMenuItem("View4", "Details")
         Me.Tools0 = NewMenuItem("Tools0", "&Tools")
         Me.Tools1 = NewMenuItem("Tools1", "&Import")
@@ -259,6 +278,8 @@ Partial Public Class frmMain
         Me.Clients1_6 = NewMenuItem("Clients1_6", "Send E-mail...")
         Me.Clients1_7 = NewMenuItem("Clients1_7", "Change VNC Password...")
         Me.Clients1_8 = NewMenuItem("Clients1_8", "Reboot...")
+        Me.mnuRebootSafemode = NewMenuItem("mnuRebootSafemode", "Set Safe Mode with Networking...")
+        Me.mnuUndoSafemode = NewMenuItem("mnuUndoSafemode", "Undo Safe Mode")
         Me.Clients2 = NewMenuItem("Clients2", "Manage")
         Me.Clients2_1 = NewMenuItem("Clients2_1", "System Information")
         Me.Clients2_3 = NewMenuItem("Clients2_3", "Processes")
@@ -288,14 +309,14 @@ Partial Public Class frmMain
         Me.IToolStripMenuItem = NewMenuItem("IToolStripMenuItem", "I$")
         Me.Clients11 = NewMenuItem("Clients11", "Delete")
         Me.Clients13 = NewMenuItem("Clients13", "Properties...")
-        Me.Clients1_9 = NewMenuItem("Clients1_9", "")
+        Me.Clients1_9 = NewMenuItem("Clients1_9", "Change Windows Password...")
         Me.Clients3_8 = NewMenuItem("Clients3_8", "FTP (Port 21)")
         Me.Tabs1 = NewMenuItem("Tabs1", "Full Screen")
         Me.Tabs2 = NewMenuItem("Tabs2", "Reconnect")
         Me.Tabs3 = NewMenuItem("Tabs3", "Close Tab")
         Me.Tabs4 = NewMenuItem("Tabs4", "")
-        Me.Tools5 = NewMenuItem("Tools5", "")
-        Me.Help1 = NewMenuItem("Help1", "")
+        Me.Tools5 = NewMenuItem("Tools5", "Save VNC Password to .REG...")
+        Me.Help1 = NewMenuItem("Help1", "Contact Support...")
         Me.Network3 = NewMenuItem("Network3", "")
         Me.Domain1 = NewMenuItem("Domain1", "Get Computers")
         Me.Blank1 = NewMenuItem("Blank1", "Add Computer...")
@@ -383,16 +404,16 @@ Partial Public Class frmMain
         Me.View0.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.View1, Me.View2, Me.View3, Me.View4, Me.ToolStripMenuItem1, Me.View5, Me.TransparencyToolStripMenuItem, Me.ToolStripMenuItem17, Me.View6})
         Me.View5.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnu11, Me.mnu12, Me.mnu13, Me.mnu14})
         Me.TransparencyToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Level1ToolStripMenuItem, Me.Level2ToolStripMenuItem, Me.Level3ToolStripMenuItem, Me.Level4ToolStripMenuItem})
-        Me.Tools0.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Tools1, Me.Tools2, Me.ToolStripMenuItem18, Me.Tools6, Me.Tools7, Me.Tools8, Me.VNCDeploymentToolToolStripMenuItem, Me.SetPasswordsToolStripMenuItem, Me.IPNetworkScanToolStripMenuItem, Me.ToolStripMenuItem19, Me.Tools10, Me.Tools11, Me.TroubleshootingToolStripMenuItem, Me.SaveManagedListStateToolStripMenuItem, Me.ToolStripMenuItem20, Me.Tools9})
+        Me.Tools0.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Tools1, Me.Tools2, Me.ToolStripMenuItem18, Me.Tools6, Me.Tools7, Me.Tools8, Me.VNCDeploymentToolToolStripMenuItem, Me.Tools5, Me.SetPasswordsToolStripMenuItem, Me.IPNetworkScanToolStripMenuItem, Me.ResolveMACToIPToolStripMenuItem, Me.ToolStripMenuItem19, Me.Tools10, Me.Tools11, Me.TroubleshootingToolStripMenuItem, Me.SaveManagedListStateToolStripMenuItem, Me.ToolStripMenuItem20, Me.Tools9})
         Me.Tools1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Tools1_1, Me.Tools1_2, Me.Tools1_3, Me.Tools1_4, Me.FromGroupsxmlFileToolStripMenuItem, Me.ToolStripMenuItem24, Me.ImportOldCoonectionLogsToolStripMenuItem})
         Me.Tools10.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Tools10_1, Me.Tools10_2})
         Me.TroubleshootingToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ClearVNCPasswordsToolStripMenuItem, Me.ClearWindowsPasswordsToolStripMenuItem, Me.LoggingEnabledToolStripMenuItem, Me.ViewDebugLogToolStripMenuItem})
-        Me.Help0.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Help3, Me.Help2, Me.ToolStripMenuItem21, Me.Help5, Me.Help4, Me.Help6})
+        Me.Help0.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Help3, Me.Help2, Me.Help1, Me.ToolStripMenuItem21, Me.Help5, Me.Help4, Me.Help6})
         Me.GroupsMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Groups1, Me.Groups2, Me.Groups3, Me.Groups5, Me.Groups4, Me.Groups6, Me.Groups7, Me.ToolStripMenuItem2, Me.Groups8, Me.Groups12, Me.ToolStripMenuItem3, Me.Groups11, Me.ToolStripMenuItem4, Me.Groups10})
         Me.Groups4.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Groups4_1, Me.Groups4_2, Me.Groups4_3})
         Me.ClientsMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VNCToolStripMenuItem, Me.RDPToolStripMenuItem, Me.SSHToolStripMenuItem1, Me.ToolStripMenuItem9, Me.Clients3, Me.Clients1, Me.Clients2, Me.Clients8, Me.ThumbnailsToolStripMenuItem, Me.QuickMassChangesToolStripMenuItem, Me.Clients7, Me.ToolStripMenuItem26, Me.Clients14, Me.QuickMaintenanceLogToolStripMenuItem, Me.ExportComputersToolStripMenuItem, Me.mnuAddComputer, Me.ToolStripMenuItem11, Me.Clients11, Me.ToolStripMenuItem12, Me.Clients13})
         Me.Clients3.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Clients3_1, Me.Clients3_2, Me.Clients3_3, Me.Clients3_4, Me.ToolStripMenuItem5, Me.Clients3_5, Me.ToolStripMenuItem7, Me.Clients3_6, Me.Clients3_7, Me.Clients3_8})
-        Me.Clients1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Clients1_1, Me.Clients1_2, Me.Clients1_3, Me.Clients1_5, Me.Clients1_6, Me.Clients1_7, Me.Clients1_8, Me.TS_SendWakeOnLAN, Me.PingComputerToolStripMenuItem, Me.SpeedTestToolStripMenuItem, Me.CaptureScreenToolStripMenuItem, Me.ExecuteCommandToolStripMenuItem})
+        Me.Clients1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Clients1_1, Me.Clients1_2, Me.Clients1_3, Me.Clients1_5, Me.Clients1_6, Me.Clients1_7, Me.Clients1_9, Me.Clients1_8, Me.mnuRebootSafemode, Me.mnuUndoSafemode, Me.TS_SendWakeOnLAN, Me.PingComputerToolStripMenuItem, Me.SpeedTestToolStripMenuItem, Me.CaptureScreenToolStripMenuItem, Me.ExecuteCommandToolStripMenuItem})
         Me.Clients1_3.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Clients1_3_1, Me.Clients1_3_2})
         Me.Clients2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Clients2_1, Me.Clients2_3, Me.Clients2_4, Me.Clients9, Me.ComputerAutoRunsEditorToolStripMenuItem, Me.GetVerToolStripMenuItem, Me.Clients2_8})
         Me.Clients8.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CToolStripMenuItem, Me.DToolStripMenuItem, Me.EToolStripMenuItem, Me.FToolStripMenuItem, Me.GToolStripMenuItem, Me.HToolStripMenuItem, Me.IToolStripMenuItem, Me.ToolStripMenuItem10, Me.Clients8_1})
@@ -402,7 +423,7 @@ Partial Public Class frmMain
         Me.mnuBlankClients.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Blank1})
         Me.TabsMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Tabs1, Me.ToolStripMenuItem13, Me.Tabs2, Me.ToolStripMenuItem14, Me.Tabs3})
         Me.DomainsMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Domain1, Me.Domain2, Me.mnuUseActiveDirectory, Me.Network2, Me.Domain3})
-        Me.mnuNetworkPlaces.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DiscoverNetworksToolStripMenuItem})
+        Me.mnuNetworkPlaces.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DiscoverNetworksToolStripMenuItem, Me.AddDomainToolStripMenuItem, Me.AddNewDomainGroupToolStripMenuItem})
         Me.ToolStripDropDownButton1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AddManuallyToolStripMenuItem, Me.ActiveDirectoryPickerToolStripMenuItem1, Me.ActiveDirectorySearrchToolStripMenuItem})
         Me.mnu11.Checked = True
 
@@ -875,6 +896,8 @@ Partial Public Class frmMain
             Dim Groups(,) As String = PS.GetGroups()
             Dim Root As TreeNode = GroupsTree.Nodes(0)
             Dim Reselect As TreeNode = Nothing
+            ' Clearing the nodes moves the selection from node to node, which changes SelectedGroup.
+            Dim Keep As String = SelectedGroup
             Dim i As Integer
 
             GroupsTree.BeginUpdate()
@@ -886,7 +909,7 @@ Partial Public Class frmMain
                     n.SelectedImageIndex = 1
                     n.ContextMenuStrip = GroupsMenuStrip
                     Root.Nodes.Add(n)
-                    If n.Text = SelectedGroup Then Reselect = n
+                    If n.Text = Keep Then Reselect = n
                 End If
             Next
             Root.Expand()
@@ -1013,6 +1036,35 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Where a Wake-on-LAN packet for the computer at Address goes: the broadcast address of this
+    ''' machine's network that holds Address, or "" (the general broadcast) when none does.
+    ''' </summary>
+    Private Function WakeOnLANTarget(ByVal Address As String) As String
+        Try
+            Dim ip As Net.IPAddress = Nothing
+            If Not Net.IPAddress.TryParse(Trim(Address), ip) OrElse ip.AddressFamily <> Net.Sockets.AddressFamily.InterNetwork Then Return ""
+            Dim a() As Byte = ip.GetAddressBytes()
+            For Each nic As Net.NetworkInformation.NetworkInterface In Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
+                For Each ua As Net.NetworkInformation.UnicastIPAddressInformation In nic.GetIPProperties().UnicastAddresses
+                    If ua.Address.AddressFamily <> Net.Sockets.AddressFamily.InterNetwork OrElse ua.IPv4Mask Is Nothing Then Continue For
+                    Dim l() As Byte = ua.Address.GetAddressBytes()
+                    Dim m() As Byte = ua.IPv4Mask.GetAddressBytes()
+                    Dim b(3) As Byte
+                    Dim Same As Boolean = True
+                    For i As Integer = 0 To 3
+                        If (a(i) And m(i)) <> (l(i) And m(i)) Then Same = False
+                        b(i) = l(i) Or (Not m(i))
+                    Next
+                    If Same Then Return New Net.IPAddress(b).ToString
+                Next
+            Next
+        Catch ex As Exception
+            DW(ex.ToString)
+        End Try
+        Return ""
+    End Function
+
 #End Region
 
 #Region "Connections"
@@ -1065,6 +1117,20 @@ Partial Public Class frmMain
         Me.UseWaitCursor = False
         WaitPanel.Visible = False
         ShouldRefresh = True
+    End Sub
+
+#End Region
+
+#Region "Windows passwords"
+
+    ''' <summary>
+    ''' Opens the wizard that sets the password of a Windows account on the selected computers.
+    ''' </summary>
+    Private Sub mnuChangeWindowsPassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Clients1_9.Click
+        Dim pcNames() As String = GetSelectedComputers()
+        If pcNames Is Nothing Then Exit Sub
+        Dim PasswordWizard As New frmWindowsPasswordWizard(New ArrayList(pcNames))
+        PasswordWizard.Show()
     End Sub
 
 #End Region

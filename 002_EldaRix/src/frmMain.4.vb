@@ -479,9 +479,8 @@ Partial Public Class frmMain
             Return True
         End If
 
-        ' 6.1 passes with no service pack. 6.2 and 6.3 pass only if their service pack text
-        ' contains 1 or 2.
-        If Major = "6" And Environment.OSVersion.Version.Minor = 1 Then
+        ' 6.1 and later pass with no service pack; 6.0 passes with service pack 1 or 2.
+        If Major = "6" And Environment.OSVersion.Version.Minor >= 1 Then
             Return True
         End If
 
@@ -493,7 +492,7 @@ Partial Public Class frmMain
             Return True
         End If
 
-        If Major = "7" Then
+        If CInt(Major) >= 7 Then
             Return True
         End If
 

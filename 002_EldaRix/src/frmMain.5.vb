@@ -39,8 +39,9 @@ Partial Public Class frmMain
 
 
                     TermTab = New SelrolioRDP(lstClients.SelectedItems(X).Text, SelectedGroup)
-                    ' Each tab gets its own ShouldClose handler.
+                    ' Each tab gets its own ShouldClose and ConnectionUpdate handlers.
                     AddHandler TermTab.ShouldClose, AddressOf TermTab_ShouldClose
+                    AddHandler TermTab.ConnectionUpdate, AddressOf TermTab_ConnectionUpdate
 
                     ratio = 0
                     'hname is hostname selected in the client listing
@@ -261,12 +262,12 @@ Partial Public Class frmMain
 
                         ' Last access is stamped before Connect, so a failed connection still
                         ' updates it.
-                        gComputer.LastAccess(lstClients.SelectedItems(0).Text, SelectedGroup) = Now.ToShortDateString & " " & Now.ToShortTimeString
-                        If gComputer.TS_Override(lstClients.SelectedItems(0).Text, SelectedGroup) Then
+                        gComputer.LastAccess(lstClients.SelectedItems(X).Text, SelectedGroup) = Now.ToShortDateString & " " & Now.ToShortTimeString
+                        If gComputer.TS_Override(lstClients.SelectedItems(X).Text, SelectedGroup) Then
                             ' CInt throws on a non-numeric resolution. This line is outside any
                             ' inner Try, so the outer handler catches it and no further selected
                             ' computers are connected.
-                            res = CInt(gComputer.TS_Resolution(lstClients.SelectedItems(0).Text, SelectedGroup))
+                            res = CInt(gComputer.TS_Resolution(lstClients.SelectedItems(X).Text, SelectedGroup))
                             Dim x2 As Integer = CInt(res)
                             TermTab.RDP.DesktopWidth = RightTab.Width - 5
                             TermTab.RDP.DesktopHeight = RightTab.Height - 5
@@ -278,7 +279,7 @@ Partial Public Class frmMain
                                 End Try
 
                                 Try
-                                    Dim tsrp As String = gComputer.RDPPort(lstClients.SelectedItems(0).Text, SelectedGroup)
+                                    Dim tsrp As String = gComputer.RDPPort(lstClients.SelectedItems(X).Text, SelectedGroup)
                                     ' A non-numeric per-computer port falls back to 3389, the
                                     ' standard RDP port.
                                     If IsNumeric(tsrp) Then
@@ -296,7 +297,7 @@ Partial Public Class frmMain
                                     ' The global full-screen setting is applied again after
                                     ' Connect and replaces this per-computer value, unless
                                     ' converting that setting to Boolean throws.
-                                    TermTab.RDP.FullScreen = gComputer.TS_FullScreen(lstClients.SelectedItems(0).Text, SelectedGroup)
+                                    TermTab.RDP.FullScreen = gComputer.TS_FullScreen(lstClients.SelectedItems(X).Text, SelectedGroup)
                                 Catch ex As Exception
                                 End Try
 
@@ -326,7 +327,7 @@ Partial Public Class frmMain
 
                                 DW("RDP 7")
                                 Try
-                                    TermTab.RDP.AdvancedSettings6.ConnectToAdministerServer() = gComputer.RDP_Console(lstClients.SelectedItems(0).Text, SelectedGroup)
+                                    TermTab.RDP.AdvancedSettings6.ConnectToAdministerServer() = gComputer.RDP_Console(lstClients.SelectedItems(X).Text, SelectedGroup)
 
                                 Catch ex As Exception
 
@@ -334,7 +335,7 @@ Partial Public Class frmMain
                             Catch ex As Exception
                             End Try
                             Try
-                                If gComputer.RDP_NLA(lstClients.SelectedItems(0).Text, SelectedGroup) = True Then
+                                If gComputer.RDP_NLA(lstClients.SelectedItems(X).Text, SelectedGroup) = True Then
                                     TermTab.RDP.AdvancedSettings7.AuthenticationLevel = 2
                                     TermTab.RDP.AdvancedSettings7.EnableCredSspSupport = True
 
@@ -346,13 +347,13 @@ Partial Public Class frmMain
                             Catch ex As Exception
                             End Try
                             Try
-                                If gComputer.TS_UserName(lstClients.SelectedItems(0).Text, SelectedGroup) <> "" Then
-                                    TermTab.RDP.UserName = gComputer.TS_UserName(lstClients.SelectedItems(0).Text, SelectedGroup)
+                                If gComputer.TS_UserName(lstClients.SelectedItems(X).Text, SelectedGroup) <> "" Then
+                                    TermTab.RDP.UserName = gComputer.TS_UserName(lstClients.SelectedItems(X).Text, SelectedGroup)
                                     ' The computer password is decrypted with the computer user
                                     ' name and is only read when that name is set.
-                                    If gComputer.TS_Password(lstClients.SelectedItems(0).Text, SelectedGroup) <> "" Then
+                                    If gComputer.TS_Password(lstClients.SelectedItems(X).Text, SelectedGroup) <> "" Then
 
-                                        TermTab.RDP.AdvancedSettings.ClearTextPassword = Decrypt(gComputer.TS_Password(lstClients.SelectedItems(0).Text, SelectedGroup), gComputer.TS_UserName(lstClients.SelectedItems(0).Text, SelectedGroup))
+                                        TermTab.RDP.AdvancedSettings.ClearTextPassword = Decrypt(gComputer.TS_Password(lstClients.SelectedItems(X).Text, SelectedGroup), gComputer.TS_UserName(lstClients.SelectedItems(X).Text, SelectedGroup))
                                     End If
                                 Else
                                     ' Group Windows credentials are used only when the computer
@@ -379,7 +380,7 @@ Partial Public Class frmMain
 
                     Case 1
 
-                        gComputer.LastAccess(lstClients.SelectedItems(0).Text, SelectedGroup) = Now.ToShortDateString & " " & Now.ToShortTimeString
+                        gComputer.LastAccess(lstClients.SelectedItems(X).Text, SelectedGroup) = Now.ToShortDateString & " " & Now.ToShortTimeString
                         res = Val(PS.RDP_Resolution)
 
                         TermTab.RDP.DesktopWidth = RightTab.Width - 5

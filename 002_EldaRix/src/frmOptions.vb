@@ -331,7 +331,7 @@ Public Class frmOptions
 
                             End Try
 
-                            Process.Start("xcopy.exe", "/e /c /f /h /r /k /y """ & txtDataRootPath.Text & "\*.*"" """ & adminDlg.SelectedPath & """")
+                            Process.Start("xcopy.exe", "/e /c /f /h /r /k /y """ & txtDataRootPath.Text & "\*.*"" """ & adminDlg.SelectedPath & """").WaitForExit()
                         Case MsgBoxResult.No
                             Try
                                 MkDir(adminDlg.SelectedPath & "\data")

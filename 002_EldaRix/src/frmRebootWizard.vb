@@ -192,8 +192,8 @@ Public Class frmRebootWizard
     Private Function SetNormalReboot(ByVal Computer As String) As Boolean
         Try
 
-            ' Only a boot.ini on the remote C$ share is handled; without one, nothing is changed
-            ' and False is returned.
+            ' A boot.ini on the remote C$ share is edited; without one (Vista and later) the
+            ' safeboot entry is deleted with bcdedit through the script engine. False is returned.
             Dim sTargetBootIni As String = "\\" & Computer & "\c$\boot.ini"
             If IO.File.Exists(sTargetBootIni) = True Then
                 Dim bootFile As New IO.FileInfo(sTargetBootIni)
@@ -214,7 +214,7 @@ Public Class frmRebootWizard
                         ' The switch is removed together with its leading space, so the line goes
                         ' back to how SetSafemode found it.
                         oss = Replace(oss, " /safeboot:network", "")
-                        ini.AddToINI(tbd, "operating systems", oss, sTargetBootIni)
+                        ini.AddToINI("operating systems", tbd, oss, sTargetBootIni)
                     End If
                 Catch ex As Exception
                     Return False
@@ -232,6 +232,7 @@ Public Class frmRebootWizard
                     Return False
                 End Try
             Else
+                Shell("""" & Application.StartupPath & "\" & PS.ScriptEngine & """ \\" & Computer & " bcdedit /deletevalue safeboot", AppWinStyle.Hide, True)
                 Return False
             End If
         Catch ex As Exception
@@ -304,6 +305,7 @@ Public Class frmRebootWizard
             Else
                 Dim cmd As String = "bcdedit /set safeboot network"
                 Dim args As String = """" & Application.StartupPath & "\" & PS.ScriptEngine & """ \\" & Computer
+                Shell(args & " " & cmd, AppWinStyle.Hide, True)
             End If
         Catch ext As Exception
             MsgBox("Error setting safe mode." & vbCrLf & vbCrLf & "You may be able to succeed if you copy " & Application.StartupPath & "\safeboot.exe to the remote computer and execute it manually throught a VNC session." & vbCrLf & vbCrLf & "Likely cause for this error message: Either there is a firewall blocking Windows SMB traffic or you need to put an Administrator username and password valid on the remote computer into the computer or group properties.")

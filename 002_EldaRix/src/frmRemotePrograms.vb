@@ -37,7 +37,12 @@ Public Class frmRemotePrograms
         ' Any error in FillList, including one from GetPrograms, is skipped, so a failed load can
         ' leave the list empty.
         On Error Resume Next
-        Software = Progs.GetPrograms()
+        If Me.InvokeRequired Then
+            Software = Progs.GetPrograms()
+            ' The list itself is filled on the window's thread.
+            Me.Invoke(New MethodInvoker(AddressOf FillList))
+            Exit Sub
+        End If
         Me.lstPrograms.Items.Clear()
         Dim x As Integer = 0
         For x = 0 To Software.Count - 1

@@ -99,9 +99,9 @@ Public Class frmRemove
                         Action = Action & """" & Application.StartupPath & "\" & PS.ScriptEngine & """ \\" & compArg & " c:\temp\remove.cmd" & vbNewLine
                         Action = Action & "call """ & ScriptPath & """ " & compArg & " /remove" & vbNewLine
                         Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\Orl""" & vbNewLine
-                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\utravnc\drivers\*.*""" & vbNewLine
-                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\utravnc\plugins\*.*""" & vbNewLine
-                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\utravnc\*.*""" & vbNewLine
+                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\ultravnc\drivers\*.*""" & vbNewLine
+                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\ultravnc\plugins\*.*""" & vbNewLine
+                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\ultravnc\*.*""" & vbNewLine
                         Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Documents and Settings\All Users\Start Menu\Programs\UltraVNC\*.*""" & vbNewLine
                         Action = Action & "del /q /s ""\\" & compQuoted & "\c$\ProgramData\Microsoft\Windows\Start Menu\Programs\UltraVNC\*.*""" & vbNewLine
                         Action = Action & "reg delete \\" & compArg & "\HKLM\Software\orl /va /f" & vbNewLine
@@ -114,9 +114,9 @@ Public Class frmRemove
                         Action = Action & """" & Application.StartupPath & "\" & PS.ScriptEngine & """ \\" & compArg & " -u " & userArg & " -p " & txtPassword.Text & " c:\temp\remove.cmd" & vbNewLine
                         Action = Action & "call """ & ScriptPath & """ " & compArg & " /remove" & vbNewLine
                         Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\Orl\*.*""" & vbNewLine
-                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\utravnc\drivers\*.*""" & vbNewLine
-                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\utravnc\plugins\*.*""" & vbNewLine
-                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\utravnc\*.*""" & vbNewLine
+                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\ultravnc\drivers\*.*""" & vbNewLine
+                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\ultravnc\plugins\*.*""" & vbNewLine
+                        Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\ultravnc\*.*""" & vbNewLine
                         Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Documents and Settings\All Users\Start Menu\Programs\UltraVNC\*.*""" & vbNewLine
                         Action = Action & "del /q /s ""\\" & compQuoted & "\c$\ProgramData\Microsoft\Windows\Start Menu\Programs\UltraVNC\*.*""" & vbNewLine
                         Action = Action & "reg delete \\" & compArg & "\HKLM\Software\orl /va /f" & vbNewLine

@@ -108,6 +108,7 @@ Public Class frmRenameComputer
                 Catch ex As Exception
 
                 End Try
+            End If
                 Try
                     Directory.CreateDirectory("\\" & MyIP & "\c$\temp")
                 Catch ex As Exception
@@ -136,7 +137,6 @@ Public Class frmRenameComputer
                 Catch ex As Exception
                 End Try
 
-            End If
             gComputer.UseIP(MyComputer, MyGroup) = True
             gComputer.RenameComputerTo(txtnew.Text, MyComputer, MyGroup)
             If chkReboot.Checked = False Then

@@ -279,7 +279,7 @@ Public Class frmResolveMACAddresses
 
                 Try
                     ' InStr returns the dash's position, which is 0 (False) when there is none.
-                    If InStr(Me.lstResults.Items.Item(i).SubItems(1).Text, "-") Then
+                    If InStr(Me.lstResults.Items.Item(i).SubItems(1).Text, "-") And Me.lstResults.Items.Item(i).SubItems(1).Text <> "00-00-00-00-00-00" Then
                         gComputer.Mac(Me.lstResults.Items.Item(i).Text, Me.MyGroup) = Me.lstResults.Items.Item(i).SubItems(1).Text
                     End If
 

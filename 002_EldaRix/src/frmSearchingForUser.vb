@@ -108,7 +108,12 @@ Public Class frmSearchingForUser
         Windows.Forms.Cursor.Current = Cursors.Arrow
     End Sub
     Private Sub FillDomainsList()
-        Domains = MasterBrowseList.GetDomains("")
+        Try
+            Domains = MasterBrowseList.GetDomains("")
+        Catch ex As Exception
+            DW(ex.ToString)
+            Domains = New String() {}
+        End Try
         ' Domains is assigned before FillDone is set, so the waiting loop never reads the array
         ' before it is filled.
         FillDone = True
@@ -275,7 +280,7 @@ Public Class frmSearchingForUser
 
             Dim vncSettings As New clsXML.Settings("VNCScan", SettingsPath)
             port = "5900"
-            key = vncSettings.GetSettingStr("VNCScan_Options", "Password", "")
+            key = strEncPass(Decrypt(vncSettings.GetSettingStr("VNCScan_Options", "Password", ""), "vncscan"), False)
             'setup config file for the current VNC
             CONFIGFILE = IO.Path.Combine(IO.Path.GetTempPath(), "tmp.vnc")
 
