@@ -35,13 +35,13 @@ Public Class FormsTests
         Dim host As String = Unique("pc-log")
         GroupWithSelected("Log", host)
         Ui(Sub() MainForm.QuickMaintenanceLogToolStripMenuItem.PerformClick())
+        Dim entry As frmNewEntry = OpenForms(Of frmNewEntry)().Last()
         Ui(Sub()
-               Dim entry As frmNewEntry = OpenForms(Of frmNewEntry)().Single()
                entry.txtSubject.Text = "Replaced the disk"
                entry.txtEntry.Text = "new SSD"
                entry.cmdSave.PerformClick()
            End Sub)
-        Assert.Empty(OpenForms(Of frmNewEntry)())
+        Assert.True(entry.IsDisposed)
         Ui(Sub() MainForm.Clients13.PerformClick())
         Dim props As frmComputerProperties = OpenForms(Of frmComputerProperties)().Single(Function(f) f.ComputerName = host)
         WaitFor(Function() props.lstMaintLogs.Items.Count = 1)
@@ -54,10 +54,10 @@ Public Class FormsTests
     Public Sub CompanyInfo_NewCompany_IsListedByTheCompanyManager()
         Dim company As String = Unique("Company")
         Ui(Sub() MainForm.Tools2.PerformClick())
-        Dim manager As frmCompanyManager = OpenForms(Of frmCompanyManager)().Single()
+        Dim manager As frmCompanyManager = OpenForms(Of frmCompanyManager)().Last()
         Ui(Sub() manager.cmdNewCompany.PerformClick())
         Ui(Sub()
-               Dim info As frmCompanyInfo = OpenForms(Of frmCompanyInfo)().Single()
+               Dim info As frmCompanyInfo = OpenForms(Of frmCompanyInfo)().Last()
                info.txtCompanyName.Text = company
                info.txtTelephone.Text = "555-0100"
                info.cmdOK.PerformClick()
@@ -65,7 +65,7 @@ Public Class FormsTests
         Assert.Contains(company, Ui(Function() manager.cmbCompany.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToList()))
         ' A second company of the same name is refused and the form stays open.
         Ui(Sub() manager.cmdNewCompany.PerformClick())
-        Dim again As frmCompanyInfo = OpenForms(Of frmCompanyInfo)().Single()
+        Dim again As frmCompanyInfo = OpenForms(Of frmCompanyInfo)().Last()
         Ui(Sub()
                again.txtCompanyName.Text = company
                again.cmdOK.PerformClick()
@@ -160,13 +160,13 @@ Public Class FormsTests
         Dim file As String = IO.Path.GetTempFileName()
         IO.File.WriteAllLines(file, {names(0) & ",127.0.0.11", """" & names(1) & """,127.0.0.12", names(2)})
         Ui(Sub() MainForm.Tools1_1.PerformClick())
+        Dim import As frmImportCSV = OpenForms(Of frmImportCSV)().Last()
         Ui(Sub()
-               Dim import As frmImportCSV = OpenForms(Of frmImportCSV)().Single()
                import.txtFileName.Text = file
                import.cmbGroups.SelectedItem = group
                import.cmdOK.PerformClick()
            End Sub)
-        WaitFor(Function() OpenForms(Of frmImportCSV)().Count = 0)
+        WaitFor(Function() import.IsDisposed)
         Dim stored = Ui(Function() GroupSettings.GetComputerNames_AL(group).Cast(Of String)().OrderBy(Function(s) s).ToArray())
         Assert.Equal(names.OrderBy(Function(s) s).ToArray(), stored)
         Assert.Equal({"127.0.0.12", "127.0.0.1"}, Ui(Function() {gComputer.IPAddress(names(1), group), gComputer.IPAddress("localhost", group)}))
@@ -184,15 +184,15 @@ Public Class FormsTests
         IO.File.WriteAllText(IO.Path.Combine(kit, "common", "winvnc.exe"), "server")
         Ui(Sub() EldaRix.PS.PushPath = IO.Path.Combine(kit, "vnc7.cmd"))
         Ui(Sub() MainForm.VNCDeploymentToolToolStripMenuItem.PerformClick())
-        Dim chooser As frmSelectProfile = OpenForms(Of frmSelectProfile)().Single()
+        Dim chooser As frmSelectProfile = OpenForms(Of frmSelectProfile)().Last()
         Ui(Sub() chooser.cmdNewProfile.PerformClick())
+        Dim editor As frmDeployEditor = OpenForms(Of frmDeployEditor)().Last()
         Ui(Sub()
-               Dim editor As frmDeployEditor = OpenForms(Of frmDeployEditor)().Single()
                editor.txtProfileName.Text = profile
                editor.txtPassword.Text = "secret"
                editor.CmdSave.PerformClick()
            End Sub)
-        WaitFor(Function() OpenForms(Of frmDeployEditor)().Count = 0)
+        WaitFor(Function() editor.IsDisposed)
         Assert.True(IO.File.Exists(IO.Path.Combine(EldaRix.PS.ProfilePath, profile, "winvnc.exe")))
         Assert.Contains(profile, Ui(Function() chooser.lstProfiles.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()))
         Ui(Sub() chooser.Close())

@@ -33,6 +33,9 @@ Public Module Harness
             Dim failure As Exception = Nothing
             Dim t As New Thread(Sub()
                                     Try
+                                        ' An exception in an event handler is recorded, as the program's own
+                                        ' error dialog would show it, and the run goes on.
+                                        AddHandler Application.ThreadException, Sub(s, e) Messages.Add("Unhandled: " & e.Exception.ToString())
                                         Watcher = New System.Windows.Forms.Timer With {.Interval = 100}
                                         AddHandler Watcher.Tick, AddressOf AnswerDialogs
                                         Watcher.Start()

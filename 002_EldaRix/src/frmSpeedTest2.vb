@@ -27,8 +27,8 @@ Public Class frmSpeedTest2
     End Sub
 
     ''' <summary>
-    ''' TestSend runs on a worker thread and updates the controls directly, which works only because
-    ''' the cross-thread check is turned off here.
+    ''' TestSend runs on a worker thread and switches the controls directly, which works only because
+    ''' the cross-thread check is turned off here; its log lines are written on the form's thread.
     ''' </summary>
     Sub New(ByVal HostName As String)
 
@@ -199,6 +199,10 @@ Public Class frmSpeedTest2
         Dim ErrorMessage As String
 
         Try
+            If txtlog.InvokeRequired Then
+                txtlog.Invoke(New Action(Of String)(AddressOf uLog), message)
+                Exit Sub
+            End If
             If message <> "" Then
                 ErrorMessage = Now.ToShortTimeString & " > " & message & vbCrLf
             Else

@@ -97,7 +97,8 @@ Namespace IPAddressControlLib
             Dim i As Integer = CInt(CType(sender, System.Windows.Forms.TextBox).Tag)
             If e.KeyChar = "."c Then
                 e.Handled = True
-                If i < 3 Then
+                ' A "." typed into an empty field (just after a full one moved here) stays put.
+                If i < 3 AndAlso mFields(i).Text <> "" Then
                     mFields(i + 1).Focus()
                     mFields(i + 1).SelectAll()
                 End If
