@@ -127,8 +127,8 @@ Public Class DeployJobsTests
         For Each host As String In {pc, added}
             Assert.Equal({"True", "5998", profile}, Ui(Function() {CStr(gComputer.FoundVNC(host, group)), gComputer.PortNum(host, group), gComputer.LastDeployedProfile(host, group)}))
         Next
-        Assert.Contains("VNC Installed", Ui(Function() New VNCScanSettings.MaintenanceLogs(pc).GetLogsText()))
-        Assert.Contains("MSLogin: True", Ui(Function() New VNCScanSettings.MaintenanceLogs(pc).GetLogsText()))
+        Dim log As String = Ui(Function() New VNCScanSettings.MaintenanceLogs(pc).GetLogsText())
+        Assert.True(log.Contains("VNC Installed") AndAlso log.Contains("Profile: " & profile) AndAlso log.Contains("MSLogin: True"), log)
         Ui(Sub() output.Close())
     End Sub
 
@@ -223,6 +223,8 @@ Public Class DeployJobsTests
         Assert.Contains("del /q /s ""\\127.0.0.102\c$\Program Files\ultravnc\*.*""", script)
         Assert.Contains("reg delete \\127.0.0.102\HKLM\Software\ultravnc /va /f", script)
         Assert.Empty(OpenForms(Of frmRemove)())
+        ' The script is started (Mono cannot run it, which the program reports).
+        WaitFor(Function() Messages.ToArray().Any(Function(m) m.StartsWith("Launch Error")))
     End Sub
 
     ''' <summary>J103: the VNC password .reg file sets the encrypted password for every VNC server key, and opens in notepad.</summary>

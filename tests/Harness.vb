@@ -116,15 +116,30 @@ Public Module Harness
                 reg.R_Continue.Checked = True
                 reg.cmdOK.PerformClick()
             ElseIf f.GetType().FullName = "System.Windows.Forms.MessageBox+MessageBoxForm" Then
-                Dim buttons = f.Controls.OfType(Of Button)().ToList()
-                Messages.Add(f.Text & ": " & MessageText(f))
-                Dim answer As String = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
-                Dim b As Button = If(buttons.FirstOrDefault(Function(x) x.Text = answer), buttons.FirstOrDefault())
-                If b IsNot Nothing Then b.PerformClick() Else f.Close()
+                ' A message box of another thread is answered on that thread, once.
+                If Not f.InvokeRequired Then
+                    AnswerMessage(f)
+                ElseIf f.IsHandleCreated AndAlso Not Answering.Contains(f) Then
+                    Answering.Add(f)
+                    Dim box As Form = f
+                    f.BeginInvoke(New Action(Sub() AnswerMessage(box)))
+                End If
             ElseIf f.Modal AndAlso FormHandler IsNot Nothing Then
                 FormHandler.Invoke(f)
             End If
         Next
+    End Sub
+
+    Private ReadOnly Answering As New HashSet(Of Form)
+
+    Private Sub AnswerMessage(ByVal f As Form)
+        Dim buttons = f.Controls.OfType(Of Button)().ToList()
+        SyncLock Messages
+            Messages.Add(f.Text & ": " & MessageText(f))
+        End SyncLock
+        Dim answer As String = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+        Dim b As Button = If(buttons.FirstOrDefault(Function(x) x.Text = answer), buttons.FirstOrDefault())
+        If b IsNot Nothing Then b.PerformClick() Else f.Close()
     End Sub
 
     ''' <summary>The text of a message box form (Mono draws it; it is kept in a private field).</summary>

@@ -9,8 +9,8 @@ Public Class frmPing
 #Region "Contructors"
 
     Private Sub frmPing_Load(sender As Object, e As EventArgs) Handles Me.Load
-        ' PingTimer raises Elapsed on a thread-pool thread, and PingComputer updates controls from
-        ' there; this check would otherwise throw.
+        ' PingTimer raises Elapsed on this form's thread (its SynchronizingObject), so the control
+        ' updates in PingComputer need no cross-thread check.
         Control.CheckForIllegalCrossThreadCalls = False
         FillActions()
         Me.Text = Me.Text & " (" & MyHostName & " in " & MyGroup & ")"
@@ -64,6 +64,7 @@ Public Class frmPing
     Public Sub Start()
         SuccessCount = 0
         PingTimer = New System.Timers.Timer
+        PingTimer.SynchronizingObject = Me
         PingTimer.Interval = 1000 'Do 1 per second when starting
         PingTimer.Start()
         Me.Show()
