@@ -694,7 +694,7 @@ Friend Class IniFile
                 If Not done Then lines.Insert(lastValue + 1, newLine)
             End If
             Dim dir As String = Path.GetDirectoryName(file)
-            If dir <> "" AndAlso Not Directory.Exists(dir) Then Directory.CreateDirectory(dir)
+            If dir <> "" AndAlso Not System.IO.File.Exists(file) AndAlso Not Directory.Exists(dir) Then Directory.CreateDirectory(dir)
             System.IO.File.WriteAllText(file, String.Join(vbCrLf, lines.ToArray) & vbCrLf, System.Text.Encoding.Default)
         End SyncLock
     End Sub

@@ -282,7 +282,7 @@ Namespace System.Management
 
         Private Function Products() As List(Of ManagementObject)
             Dim list As New List(Of ManagementObject)
-            Dim psi As New ProcessStartInfo("dpkg-query", "-W -f=${Package}\t${Version}\t${Maintainer}\n") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+            Dim psi As New ProcessStartInfo("dpkg-query", "-W ""-f=${Package}\t${Version}\t${Maintainer}\n""") With {.UseShellExecute = False, .RedirectStandardOutput = True}
             Using p As Process = Process.Start(psi)
                 For Each line As String In p.StandardOutput.ReadToEnd().Split(ControlChars.Lf)
                     Dim f As String() = line.Split(ControlChars.Tab)

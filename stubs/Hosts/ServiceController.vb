@@ -17,7 +17,7 @@ Namespace System.ServiceProcess
     Public Class ServiceController
         Inherits ComponentModel.Component
 
-        Private Shared ReadOnly Seed As String() = {"WinVNC=Running", "Terminal Services=Running", "Remote Desktop Help Session Manager=Running", "VNCScan Service=Stopped"}
+        Private Shared ReadOnly Seed As String() = {"WinVNC=Running", "TermService=Running", "Remote Desktop Help Session Manager=Running", "VNCScan Service=Stopped"}
 
         Public Property ServiceName As String
         Public Property MachineName As String
