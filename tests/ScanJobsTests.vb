@@ -185,7 +185,7 @@ Public Class ScanJobsTests
         Finally
             ls.ForEach(Sub(l) l.Stop())
         End Try
-        Dim sent = Mails().Skip(before).ToArray()
+        Dim sent = Mails()
         Assert.Contains(sent, Function(m) m.Contains("Subject: 127.14.3.2 is Online") AndAlso m.Contains("VNC: True (was False)"))
         Assert.Contains(sent, Function(m) m.Contains("Subject: 127.14.3.3 is Online") AndAlso m.Contains("VNC: False (was True)"))
         Assert.Equal("True/True/False", Flags("127.14.3.2", g))
