@@ -194,6 +194,8 @@ Public Class frmWindowsPasswordWizard
     End Sub
 
     Private Sub Status(ByVal Message As String, ByVal Level As Int32)
+        ' ChangePass runs on its own thread; the list is changed on the window's thread.
+        If Me.InvokeRequired Then Me.Invoke(New Action(Of String, Int32)(AddressOf Status), Message, Level) : Exit Sub
         Dim lvi As New ListViewItem
         lvi.Text = Message
         ' Level is an index into ImageList2. cmdPrint_Click also maps it to a log prefix, so the
