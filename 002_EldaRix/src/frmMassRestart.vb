@@ -80,7 +80,7 @@ Public Class frmMassRestart
                 tmStatus.Enabled = True
                 tmStatus.Start()
                 While Ready = False
-                    Application.DoEvents()
+                    If Not Me.InvokeRequired Then Application.DoEvents()
                 End While
                 Ready = False
                 Addtext(0, "Sending start request to " & Computers(Computer))
