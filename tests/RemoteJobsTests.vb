@@ -206,6 +206,27 @@ Public Class RemoteJobsTests
                End Function
     End Function
 
+    ''' <summary>J80: Installed Software lists this machine's packages with their versions and exports the list.</summary>
+    <Fact>
+    Public Sub J80_InstalledSoftware_ListsAndExportsThePackages()
+        Dim psi As New ProcessStartInfo("dpkg-query", "-W -f=${Version} mono-runtime") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim expected As String = "mono-runtime " & Process.Start(psi).StandardOutput.ReadToEnd().Trim()
+        ShowGroup("J80", "127.0.0.1")
+        Ui(Sub() MainForm.Clients2_4.PerformClick())
+        Dim programs As frmRemotePrograms = OpenForms(Of frmRemotePrograms)().Single()
+        WaitFor(Function() programs.lstPrograms.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = expected), 120)
+        Dim file As String = Path.Combine(Path.GetTempPath(), Unique("software") & ".txt")
+        FormHandler = FileDialogAnswer(file)
+        Try
+            UiPost(Sub() programs.cmdExport.PerformClick())
+            WaitFor(Function() IO.File.Exists(file) AndAlso IO.File.ReadAllLines(file).Length = programs.lstPrograms.Items.Count)
+        Finally
+            FormHandler = Nothing
+        End Try
+        Assert.Contains(expected, IO.File.ReadAllLines(file))
+        IO.File.Delete(file)
+        Ui(Sub() programs.Close())
+    End Sub
 
     ''' <summary>J81: the startup items editor asks the computer's remote registry, and says when it can't be reached.</summary>
     <Fact>

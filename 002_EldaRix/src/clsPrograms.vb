@@ -16,30 +16,30 @@ Public Class clsPrograms
     Public Function GetPrograms() As ArrayList
         Dim list As New ArrayList
         Try
-        Dim path As String = "\\" & ComputerName & "\root\cimv2"
-        Dim scope As ManagementScope
-        If UserName <> "" Then
-            Dim opts As New ConnectionOptions()
-            opts.Username = UserName
-            opts.Password = Password
-            scope = New ManagementScope(path, opts)
-        Else
-            scope = New ManagementScope(path)
-        End If
-        Dim searcher As New ManagementObjectSearcher(scope, New ObjectQuery("SELECT * FROM Win32_Product"))
-        For Each prod As ManagementObject In searcher.Get()
-            Dim name As String = ""
-            Dim version As String = ""
-            Try
-                If prod("Name") IsNot Nothing Then name = Trim(CStr(prod("Name")))
-                If prod("Version") IsNot Nothing Then version = Trim(CStr(prod("Version")))
-            Catch ex As Exception
-            End Try
-            If name <> "" Then
-                If version <> "" Then name = name & " " & version
-                If Not list.Contains(name) Then list.Add(name)
+            Dim path As String = "\\" & ComputerName & "\root\cimv2"
+            Dim scope As ManagementScope
+            If UserName <> "" Then
+                Dim opts As New ConnectionOptions()
+                opts.Username = UserName
+                opts.Password = Password
+                scope = New ManagementScope(path, opts)
+            Else
+                scope = New ManagementScope(path)
             End If
-        Next
+            Dim searcher As New ManagementObjectSearcher(scope, New ObjectQuery("SELECT * FROM Win32_Product"))
+            For Each prod As ManagementObject In searcher.Get()
+                Dim name As String = ""
+                Dim version As String = ""
+                Try
+                    If prod("Name") IsNot Nothing Then name = Trim(CStr(prod("Name")))
+                    If prod("Version") IsNot Nothing Then version = Trim(CStr(prod("Version")))
+                Catch ex As Exception
+                End Try
+                If name <> "" Then
+                    If version <> "" Then name = name & " " & version
+                    If Not list.Contains(name) Then list.Add(name)
+                End If
+            Next
         Catch ex As Exception
             DW(ComputerName & ": GetPrograms - " & ex.Message)
         End Try

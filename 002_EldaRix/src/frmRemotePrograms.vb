@@ -37,12 +37,13 @@ Public Class frmRemotePrograms
         ' Any error in FillList, including one from GetPrograms, is skipped, so a failed load can
         ' leave the list empty.
         On Error Resume Next
-        If Me.InvokeRequired Then
-            Software = Progs.GetPrograms()
-            ' The list itself is filled on the window's thread.
-            Me.Invoke(New MethodInvoker(AddressOf FillList))
-            Exit Sub
-        End If
+        Software = Progs.GetPrograms()
+        ' The list itself is filled on the window's thread.
+        Me.Invoke(New MethodInvoker(AddressOf ShowList))
+    End Sub
+
+    Private Sub ShowList()
+        On Error Resume Next
         Me.lstPrograms.Items.Clear()
         Dim x As Integer = 0
         For x = 0 To Software.Count - 1
