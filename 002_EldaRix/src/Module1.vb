@@ -219,6 +219,28 @@ Public Module Module1
     End Sub
 
     ''' <summary>
+    ''' Fills box with the managed groups and selects the selected group, else the first.
+    ''' </summary>
+    Public Sub FillGroupsBox(ByVal box As ComboBox)
+        box.Items.Clear()
+        Try
+            For Each g As Object In PS.GetGroupsSimpleAL()
+                If CStr(g) <> "" Then box.Items.Add(CStr(g))
+            Next
+        Catch ex As Exception
+            DW(ex.ToString)
+        End Try
+        Try
+            If SelectedGroup <> "" And box.Items.Contains(SelectedGroup) Then
+                box.SelectedItem = SelectedGroup
+            Else
+                box.SelectedIndex = 0
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Splits DOMAIN\user into {user, domain}; a name without a domain gives {user, ""}.
     ''' </summary>
     Public Function SplitDomain(ByVal user As String) As String()

@@ -113,8 +113,8 @@ Public Class clsDeployVNC
             Dim sw As New StreamWriter(batFile, False)
             sw.WriteLine(Path.GetPathRoot(PushDir).TrimEnd("\"c))
             sw.WriteLine("cd """ & PushDir & """")
-            If UserName <> "" Then sw.WriteLine("net use \\" & Host & "\ipc$ " & EscapeForBatch(Password) & " /user:" & EscapeForBatch(UserName))
-            sw.WriteLine("call """ & PushScript & """ " & EscapeForBatch(Host))
+            If UserName <> "" Then sw.WriteLine("net use \\" & Host & "\ipc$ " & frmRemove.EscapeForBatch(Password) & " /user:" & frmRemove.EscapeForBatch(UserName))
+            sw.WriteLine("call """ & PushScript & """ " & frmRemove.EscapeForBatch(Host))
             If UserName <> "" Then sw.WriteLine("net use \\" & Host & "\ipc$ /delete /y")
             sw.Close()
 
@@ -162,19 +162,6 @@ Public Class clsDeployVNC
         Dim line As String = e.Data
         Post(Sub() RaiseEvent ScriptText(line))
     End Sub
-
-    Private Shared Function EscapeForBatch(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        value = Replace(value, vbCr, "")
-        value = Replace(value, vbLf, "")
-        value = Replace(value, "^", "^^")
-        value = Replace(value, "|", "^|")
-        value = Replace(value, ">", "^>")
-        value = Replace(value, "<", "^<")
-        value = Replace(value, "&", "^&")
-        value = Replace(value, "%", "%%")
-        Return value
-    End Function
 
     ''' <summary>
     ''' A line about the run itself: shown in the status bar and, among the script's own lines, in

@@ -16,16 +16,7 @@ Public Class clsPrograms
     Public Function GetPrograms() As ArrayList
         Dim list As New ArrayList
         Try
-            Dim path As String = "\\" & ComputerName & "\root\cimv2"
-            Dim scope As ManagementScope
-            If UserName <> "" Then
-                Dim opts As New ConnectionOptions()
-                opts.Username = UserName
-                opts.Password = Password
-                scope = New ManagementScope(path, opts)
-            Else
-                scope = New ManagementScope(path)
-            End If
+            Dim scope As ManagementScope = New Selrolio.clsWMI(ComputerName).GetScope(UserName, Password)
             Dim searcher As New ManagementObjectSearcher(scope, New ObjectQuery("SELECT * FROM Win32_Product"))
             For Each prod As ManagementObject In searcher.Get()
                 Dim name As String = ""

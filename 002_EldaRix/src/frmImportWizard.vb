@@ -6,22 +6,7 @@ Imports System.IO
 Public Class frmImportWizard
 
     Private Sub frmImportWizard_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        cmbGroups.Items.Clear()
-        Try
-            For Each g As Object In PS.GetGroupsSimpleAL()
-                If CStr(g) <> "" Then cmbGroups.Items.Add(CStr(g))
-            Next
-        Catch ex As Exception
-            DW(ex.ToString)
-        End Try
-        Try
-            If SelectedGroup <> "" And cmbGroups.Items.Contains(SelectedGroup) Then
-                cmbGroups.SelectedItem = SelectedGroup
-            Else
-                cmbGroups.SelectedIndex = 0
-            End If
-        Catch ex As Exception
-        End Try
+        FillGroupsBox(cmbGroups)
     End Sub
 
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click

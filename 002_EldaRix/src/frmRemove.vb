@@ -151,7 +151,7 @@ Public Class frmRemove
         End Try
     End Sub
 
-    Private Shared Function EscapeForBatch(ByVal value As String) As String
+    Friend Shared Function EscapeForBatch(ByVal value As String) As String
         If value Is Nothing Then Return ""
         value = Replace(value, vbCr, "")
         value = Replace(value, vbLf, "")

@@ -40,7 +40,10 @@ Public Class clsWMI
         Return GetScope("", "")
     End Function
 
-    Private Function GetScope(ByVal UserName As String, ByVal Password As String) As ManagementScope
+    ''' <summary>
+    ''' Scope of root\cimv2 on the host, with UserName/Password when a user name is set.
+    ''' </summary>
+    Friend Function GetScope(ByVal UserName As String, ByVal Password As String) As ManagementScope
         Dim path As String = "\\" & Host & "\root\cimv2"
         Dim scope As ManagementScope
         If UserName <> "" Then
