@@ -6,10 +6,6 @@ Imports Xunit
 ''' (J31, J34, J43, J46 through their triggers are in FormsTests.)
 ''' </summary>
 Public Class ComputerJobsTests
-    Private Shared Function Unique(ByVal prefix As String) As String
-        Return prefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 6)
-    End Function
-
     ''' <summary>A new group holding hosts (name, address pairs), selected in the tree as a click does.</summary>
     Private Shared Function ShowGroup(ByVal prefix As String, ByVal ParamArray hosts As String()) As String
         Dim group As String = Unique(prefix)
@@ -35,19 +31,6 @@ Public Class ComputerJobsTests
 
     Private Shared Function ListedNames() As String()
         Return Ui(Function() MainForm.lstClients.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
-    End Function
-
-    ''' <summary>Answers the program's file dialog with path, as typing the name and pressing Save/Open does.</summary>
-    Private Shared Function FileDialogAnswer(ByVal path As String) As Func(Of Form, Boolean)
-        Return Function(f)
-                   Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                   If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
-                   Dim dlg As FileDialog = CType(owner.GetValue(f), FileDialog)
-                   Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)
-                   CType(field("fileNameComboBox"), ComboBox).Text = path
-                   CType(field("openSaveButton"), Button).PerformClick()
-                   Return True
-               End Function
     End Function
 
     Private Shared Function StateFile(ByVal name As String) As String

@@ -32,40 +32,9 @@ Public Class ConnectionJobsTests
         Return g
     End Function
 
-    Private Shared Function Unique(ByVal prefix As String) As String
-        Return prefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 6)
-    End Function
-
-    ''' <summary>Shows the group's list on the managed-list tab and selects the named computers.</summary>
-    Private Shared Sub ShowAndSelect(ByVal group As String, ByVal ParamArray names() As String)
-        Ui(Sub()
-               MainForm.RightTab.SelectedIndex = 0
-               MainForm.FillScanNames()
-               MainForm.GroupsTree.SelectedNode = MainForm.GroupsTree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = group)
-           End Sub)
-        WaitFor(Function() SelectedGroup = group AndAlso MainForm.lstClients.Items.Cast(Of ListViewItem)().Count(Function(i) names.Contains(i.Text)) = names.Length)
-        Ui(Sub()
-               For Each i As ListViewItem In MainForm.lstClients.Items
-                   i.Selected = names.Contains(i.Text)
-               Next
-           End Sub)
-    End Sub
-
-    Private Shared Function LogLines() As String()
-        Dim f = Path.Combine(Environment.GetEnvironmentVariable("ELDARIX_STUBS_STATE"), "commands.log")
-        Return If(File.Exists(f), File.ReadAllLines(f), New String() {})
-    End Function
-
     ''' <summary>Runs trigger on the UI thread and waits for a new commands.log line that contains text.</summary>
     Private Shared Function Logged(ByVal text As String, ByVal trigger As Action) As String
-        Dim before As Integer = LogLines().Length
-        Ui(trigger)
-        Dim line As String = Nothing
-        WaitFor(Function()
-                    line = LogLines().Skip(before).FirstOrDefault(Function(l) l.Contains(text))
-                    Return line IsNot Nothing
-                End Function)
-        Return line.Substring(line.IndexOf(" "c) + 1)
+        Return Harness.Logged(System.Text.RegularExpressions.Regex.Escape(text), trigger)
     End Function
 
     ''' <summary>

@@ -9,10 +9,6 @@ Imports Xunit
 ''' what the output window shows of the run.
 ''' </summary>
 Public Class DeployJobsTests
-    Private Shared Function Unique(ByVal prefix As String) As String
-        Return prefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 6)
-    End Function
-
     ''' <summary>A push kit (vnc7.cmd and its common folder) set as the push script, as the options do; returns its folder.</summary>
     Private Shared Function NewKit() As String
         Dim kit As String = Path.Combine(Path.GetTempPath(), Unique("FastPush"), "vnc7")
@@ -53,16 +49,8 @@ Public Class DeployJobsTests
                    gComputer.AddNewComputer(hosts(i), group, hosts(i + 1))
                    gComputer.UseIP(hosts(i), group) = True
                Next
-               MainForm.RightTab.SelectedIndex = 0
-               MainForm.FillScanNames()
-               MainForm.GroupsTree.SelectedNode = MainForm.GroupsTree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = group)
            End Sub)
-        WaitFor(Function() SelectedGroup = group AndAlso MainForm.lstClients.Items.Count = hosts.Length \ 2)
-        Ui(Sub()
-               For Each item As ListViewItem In MainForm.lstClients.Items
-                   item.Selected = True
-               Next
-           End Sub)
+        ShowAndSelect(group, hosts.Where(Function(h, i) i Mod 2 = 0).ToArray())
         Return group
     End Function
 
@@ -80,13 +68,6 @@ Public Class DeployJobsTests
     ''' <summary>The button the deployment task panel shows for item.</summary>
     Private Shared Function TaskButton(ByVal item As DevComponents.DotNetBar.ButtonItem) As Button
         Return MainForm.ItemPanel3.Controls.OfType(Of Button)().Single(Function(b) b.Tag Is item)
-    End Function
-
-    ''' <summary>The programs started so far as the stand-ins recorded them: name and arguments.</summary>
-    Private Shared Function CommandLines() As String()
-        Dim log As String = Path.Combine(Environment.GetEnvironmentVariable("ELDARIX_STUBS_STATE"), "commands.log")
-        If Not File.Exists(log) Then Return New String() {}
-        Return File.ReadAllLines(log).Select(Function(l) l.Substring(l.IndexOf(" "c) + 1)).ToArray()
     End Function
 
     Private Shared Function Lines(ByVal text As String) As String()
@@ -188,14 +169,14 @@ Public Class DeployJobsTests
         Dim chooser As frmSelectProfile = OpenForms(Of frmSelectProfile)().Single()
         Ui(Sub() chooser.cmdNewProfile.PerformClick())
         Dim editor As frmDeployEditor = OpenForms(Of frmDeployEditor)().Single()
-        Dim before As Integer = CommandLines().Length
+        Dim before As Integer = CommandLog().Length
         Answers.Enqueue("Yes")
         Answers.Enqueue("No")
         Ui(Sub()
                editor.Tabs.SelectedTab = editor.UltraVNCTab
                editor.cmdCreateNewRc4Key.PerformClick()
            End Sub)
-        Assert.Contains("crypto.exe -k " & kit & "\ultra\rc4.key", CommandLines().Skip(before).ToArray())
+        Assert.Contains("crypto.exe -k " & kit & "\ultra\rc4.key", CommandLog().Skip(before).ToArray())
         Ui(Sub()
                editor.Close()
                chooser.Close()
@@ -231,7 +212,7 @@ Public Class DeployJobsTests
     <Fact>
     Public Sub J103_VncPasswordRegFile_HoldsEncryptedPasswordForEachServer()
         Dim file As String = Path.Combine(Path.GetTempPath(), Unique("vncpass") & ".reg")
-        Dim before As Integer = CommandLines().Length
+        Dim before As Integer = CommandLog().Length
         Ui(Sub() MainForm.Tools5.PerformClick())
         Ui(Sub()
                Dim pass As frmVNCPass = OpenForms(Of frmVNCPass)().Single()
@@ -244,7 +225,7 @@ Public Class DeployJobsTests
         Assert.Equal("REGEDIT4", reg(0))
         Assert.Equal(5, reg.Count(Function(l) l = """Password""=hex:" & strEncPass("secret", True)))
         Assert.Contains("[HKEY_LOCAL_MACHINE\Software\RealVNC\winvnc4]", reg)
-        WaitFor(Function() CommandLines().Skip(before).Contains("notepad.exe " & file))
+        WaitFor(Function() CommandLog().Skip(before).Contains("notepad.exe " & file))
     End Sub
 
     ''' <summary>J104: the password wizard stores the default VNC password and the Windows login the connections use.</summary>

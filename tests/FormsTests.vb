@@ -13,20 +13,9 @@ Public Class FormsTests
                For i As Integer = 0 To hosts.Length - 1
                    gComputer.AddNewComputer(hosts(i), group, "127.0.0." & (i + 1))
                Next
-               MainForm.FillScanNames()
-               MainForm.GroupsTree.SelectedNode = MainForm.GroupsTree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = group)
            End Sub)
-        WaitFor(Function() SelectedGroup = group AndAlso MainForm.lstClients.Items.Count = hosts.Length)
-        Ui(Sub()
-               For Each item As ListViewItem In MainForm.lstClients.Items
-                   item.Selected = True
-               Next
-           End Sub)
+        ShowAndSelect(group, hosts)
         Return group
-    End Function
-
-    Private Shared Function Unique(ByVal prefix As String) As String
-        Return prefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 6)
     End Function
 
     ''' <summary>J46, J47: the quick maintenance log writes an entry that the computer's properties list.</summary>

@@ -10,10 +10,6 @@ Public Class GroupJobsTests
     ''' <summary>The domain the directory stand-in (stubs/ldap) holds.</summary>
     Private Const Directory As String = "eldarix.test"
 
-    Private Shared Function Unique(ByVal prefix As String) As String
-        Return prefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 6)
-    End Function
-
     Private Shared Function Node(ByVal root As Integer, ByVal name As String) As TreeNode
         Return Ui(Function() MainForm.GroupsTree.Nodes(root).Nodes.Cast(Of TreeNode)().FirstOrDefault(Function(n) n.Text = name))
     End Function

@@ -108,6 +108,58 @@ Public Module Harness
         Return Ui(Function() Application.OpenForms.OfType(Of T)().ToList())
     End Function
 
+    ''' <summary>A name of its own for a test's group or computer.</summary>
+    Public Function Unique(ByVal prefix As String) As String
+        Return prefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 6)
+    End Function
+
+    ''' <summary>Shows the group's list as a click in the tree does and selects the named computers.</summary>
+    Public Sub ShowAndSelect(ByVal group As String, ByVal ParamArray names() As String)
+        Ui(Sub()
+               MainForm.RightTab.SelectedIndex = 0
+               MainForm.FillScanNames()
+               MainForm.GroupsTree.SelectedNode = MainForm.GroupsTree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = group)
+           End Sub)
+        WaitFor(Function() SelectedGroup = group AndAlso MainForm.lstClients.Items.Cast(Of ListViewItem)().Count(Function(i) names.Contains(i.Text)) = names.Length)
+        Ui(Sub()
+               For Each i As ListViewItem In MainForm.lstClients.Items
+                   i.Selected = names.Contains(i.Text)
+               Next
+           End Sub)
+    End Sub
+
+    ''' <summary>Answers the program's file dialog with path, as typing the name and pressing Save/Open does.</summary>
+    Public Function FileDialogAnswer(ByVal path As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
+                   Dim dlg As FileDialog = CType(owner.GetValue(f), FileDialog)
+                   Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)
+                   CType(field("fileNameComboBox"), ComboBox).Text = path
+                   CType(field("openSaveButton"), Button).PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>The programs the stand-ins recorded in commands.log after the first skip ones: name and arguments.</summary>
+    Public Function CommandLog(Optional ByVal skip As Integer = 0) As String()
+        Dim f As String = IO.Path.Combine(Environment.GetEnvironmentVariable("ELDARIX_STUBS_STATE"), "commands.log")
+        If Not IO.File.Exists(f) Then Return New String() {}
+        Return IO.File.ReadAllLines(f).Skip(skip).Select(Function(l) l.Substring(l.IndexOf(" "c) + 1)).ToArray()
+    End Function
+
+    ''' <summary>Runs trigger on the UI thread and returns the first new commands.log line matching pattern.</summary>
+    Public Function Logged(ByVal pattern As String, ByVal trigger As Action) As String
+        Dim before As Integer = CommandLog().Length
+        Ui(trigger)
+        Dim line As String = Nothing
+        WaitFor(Function()
+                    line = CommandLog(before).FirstOrDefault(Function(l) Text.RegularExpressions.Regex.IsMatch(l, pattern))
+                    Return line IsNot Nothing
+                End Function)
+        Return line
+    End Function
+
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If TypeOf f Is frmPleaseRegister Then

@@ -15,10 +15,6 @@ Public Class ProgramJobsTests
         Start()
     End Sub
 
-    Private Shared Function Unique(ByVal prefix As String) As String
-        Return prefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 6)
-    End Function
-
     ''' <summary>A private property of the object (the main window's timers).</summary>
     Private Shared Function Member(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)

@@ -15,10 +15,6 @@ Imports Xunit
 Public Class RemoteJobsTests
     Private Shared ReadOnly State As String = Environment.GetEnvironmentVariable("ELDARIX_STUBS_STATE")
 
-    Private Shared Function Unique(ByVal prefix As String) As String
-        Return prefix & "-" & Guid.NewGuid().ToString("N").Substring(0, 6)
-    End Function
-
     ''' <summary>A new group holding the computers (name = address) shown in the main window, all selected.</summary>
     Private Shared Function ShowGroup(ByVal prefix As String, ByVal ParamArray hosts As String()) As String
         Dim group As String = Unique(prefix)
@@ -27,16 +23,8 @@ Public Class RemoteJobsTests
                For Each h As String In hosts
                    gComputer.AddNewComputer(h, group, h)
                Next
-               MainForm.RightTab.SelectedIndex = 0
-               MainForm.FillScanNames()
-               MainForm.GroupsTree.SelectedNode = MainForm.GroupsTree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = group)
            End Sub)
-        WaitFor(Function() SelectedGroup = group AndAlso MainForm.lstClients.Items.Count = hosts.Length)
-        Ui(Sub()
-               For Each item As ListViewItem In MainForm.lstClients.Items
-                   item.Selected = True
-               Next
-           End Sub)
+        ShowAndSelect(group, hosts)
         Return group
     End Function
 
@@ -60,25 +48,6 @@ Public Class RemoteJobsTests
             Ui(Sub() Descendants(wizard).OfType(Of Button)().First(Function(b) b.Text = caption).PerformClick())
         Next
     End Sub
-
-    ''' <summary>The commands.log lines after the first skip ones, without their time.</summary>
-    Private Shared Function LogSince(Optional ByVal skip As Integer = 0) As String()
-        Dim f As String = Path.Combine(State, "commands.log")
-        If Not File.Exists(f) Then Return New String() {}
-        Return File.ReadAllLines(f).Skip(skip).Select(Function(l) l.Substring(l.IndexOf(" "c) + 1)).ToArray()
-    End Function
-
-    ''' <summary>Runs trigger on the UI thread and returns the first new commands.log line matching pattern.</summary>
-    Private Shared Function Logged(ByVal pattern As String, ByVal trigger As Action) As String
-        Dim before As Integer = LogSince().Length
-        Ui(trigger)
-        Dim line As String = Nothing
-        WaitFor(Function()
-                    line = LogSince(before).FirstOrDefault(Function(l) RegularExpressions.Regex.IsMatch(l, pattern))
-                    Return line IsNot Nothing
-                End Function)
-        Return line
-    End Function
 
     ''' <summary>The admin share c$ of a stand-in host (a fresh folder /host/c$).</summary>
     Private Shared Function Share(ByVal host As String) As String
@@ -193,19 +162,6 @@ Public Class RemoteJobsTests
         End Try
     End Sub
 
-    ''' <summary>Answers the program's file dialog with path, as typing the name and pressing Save does.</summary>
-    Private Shared Function FileDialogAnswer(ByVal path As String) As Func(Of Form, Boolean)
-        Return Function(f)
-                   Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                   If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
-                   Dim dlg As FileDialog = CType(owner.GetValue(f), FileDialog)
-                   Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)
-                   CType(field("fileNameComboBox"), ComboBox).Text = path
-                   CType(field("openSaveButton"), Button).PerformClick()
-                   Return True
-               End Function
-    End Function
-
     ''' <summary>J80: Installed Software lists this machine's packages with their versions and exports the list.</summary>
     <Fact>
     Public Sub J80_InstalledSoftware_ListsAndExportsThePackages()
@@ -281,10 +237,10 @@ Public Class RemoteJobsTests
         Try
             File.WriteAllText(c & "/boot.ini", BootIni.Replace("/fastdetect", "/fastdetect /safeboot:network"))
             ShowGroup("J84", host)
-            Dim before As Integer = LogSince().Length
+            Dim before As Integer = CommandLog().Length
             RunRebootWizard(Sub() Press(MainForm.cmdReboot), Sub(w) w.chkNormalMode.Checked = True)
             Assert.Equal(BootIni, File.ReadAllText(c & "/boot.ini"))
-            Assert.Contains("shutdown -t 2 -m \\" & host & " -f -r", LogSince(before))
+            Assert.Contains("shutdown -t 2 -m \\" & host & " -f -r", CommandLog(before))
         Finally
             Directory.Delete("/" & host, True)
         End Try
@@ -319,12 +275,12 @@ Public Class RemoteJobsTests
         listeners.ForEach(Sub(l) l.Start())
         Try
             ShowGroup("J86", host)
-            Dim before As Integer = LogSince().Length
+            Dim before As Integer = CommandLog().Length
             Press(MainForm.cmdEnableRDP)
             Dim rdp As frmEnableRDP = OpenForms(Of frmEnableRDP)().Single()
             Dim steps As String() = Ui(Function() rdp.lstEnableStatus.Items.Cast(Of String)().ToArray())
             Ui(Sub() rdp.Close())
-            Assert.Contains("sc.exe \\" & host & " start RemoteRegistry", LogSince(before))
+            Assert.Contains("sc.exe \\" & host & " start RemoteRegistry", CommandLog(before))
             Assert.Equal({"Checking for port 445", "Port 445 is alive!", "Enabling Terminal Server", "Stopping Terminal Services", "Service Started", "Stopping Terminal Services", "Service Started",
                           "Checking Terminal Services...", "Terminal Server is responding", "The process is completed.  You can close this window now"}, steps)
         Finally
@@ -469,7 +425,7 @@ Public Class RemoteJobsTests
         Try
             Dim group As String = ShowGroup("J91", host)
             Ui(Sub() MainForm.Clients2_8.PerformClick())
-            Dim before As Integer = LogSince().Length
+            Dim before As Integer = CommandLog().Length
             Ui(Sub()
                    Dim rename As frmRenameComputer = OpenForms(Of frmRenameComputer)().Single()
                    rename.txtWinUserName.Text = ""
@@ -479,7 +435,7 @@ Public Class RemoteJobsTests
                End Sub)
             Assert.Equal({"c:\temp\wsname.exe /N:" & newName & " /rcid", "shutdown -r -f", "pause"}, File.ReadAllLines(c & "/temp/rename.cmd"))
             Assert.True(File.Exists(c & "/temp/wsname.exe"))
-            Assert.Contains("beyondexecv2.exe \\" & host & " -h c:\temp\rename.cmd", LogSince(before))
+            Assert.Contains("beyondexecv2.exe \\" & host & " -h c:\temp\rename.cmd", CommandLog(before))
             WaitFor(Function() MainForm.lstClients.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = newName))
             Assert.Equal(host, Ui(Function() gComputer.IPAddress(newName, group)))
         Finally
@@ -634,7 +590,7 @@ Public Class RemoteJobsTests
         Try
             File.WriteAllText(c & "/boot.ini", BootIni)
             ShowGroup("J84", withIni, without)
-            Dim before As Integer = LogSince().Length
+            Dim before As Integer = CommandLog().Length
             RunRebootWizard(Sub() MainForm.Clients1_8.PerformClick(), Sub(w) w.chkSafeMode.Checked = True)
             Assert.Equal(BootIni.Replace("/fastdetect", "/fastdetect /safeboot:network"), File.ReadAllText(c & "/boot.ini"))
             Assert.Equal(BootIni, File.ReadAllText(c & "/boot.vnc"))
@@ -645,7 +601,7 @@ Public Class RemoteJobsTests
                                                                          w.txthr.SelectedItem = 23
                                                                          w.txtMin.SelectedItem = 5
                                                                      End Sub)
-            Dim log = LogSince(before)
+            Dim log = CommandLog(before)
             Assert.Contains("beyondexecv2.exe \\" & without & " bcdedit /set safeboot network", log)
             Assert.Contains("shutdown -t 2 -m \\" & withIni & " -f -r", log)
             Assert.Contains("shutdown -t 2 -m \\" & without & " -f -s", log)

@@ -30,21 +30,6 @@ Public Class ScanJobsTests
         Return g
     End Function
 
-    ''' <summary>Shows the group's list and selects the named computers.</summary>
-    Private Shared Sub ShowAndSelect(ByVal group As String, ByVal ParamArray names() As String)
-        Ui(Sub()
-               MainForm.RightTab.SelectedIndex = 0
-               MainForm.FillScanNames()
-               MainForm.GroupsTree.SelectedNode = MainForm.GroupsTree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = group)
-           End Sub)
-        WaitFor(Function() SelectedGroup = group AndAlso MainForm.lstClients.Items.Cast(Of ListViewItem)().Count(Function(i) names.Contains(i.Text)) = names.Length)
-        Ui(Sub()
-               For Each i As ListViewItem In MainForm.lstClients.Items
-                   i.Selected = names.Contains(i.Text)
-               Next
-           End Sub)
-    End Sub
-
     ''' <summary>TCP listeners ("address:port") that accept and close every connection.</summary>
     Private Shared Function Listen(ByVal ParamArray endpoints() As String) As List(Of TcpListener)
         Dim all As New List(Of TcpListener)
