@@ -549,6 +549,8 @@ Public Class ProgramJobsTests
         End If
         Dim home As String = Path.Combine(Path.GetTempPath(), Unique("eldarix-exit"))
         Directory.CreateDirectory(home)
+        ' This run's own list settings (saved every minute to the same file) stay out of the way meanwhile.
+        Ui(Sub() MainForm.tmrClock.Stop())
         Try
             Dim runner As String = Path.Combine(Path.GetDirectoryName(GetType(ProgramJobsTests).Assembly.Location), "xunit.console.exe")
             Dim psi As New ProcessStartInfo("mono", """" & runner & """ """ & GetType(ProgramJobsTests).Assembly.Location & """ -noshadow -noappdomain -method " & GetType(ProgramJobsTests).FullName & "." & NameOf(Exit_FromFileMenu_SavesLayoutAndWindowStateThenEnds))
@@ -572,6 +574,7 @@ Public Class ProgramJobsTests
                 Assert.Equal(177, lv.Columns(6).Width)
             End Using
         Finally
+            Ui(Sub() MainForm.tmrClock.Start())
             Directory.Delete(home, True)
         End Try
     End Sub
