@@ -20,7 +20,7 @@ Public Class RemoteCommand
             Dim pushDir As String = Path.GetDirectoryName(PushScript)
             CopyProfile(ProfileFolder, pushDir & "\common")
 
-            batFile = pushDir & "\deploy_" & SafeName(Address) & ".cmd"
+            batFile = pushDir & "\deploy_" & frmConnectStatusOld.ScriptFileName(Address) & ".cmd"
             Dim sw As New StreamWriter(batFile, False)
             sw.WriteLine(Path.GetPathRoot(pushDir).TrimEnd("\"c))
             sw.WriteLine("cd """ & pushDir & """")
@@ -63,16 +63,4 @@ Public Class RemoteCommand
             End Try
         Next
     End Sub
-
-    Friend Shared Function SafeName(ByVal s As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In s
-            If Char.IsLetterOrDigit(c) OrElse c = "."c OrElse c = "-"c OrElse c = "_"c Then
-                sb.Append(c)
-            Else
-                sb.Append("_"c)
-            End If
-        Next
-        Return sb.ToString
-    End Function
 End Class

@@ -108,7 +108,7 @@ Public Class clsDeployVNC
 
     Private Sub DeployTo(ByVal Host As String, ByVal PushScript As String, ByVal PushDir As String)
         Report("Deploying VNC to " & Host)
-        Dim batFile As String = PushDir & "\deploy_" & RemoteCommand.SafeName(Host) & ".cmd"
+        Dim batFile As String = PushDir & "\deploy_" & frmConnectStatusOld.ScriptFileName(Host) & ".cmd"
         Try
             Dim sw As New StreamWriter(batFile, False)
             sw.WriteLine(Path.GetPathRoot(PushDir).TrimEnd("\"c))

@@ -83,7 +83,7 @@ Public Class frmConnectStatusOld
         Me.Close()
     End Sub
 
-    Private Shared Function ScriptFileName(ByVal hn As String) As String
+    Friend Shared Function ScriptFileName(ByVal hn As String) As String
         If hn Is Nothing Then Return ""
         Dim sb As New System.Text.StringBuilder
         For Each c As Char In hn
