@@ -86,6 +86,8 @@ Namespace Intelectix.Windows.Forms
             If mColumn >= 0 AndAlso mColumn < mSorters.Length AndAlso mSorters(mColumn) IsNot Nothing Then t = mSorters(mColumn)
             mList.ListViewItemSorter = CType(Activator.CreateInstance(t, mColumn, mOrder = SortOrder.Ascending), IComparer)
             mList.Sort()
+            ' The list is sorted once; the sorter does not stay on it.
+            mList.ListViewItemSorter = Nothing
         End Sub
     End Class
 End Namespace
