@@ -122,7 +122,13 @@ Namespace ListViewEx
             mEditItem = item
             mEditSubItem = subItem
             item.EnsureVisible()
-            mEditor.Bounds = CellBounds(item, subItem)
+            Dim cell As Rectangle = CellBounds(item, subItem)
+            If Parent IsNot Nothing Then
+                ' The editor lies over the cell in the list's parent: Mono draws the rows over the list's own children.
+                Parent.Controls.Add(mEditor)
+                cell = Parent.RectangleToClient(RectangleToScreen(cell))
+            End If
+            mEditor.Bounds = cell
             mEditor.Font = item.Font
             mEditor.Text = item.SubItems(subItem).Text
             mEditor.Visible = True
@@ -146,7 +152,8 @@ Namespace ListViewEx
             Focus()
         End Sub
 
-        Private Sub mEditor_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles mEditor.KeyDown
+        ''' <summary>Enter or Escape end the edit when released, so that the key does not reach the list.</summary>
+        Private Sub mEditor_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles mEditor.KeyUp
             If e.KeyCode = Keys.Enter Then
                 e.Handled = True
                 EndEditing(True)
