@@ -51,6 +51,8 @@ Namespace WRM.Windows.Forms
             If index < 0 OrElse index > mList.Count Then index = mList.Count
             mList.Insert(index, node)
             mNodes.Insert(index, pane.TreeNode)
+            ' The tree's first pane is selected and shown until another is.
+            If mList.Count = 1 AndAlso pane.TreeNode.Parent Is Nothing AndAlso TypeOf pane.TreeNode.TreeView?.Parent Is PropertyTree Then CType(pane.TreeNode.TreeView.Parent, PropertyTree).SelectedPaneNode = node
             Return node
         End Function
 
@@ -91,10 +93,9 @@ Namespace WRM.Windows.Forms
             End Get
         End Property
 
-        ''' <summary>Selects this pane's node, which shows the pane, and gives the pane the focus.</summary>
-        Public Shadows Sub [Select]()
-            If TreeNode.TreeView IsNot Nothing Then TreeNode.TreeView.SelectedNode = TreeNode
-            MyBase.Select()
+        ''' <summary>Shows this pane in front of the other panes of its tree; the selected node stays.</summary>
+        Public Shadows Sub BringToFront()
+            If TreeNode.TreeView IsNot Nothing Then CType(TreeNode.TreeView.Parent, PropertyTree).ShowPane(Me)
         End Sub
 
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
@@ -116,6 +117,8 @@ Namespace WRM.Windows.Forms
         Private WithEvents mSplitter As New Splitter
         Private mContent As New System.Windows.Forms.Panel
         Private mPaneNodes As PaneNodeCollection
+        ' The node whose pane was last shown by selecting it; a pane brought to the front leaves it selected.
+        Private mSelected As TreeNode
 
         Public Sub New()
             MyBase.New()
@@ -144,8 +147,9 @@ Namespace WRM.Windows.Forms
             Set(ByVal value As PaneNode)
                 If value Is Nothing Then
                     mTree.SelectedNode = Nothing
-                Else
-                    mTree.SelectedNode = value.PropertyPane.TreeNode
+                ElseIf mSelected IsNot value.PropertyPane.TreeNode Then
+                    mSelected = value.PropertyPane.TreeNode
+                    mTree.SelectedNode = mSelected
                     ShowPane(value.PropertyPane)
                 End If
             End Set
@@ -233,7 +237,7 @@ Namespace WRM.Windows.Forms
             End Set
         End Property
 
-        Private Sub ShowPane(ByVal pane As PropertyPane)
+        Friend Sub ShowPane(ByVal pane As PropertyPane)
             If pane.Parent IsNot mContent Then
                 mContent.Controls.Add(pane)
                 pane.Dock = DockStyle.Fill
@@ -241,11 +245,13 @@ Namespace WRM.Windows.Forms
             For Each c As Control In mContent.Controls
                 c.Visible = (c Is pane)
             Next
-            pane.BringToFront()
         End Sub
 
         Private Sub mTree_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles mTree.AfterSelect
-            If e.Node IsNot Nothing AndAlso TypeOf e.Node.Tag Is PropertyPane Then ShowPane(CType(e.Node.Tag, PropertyPane))
+            If e.Node IsNot mSelected AndAlso TypeOf e.Node?.Tag Is PropertyPane Then
+                mSelected = e.Node
+                ShowPane(CType(e.Node.Tag, PropertyPane))
+            End If
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
