@@ -538,6 +538,8 @@ Partial Public Class frmMain
 
         Me.ToolStrip2 = New System.Windows.Forms.ToolStrip
         Me.ToolStrip2.Name = "ToolStrip2"
+        ' The buttons go on to a second row where the pane is too narrow for them.
+        Me.ToolStrip2.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.btnNewGroup = NewToolButton("btnNewGroup", "New Group")
         Me.btnNewNetworkPlace = NewToolButton("btnNewNetworkPlace", "New Domain")
         Me.tbRefreshGroups = NewToolButton("tbRefreshGroups", "Refresh")

@@ -21,6 +21,8 @@ Namespace PureComponents.ActionSet.Navigators
             mToggle.Size = New Size(CollapsedWidth - 4, 22)
             mToggle.Anchor = AnchorStyles.Top Or AnchorStyles.Right
             Controls.Add(mToggle)
+            ' The caption strip above the docked contents holds the button.
+            Padding = New Padding(0, mToggle.Height + 4, 0, 0)
             PlaceToggle()
         End Sub
 
