@@ -255,18 +255,24 @@ Public Class ComputerJobsTests
         Assert.Equal({c}, ListedNames())
     End Sub
 
-    ''' <summary>J42: a cell edited in place is stored for its column; an IP that is no address is not.</summary>
+    ''' <summary>J42: a cell edited in place and ended with Enter is stored for its column; an IP that is no address is
+    ''' not; the Enter that ends an edit does not go on to connect (which would store a nameless computer here).</summary>
     <Fact>
     Public Sub J42_EditCellInPlace_StoresTheField()
         Dim host As String = Unique("pc-edit")
         Dim group As String = ShowGroup("J42", host, "127.0.0.44")
+        Dim enter As New KeyEventArgs(Keys.Enter)
         Dim edit = Sub(column As Integer, text As String)
-                       Ui(Sub()
-                              Dim item As ListViewItem = MainForm.lstClients.Items(0)
-                              MainForm.lstClients.StartEditing(item, column)
-                              MainForm.lstClients.Controls.OfType(Of TextBox)().Single().Text = text
-                              MainForm.lstClients.EndEditing(True)
-                          End Sub)
+                       Dim editor As TextBox = Ui(Function()
+                                                      Dim item As ListViewItem = MainForm.lstClients.Items(0)
+                                                      item.Selected = True
+                                                      MainForm.lstClients.StartEditing(item, column)
+                                                      Return MainForm.lstClients.Parent.Controls.OfType(Of TextBox)().Single(Function(t) t.Visible)
+                                                  End Function)
+                       Ui(Sub() editor.Text = text)
+                       ' The key goes down in the editor and comes up where the focus is then.
+                       Raise(editor, "OnKeyDown", enter)
+                       Raise(If(Ui(Function() editor.Visible), editor, CType(MainForm.lstClients, Control)), "OnKeyUp", enter)
                    End Sub
         edit(6, "under the desk")
         edit(12, "room 12")
@@ -274,6 +280,8 @@ Public Class ComputerJobsTests
         Assert.Equal("127.0.0.44", Ui(Function() gComputer.IPAddress(host, group)))
         edit(1, "127.0.0.45")
         Assert.Equal({"under the desk", "room 12", "127.0.0.45"}, Ui(Function() {gComputer.Comments(host, group), gComputer.Location(host, group), gComputer.IPAddress(host, group)}))
+        edit(0, "")
+        Assert.Equal({host}, Ui(Function() GroupSettings.GetComputerNames_AL(group).Cast(Of String)().ToArray()))
     End Sub
 
     ''' <summary>J44: Comment from Active Directory replaces the selected computers' comments with their directory descriptions.</summary>
@@ -342,13 +350,18 @@ Public Class ComputerJobsTests
         Ui(Sub() viewer.Close())
     End Sub
 
-    ''' <summary>J48: a column header click sorts the list by that column; the address column sorts as addresses.</summary>
+    ''' <summary>J48: a column header click sorts the list by that column; the address column sorts as addresses, and
+    ''' after it the other columns still sort.</summary>
     <Fact>
     Public Sub J48_ColumnClick_SortsTheList()
         Dim group As String = ShowGroup("J48", "pc-b", "127.0.0.10", "pc-c", "127.0.0.9", "pc-a", "127.0.0.100")
         Ui(Sub() MainForm.View4.PerformClick())
         Raise(MainForm.lstClients, "OnColumnClick", New ColumnClickEventArgs(1))
         Assert.Equal({"pc-c", "pc-b", "pc-a"}, ListedNames())
+        Raise(MainForm.lstClients, "OnColumnClick", New ColumnClickEventArgs(0))
+        Assert.Equal({"pc-a", "pc-b", "pc-c"}, ListedNames())
+        ' Once the address column has sorted, the other columns sort again.
+        Raise(MainForm.lstClients, "OnColumnClick", New ColumnClickEventArgs(1))
         Raise(MainForm.lstClients, "OnColumnClick", New ColumnClickEventArgs(0))
         Assert.Equal({"pc-a", "pc-b", "pc-c"}, ListedNames())
         Assert.Equal("0", Ui(Function() GroupSettings.LastSort(group)))

@@ -88,11 +88,15 @@ Public Class GroupJobsTests
     End Sub
 
     ''' <summary>J22: Properties… of the group menu renames the group (one row, its computers along) and, with
-    ''' "Apply these settings to every computer", gives each computer the group's port.</summary>
+    ''' "Apply these settings to every computer", gives each computer the group's port; Add IP Range… opens the
+    ''' properties on the scanning pane.</summary>
     <Fact>
     Public Sub J22_GroupProperties_RenameAndApplyToComputers()
         Dim group As String = ShowGroup("J22", "pc-j22")
         Dim renamed As String = Unique("J22-renamed")
+        Dim ranges = OpenProperties(Sub() MainForm.Groups2.PerformClick())
+        Assert.True(Ui(Function() ranges.pScanningOptions.Visible AndAlso Not ranges.pVNCScanOptions.Visible))
+        Ui(Sub() ranges.Close())
         Dim props = OpenProperties(Sub() MainForm.Groups11.PerformClick())
         Assert.Equal(group, Ui(Function() props.txtGroupName.Text))
         Ui(Sub()
