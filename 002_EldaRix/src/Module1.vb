@@ -302,7 +302,8 @@ Public Module Module1
         End Try
         If user Is Nothing Then user = ""
         If pass Is Nothing Then pass = ""
-        Return New String() {user, pass}
+        ' %HOST% in a stored login stands for the computer itself.
+        Return New String() {Replace(user, "%HOST%", host, 1, -1, CompareMethod.Text), pass}
     End Function
 
     ''' <summary>
@@ -670,7 +671,10 @@ Friend Class IniFile
                     ElseIf inSection Then
                         Dim eq As Integer = line.IndexOf("="c)
                         If eq > 0 AndAlso String.Equals(Trim(line.Substring(0, eq)), Trim(key), StringComparison.OrdinalIgnoreCase) Then
-                            Return Trim(line.Substring(eq + 1))
+                            ' A value in quotes keeps its spaces; the quotes are dropped.
+                            Dim v As String = Trim(line.Substring(eq + 1))
+                            If v.Length > 1 AndAlso v.StartsWith("""") AndAlso v.EndsWith("""") Then v = v.Substring(1, v.Length - 2)
+                            Return v
                         End If
                     End If
                 Next
@@ -717,7 +721,8 @@ Friend Class IniFile
             End If
             Dim dir As String = Path.GetDirectoryName(file)
             If dir <> "" AndAlso Not System.IO.File.Exists(file) AndAlso Not Directory.Exists(dir) Then Directory.CreateDirectory(dir)
-            System.IO.File.WriteAllText(file, String.Join(vbCrLf, lines.ToArray) & vbCrLf, System.Text.Encoding.Default)
+            ' Written without a byte-order mark, which Mono's default encoding would put first.
+            System.IO.File.WriteAllBytes(file, System.Text.Encoding.Default.GetBytes(String.Join(vbCrLf, lines.ToArray) & vbCrLf))
         End SyncLock
     End Sub
 End Class
