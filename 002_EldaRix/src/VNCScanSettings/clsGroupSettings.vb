@@ -1169,10 +1169,10 @@ B:
     End Property
     Public Property Ranking(ByVal GroupName As String) As String
         Get
-            Return GetSetting("Ranking", GroupName)
+            Return GetSetting("SortRank", GroupName)
         End Get
         Set(ByVal Value As String)
-            SetSetting("Ranking", Value, GroupName)
+            SetSetting("SortRank", Value, GroupName, "Integer")
         End Set
     End Property
     Public Property ProxyHost(ByVal GroupName As String) As String
