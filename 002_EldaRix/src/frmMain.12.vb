@@ -124,6 +124,7 @@ Partial Public Class frmMain
                             System.Diagnostics.Process.Start("ping", "-t " & ComputerName)
 
                             NetMan.cName = ComputerName
+                            NetMan.Reboot()
                             MsgBox("Rebooting " & ComputerName & "...")
                         End If
                     Catch exc As Exception
