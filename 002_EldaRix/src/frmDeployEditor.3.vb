@@ -444,7 +444,7 @@ Partial Public Class frmDeployEditor
 
         Try
             Dim regfile As New StreamWriter(mPath)
-            regfile.Write(RegFile)
+            regfile.Write(Me.RegFile)
             regfile.Close()
         Catch ex As Exception
             DW("Error writing " & mPath & " - " & ex.ToString)
