@@ -246,7 +246,7 @@ Public Class DeployJobsTests
                End Sub)
             Assert.Empty(OpenForms(Of frmWizard)())
             Assert.Equal("vnc104", Ui(Function() Decrypt(PS.Password, "vncscan")))
-            Assert.Equal({"%HOST%\admin", "win104"}, Ui(Function() GetUserName(Unique("nogroup"), "pc-none")))
+            Assert.Equal({"pc-none\admin", "win104"}, Ui(Function() GetUserName(Unique("nogroup"), "pc-none")))
         Finally
             Ui(Sub()
                    PS.Password = saved(0)

@@ -163,7 +163,7 @@ Public Class FormsTests
         WaitFor(Function() MainForm.lstClients.Items.Count = 3)
     End Sub
 
-    ''' <summary>J100: a profile saved in frmDeployEditor is listed by frmSelectProfile.</summary>
+    ''' <summary>J100: a profile saved in frmDeployEditor, its registry file begun with the header, is listed by frmSelectProfile.</summary>
     <Fact>
     Public Sub DeployEditor_SavedProfile_IsListedBySelectProfile()
         Dim profile As String = Unique("Profile")
@@ -183,6 +183,7 @@ Public Class FormsTests
            End Sub)
         WaitFor(Function() editor.IsDisposed)
         Assert.True(IO.File.Exists(IO.Path.Combine(EldaRix.PS.ProfilePath, profile, "winvnc.exe")))
+        Assert.Equal("REGEDIT4", IO.File.ReadLines(IO.Path.Combine(EldaRix.PS.ProfilePath, profile, "settings.reg")).First())
         Assert.Contains(profile, Ui(Function() chooser.lstProfiles.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()))
         Ui(Sub() chooser.Close())
     End Sub

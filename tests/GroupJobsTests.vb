@@ -113,14 +113,14 @@ Public Class GroupJobsTests
         WaitFor(Function() Node(0, renamed) IsNot Nothing AndAlso Node(0, group) Is Nothing)
     End Sub
 
-    ''' <summary>J23: Delete Group asks first; No keeps the group, Yes removes it with its computers.</summary>
+    ''' <summary>J23: Delete Group asks first (its text from lang.ini); No keeps the group, Yes removes it with its computers.</summary>
     <Fact>
     Public Sub J23_DeleteGroup_AsksThenRemovesGroupAndComputers()
         Dim group As String = ShowGroup("J23", "pc-j23")
         Dim asked As Integer = Messages.Count
         Answers.Enqueue("No")
         Ui(Sub() MainForm.Groups10.PerformClick())
-        Assert.Contains(Messages.Skip(asked), Function(m) m.Contains(group & "?"))
+        Assert.Contains(Messages.Skip(asked), Function(m) m.EndsWith("Are you sure you want to delete the group " & group & "?"))
         Assert.True(Ui(Function() GroupSettings.GroupExists(group)))
         Answers.Enqueue("Yes")
         Ui(Sub() MainForm.Groups10.PerformClick())

@@ -238,7 +238,7 @@ Public Class ProgramJobsTests
         Assert.False(Ui(Function() opts.Visible))
     End Sub
 
-    ''' <summary>J05: a group moved up in the options' group order is stored with the lower SortRank.</summary>
+    ''' <summary>J05: a group moved up in the options' group order is stored with the lower SortRank and shown first.</summary>
     <Fact>
     Public Sub Options_GroupMovedUp_IsStoredWithALowerRank()
         Dim a As String = Unique("Order A"), b As String = Unique("Order B")
@@ -257,6 +257,10 @@ Public Class ProgramJobsTests
                    opts.cmdOK.PerformClick()
                End Sub)
             Assert.True(GroupSettings.SortRank(b) < GroupSettings.SortRank(a))
+            ' The tree shows the groups in that order.
+            Ui(Sub() MainForm.tbRefreshGroups.PerformClick())
+            Dim order As List(Of String) = Ui(Function() MainForm.GroupsTree.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList())
+            Assert.True(order.IndexOf(b) < order.IndexOf(a))
         Finally
             PS.SortSpecial = sortSpecial
         End Try

@@ -246,18 +246,22 @@ Public Class RemoteJobsTests
         End Try
     End Sub
 
-    ''' <summary>J85: Set Safe Mode adds safe mode with networking to boot.ini, keeps a backup and the restore script; Undo takes it off.</summary>
+    ''' <summary>J85: Set Safe Mode adds safe mode with networking to boot.ini (no byte-order mark), keeps a backup and
+    ''' the restore script, and on Yes restarts the computer with a ping window; Undo takes it off.</summary>
     <Fact>
     Public Sub J85_SafeMode_SetAndUndoneInBootIni()
-        Const host As String = "127.15.85.1"
+        Const host As String = "localhost"
         Dim c As String = Share(host)
+        Dim wmi As String = Path.Combine(State, "wmi.log")
+        Dim rebooted As Integer = If(File.Exists(wmi), File.ReadAllLines(wmi).Length, 0)
         Try
             File.WriteAllText(c & "/boot.ini", BootIni)
             ShowGroup("J85", host)
             Answers.Enqueue("Yes")
-            Answers.Enqueue("No")
-            Ui(Sub() MainForm.mnuRebootSafemode.PerformClick())
-            Assert.Equal(BootIni.Replace("/fastdetect", "/fastdetect /safeboot:network"), File.ReadAllText(c & "/boot.ini"))
+            Answers.Enqueue("Yes")
+            Assert.Equal("ping -t localhost", Logged("^ping", Sub() MainForm.mnuRebootSafemode.PerformClick()))
+            Assert.Contains("Win32Shutdown", File.ReadAllLines(wmi).Skip(rebooted).Single())
+            Assert.Equal(Text.Encoding.ASCII.GetBytes(BootIni.Replace("/fastdetect", "/fastdetect /safeboot:network")), File.ReadAllBytes(c & "/boot.ini"))
             Assert.Equal(BootIni, File.ReadAllText(c & "/boot.vnc"))
             Assert.Contains("copy c:\boot.vnc boot.ini", File.ReadAllLines(c & "/restorebootini.cmd"))
             Ui(Sub() MainForm.mnuUndoSafemode.PerformClick())
@@ -443,11 +447,17 @@ Public Class RemoteJobsTests
         End Try
     End Sub
 
-    ''' <summary>J92: Execute Command starts the program on the selected computer through the script engine.</summary>
+    ''' <summary>J92: Execute Command starts the program on the selected computer through the script engine, as the
+    ''' group's login with %HOST% standing for the computer.</summary>
     <Fact>
     Public Sub J92_ExecuteCommand_StartsTheProgramRemotely()
-        ShowGroup("J92", "127.0.0.1")
+        Dim group As String = ShowGroup("J92", "127.0.0.1")
         Assert.Matches("^beyondexecv2\.exe \\\\?127\.0\.0\.1 c:\\windows\\notepad\.exe$", Logged("^beyondexecv2.*notepad", Sub() MainForm.ExecuteCommandToolStripMenuItem.PerformClick()))
+        Ui(Sub()
+               GroupSettings.WindowsUserName(group) = "%HOST%\admin"
+               GroupSettings.WindowsPassword(group) = Encrypt("Pa55", "%HOST%\admin")
+           End Sub)
+        Assert.Matches("^beyondexecv2\.exe \\\\?127\.0\.0\.1 -u 127\.0\.0\.1\\?admin -p Pa55 c:", Logged("^beyondexecv2.*notepad", Sub() MainForm.ExecuteCommandToolStripMenuItem.PerformClick()))
     End Sub
 
     ''' <summary>J93: Remote Command Prompt opens cmd.exe on the selected computer through the script engine.</summary>
