@@ -810,6 +810,10 @@ Public Class frmOptions
         PS.MinimizeToTray = chkTotray.Checked
     End Sub
 
+    Private Sub chkRDPTab_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkRDPTab.CheckedChanged
+        PS.TabbedRDP = chkRDPTab.Checked
+    End Sub
+
     Private Sub chkResolve_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkResolve.CheckedChanged
         PS.DontResolveDNS = chkResolve.Checked
     End Sub
