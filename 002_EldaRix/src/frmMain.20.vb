@@ -330,7 +330,7 @@ Partial Public Class frmMain
         Me.Clients14 = NewMenuItem("Clients14", "New Maintenance Log Entry...")
         Me.Groups12 = NewMenuItem("Groups12", "Export to CSV")
         Me.ComputerAutoRunsEditorToolStripMenuItem = NewMenuItem("ComputerAutoRunsEditorToolStripMenuItem", "Startup Items Editor")
-        Me.Groups13 = NewMenuItem("Groups13", "")
+        Me.Groups13 = NewMenuItem("Groups13", "Ignore List...")
         Me.Groups13_2 = NewMenuItem("Groups13_2", "")
         Me.Groups5 = NewMenuItem("Groups5", "Add Computer...")
         Me.Groups1 = NewMenuItem("Groups1", "Scan Group")
@@ -409,7 +409,7 @@ Partial Public Class frmMain
         Me.Tools10.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Tools10_1, Me.Tools10_2})
         Me.TroubleshootingToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ClearVNCPasswordsToolStripMenuItem, Me.ClearWindowsPasswordsToolStripMenuItem, Me.LoggingEnabledToolStripMenuItem, Me.ViewDebugLogToolStripMenuItem})
         Me.Help0.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Help3, Me.Help2, Me.Help1, Me.ToolStripMenuItem21, Me.Help5, Me.Help4, Me.Help6})
-        Me.GroupsMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Groups1, Me.Groups2, Me.Groups3, Me.Groups5, Me.Groups4, Me.Groups6, Me.Groups7, Me.ToolStripMenuItem2, Me.Groups8, Me.Groups12, Me.ToolStripMenuItem3, Me.Groups11, Me.ToolStripMenuItem4, Me.Groups10})
+        Me.GroupsMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Groups1, Me.Groups2, Me.Groups13, Me.Groups3, Me.Groups5, Me.Groups4, Me.Groups6, Me.Groups7, Me.ToolStripMenuItem2, Me.Groups8, Me.Groups12, Me.ToolStripMenuItem3, Me.Groups11, Me.ToolStripMenuItem4, Me.Groups10})
         Me.Groups4.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Groups4_1, Me.Groups4_2, Me.Groups4_3})
         Me.ClientsMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VNCToolStripMenuItem, Me.RDPToolStripMenuItem, Me.SSHToolStripMenuItem1, Me.ToolStripMenuItem9, Me.Clients3, Me.Clients1, Me.Clients2, Me.Clients8, Me.ThumbnailsToolStripMenuItem, Me.QuickMassChangesToolStripMenuItem, Me.Clients7, Me.ToolStripMenuItem26, Me.Clients14, Me.QuickMaintenanceLogToolStripMenuItem, Me.ExportComputersToolStripMenuItem, Me.mnuAddComputer, Me.ToolStripMenuItem11, Me.Clients11, Me.ToolStripMenuItem12, Me.Clients13})
         Me.Clients3.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Clients3_1, Me.Clients3_2, Me.Clients3_3, Me.Clients3_4, Me.ToolStripMenuItem5, Me.Clients3_5, Me.ToolStripMenuItem7, Me.Clients3_6, Me.Clients3_7, Me.Clients3_8})
@@ -938,6 +938,15 @@ Partial Public Class frmMain
         GroupPropertiesForm = New frmGroupProperties
         GroupPropertiesForm.EditGroup(SelectedGroup, True)
         GroupPropertiesForm.Show()
+    End Sub
+
+    ''' <summary>
+    ''' Opens the addresses the selected group keeps out (ignorelist.xml).
+    ''' </summary>
+    Private Sub GroupsIgnoreList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Groups13.Click
+        If SelectedGroup = "" Then Exit Sub
+        Dim IgnoreList As New frmIgnoreList(SelectedGroup)
+        IgnoreList.Show()
     End Sub
 
 #End Region
