@@ -238,7 +238,8 @@ Public Class ConnectionJobsTests
         End Try
     End Sub
 
-    ''' <summary>J59: Quick RDP (tabbed) asks for host and port, opens a connected tab and keeps the host.</summary>
+    ''' <summary>J59: with "Open sessions in tabs" ticked in the options, Quick RDP asks for host and port, opens a
+    ''' connected tab and keeps the host.</summary>
     <Fact>
     Public Sub J59_QuickRdp_OpensConnectedTabAndRemembersHost()
         Dim listener = Listen()
@@ -265,7 +266,17 @@ Public Class ConnectionJobsTests
                           Return True
                       End Function
         Try
-            Ui(Sub() PS.TabbedRDP = True)
+            ' "Open sessions in tabs" ticked in the options.
+            Ui(Sub()
+                   PS.TabbedRDP = False
+                   MainForm.Tools9.PerformClick()
+               End Sub)
+            Dim opts As frmOptions = OpenForms(Of frmOptions)().Last(Function(f) f.Visible)
+            WaitFor(Function() opts.cmdApply.Enabled)
+            Ui(Sub()
+                   opts.chkRDPTab.Checked = True
+                   opts.cmdOK.PerformClick()
+               End Sub)
             UiPost(Sub() MainForm.btnRDP.PerformClick())
             WaitFor(Function() SessionPages(Of AxMSTSCLib.AxMsRdpClient6NotSafeForScripting)().Count = 1)
         Finally

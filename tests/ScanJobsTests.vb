@@ -171,8 +171,8 @@ Public Class ScanJobsTests
             ls.ForEach(Sub(l) l.Stop())
         End Try
         Dim sent = Mails()
-        Assert.Contains(sent, Function(m) m.Contains("Subject: 127.14.3.2 is Online") AndAlso m.Contains("VNC: True (was False)"))
-        Assert.Contains(sent, Function(m) m.Contains("Subject: 127.14.3.3 is Online") AndAlso m.Contains("VNC: False (was True)"))
+        Assert.Contains(sent, Function(m) m.Contains("Subject: 127.14.3.2 is up") AndAlso m.Contains("VNC: True (was False)"))
+        Assert.Contains(sent, Function(m) m.Contains("Subject: 127.14.3.3 is down") AndAlso m.Contains("VNC: False (was True)"))
         Assert.Equal("True/True/False", Flags("127.14.3.2", g))
         Assert.Equal("True/False/False", Flags("127.14.3.3", g))
         Dim scripts = Directory.GetFiles(Ui(Function() Application.StartupPath), "tmpcmd_*.cmd").Where(Function(f) File.GetLastWriteTime(f) >= start).Select(Function(f) File.ReadAllText(f))
@@ -261,6 +261,26 @@ Public Class ScanJobsTests
             ls.ForEach(Sub(l) l.Stop())
             Directory.Delete("/127.14.8.2", True)
         End Try
+    End Sub
+
+    ''' <summary>J74: the group menu's Ignore List… opens the selected group's list; a range added there is stored
+    ''' per address under the group and listed.</summary>
+    <Fact>
+    Public Sub J74_IgnoreList_AddsARangeForTheGroup()
+        Dim g As String = NewGroup()
+        ShowAndSelect(g)
+        Ui(Sub() MainForm.Groups13.PerformClick())
+        Dim list As frmIgnoreList = OpenForms(Of frmIgnoreList)().Single()
+        Ui(Sub() list.mnuAddComputer.PerformClick())
+        Ui(Sub()
+               Dim add As frmAddIgnores = OpenForms(Of frmAddIgnores)().Single()
+               add.IPStart.Text = "10.74.0.1"
+               add.IPEnd.Text = "10.74.0.3"
+               add.cmdOK.PerformClick()
+           End Sub)
+        Assert.Equal({"10.74.0.1", "10.74.0.2", "10.74.0.3"}, Ui(Function() list.lstIPs.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()))
+        Ui(Sub() list.Close())
+        Assert.Equal("10.74.0.2", Ui(Function() New clsXML.Settings("Ignore", Application.StartupPath & "\ignorelist.xml").GetSettingStr(g, "10.74.0.2")))
     End Sub
 
     ''' <summary>
