@@ -303,7 +303,7 @@ Public Module Module1
         If user Is Nothing Then user = ""
         If pass Is Nothing Then pass = ""
         ' %HOST% in a stored login stands for the computer itself.
-        Return New String() {Replace(user, "%HOST%", host, 1, -1, CompareMethod.Text), pass}
+        Return New String() {CStr(FormUserName(user, "", host)), pass}
     End Function
 
     ''' <summary>
@@ -407,7 +407,7 @@ Public Module Module1
             Dim scope As New System.Management.ManagementScope("\\" & host & "\root\cimv2")
             If creds(0) <> "" Then
                 Dim co As New System.Management.ConnectionOptions
-                co.Username = Replace(creds(0), "%HOST%", host, 1, -1, CompareMethod.Text)
+                co.Username = creds(0)
                 co.Password = creds(1)
                 scope.Options = co
             End If
