@@ -339,23 +339,34 @@ Public Class RemoteJobsTests
     ''' <summary>J87: Capture Screen logs on to the computer's VNC server with its password and shows and saves the screen.</summary>
     <Fact>
     Public Sub J87_CaptureScreen_ShowsAndSavesTheScreen()
+        CaptureScreen("s3cret", Sub() Ui(Sub() MainForm.CaptureScreenToolStripMenuItem.PerformClick()),
+                      Sub(snap)
+                          WaitFor(Function() snap.picSnapShot.Image IsNot Nothing)
+                          Dim status As String = Ui(Function() snap.lblStatus.Text)
+                          Using saved As New Bitmap(status.Substring(status.IndexOf(" saved to ") + 10).Replace("\", "/"))
+                              Assert.Equal({Color.Red.ToArgb(), Color.Blue.ToArgb()}, {saved.GetPixel(0, 0).ToArgb(), saved.GetPixel(1, 0).ToArgb()})
+                          End Using
+                          Assert.StartsWith("127.0.0.1 (2x1) saved to " & SettingsRoot & "\data\snapshots\127.0.0.1_", status)
+                      End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Captures the screen of 127.0.0.1 through trigger, its VNC port pointing at an in-test server with the password
+    ''' "s3cret" and storedPassword stored for it; check looks at the snapshot window before it is closed.
+    ''' </summary>
+    Private Shared Sub CaptureScreen(ByVal storedPassword As String, ByVal trigger As Action, ByVal check As Action(Of frmSnapShot))
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Try
             Dim group As String = ShowGroup("J87", "127.0.0.1")
             Ui(Sub()
                    gComputer.PortNum("127.0.0.1", group) = CType(listener.LocalEndpoint, IPEndPoint).Port.ToString()
-                   gComputer.Password("127.0.0.1", group) = Encrypt("s3cret", "vncscan")
+                   gComputer.Password("127.0.0.1", group) = Encrypt(storedPassword, "vncscan")
                End Sub)
             Dim server = ServeScreen(listener, "s3cret")
-            Ui(Sub() MainForm.CaptureScreenToolStripMenuItem.PerformClick())
+            trigger()
             Dim snap As frmSnapShot = OpenForms(Of frmSnapShot)().Single()
-            WaitFor(Function() snap.picSnapShot.Image IsNot Nothing)
-            Dim status As String = Ui(Function() snap.lblStatus.Text)
-            Using saved As New Bitmap(status.Substring(status.IndexOf(" saved to ") + 10).Replace("\", "/"))
-                Assert.Equal({Color.Red.ToArgb(), Color.Blue.ToArgb()}, {saved.GetPixel(0, 0).ToArgb(), saved.GetPixel(1, 0).ToArgb()})
-            End Using
-            Assert.StartsWith("127.0.0.1 (2x1) saved to " & SettingsRoot & "\data\snapshots\127.0.0.1_", status)
+            check(snap)
             Ui(Sub() snap.Close())
             server.Wait(10000)
         Finally
@@ -648,24 +659,11 @@ Public Class RemoteJobsTests
     ''' <summary>J87: a wrong stored VNC password is reported, and no picture is shown.</summary>
     <Fact>
     Public Sub J87_WrongPassword_IsReported()
-        Dim listener As New TcpListener(IPAddress.Loopback, 0)
-        listener.Start()
-        Try
-            Dim group As String = ShowGroup("J87", "127.0.0.1")
-            Ui(Sub()
-                   gComputer.PortNum("127.0.0.1", group) = CType(listener.LocalEndpoint, IPEndPoint).Port.ToString()
-                   gComputer.Password("127.0.0.1", group) = Encrypt("wrong", "vncscan")
-               End Sub)
-            Dim server = ServeScreen(listener, "s3cret")
-            Press(MainForm.cmdSnapImage)
-            Dim snap As frmSnapShot = OpenForms(Of frmSnapShot)().Single()
-            WaitFor(Function() snap.cmdRefresh.Enabled)
-            Assert.EndsWith("failed: VNC authentication failed: ", Ui(Function() snap.lblStatus.Text))
-            Assert.Null(Ui(Function() snap.picSnapShot.Image))
-            Ui(Sub() snap.Close())
-            server.Wait(10000)
-        Finally
-            listener.Stop()
-        End Try
+        CaptureScreen("wrong", Sub() Press(MainForm.cmdSnapImage),
+                      Sub(snap)
+                          WaitFor(Function() snap.cmdRefresh.Enabled)
+                          Assert.EndsWith("failed: VNC authentication failed: ", Ui(Function() snap.lblStatus.Text))
+                          Assert.Null(Ui(Function() snap.picSnapShot.Image))
+                      End Sub)
     End Sub
 End Class
