@@ -83,6 +83,7 @@ Public Class SelrolioRDP
 
             RDP.Connect()
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub RDP_OnConnected(ByVal sender As Object, ByVal e As System.EventArgs) Handles RDP.OnConnected
@@ -111,8 +112,9 @@ Public Class SelrolioRDP
                 lblstatus.Visible = True
             End If
         Catch ex As Exception
-            cmdReconnect.Text = "Disconnect Session"
-            lblstatus.Visible = False
+            cmdReconnect.Text = "Reconnect Session"
+            lblstatus.Text = "Disconnected From Remote: " & (e.discReason)
+            lblstatus.Visible = True
             RDP.AdvancedSettings3.SmartSizing = True
         End Try
 
@@ -163,6 +165,10 @@ Public Class SelrolioRDP
 
         End Set
     End Property
+    Private Sub SelrolioRDP_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        tmr.Stop()
+        tmr.Dispose()
+    End Sub
     Private Sub tmr_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmr.Elapsed
 
     End Sub
