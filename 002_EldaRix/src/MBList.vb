@@ -225,7 +225,7 @@ Public Class MasterBrowseList
               Dim ix As IntPtr
               For i = 0 To CInt(cEntries) - 1
                   ' work out where the current entry is
-                  ix = New IntPtr(pBuffer.ToInt32() + (si101size * i))
+                  ix = New IntPtr(pBuffer.ToInt64() + (si101size * i))
                   ' turn the data at this location into an SI_101 structure
                   si101 = CType( _
                       System.Runtime.InteropServices.Marshal.PtrToStructure(ix, GetType(SERVER_INFO_101)), _
@@ -290,14 +290,14 @@ Public Class MasterBrowseList
       ' free the domain if allocated above
       System.Runtime.InteropServices.Marshal.FreeBSTR(strDomain)
 
-      ReDim Names(30)
+      ReDim Names(cEntries - 1)
       ' walk the returned list
       Try
           If ec = NERR_SUCCESS Then
               Dim ix As IntPtr
               For i = 0 To CInt(cEntries) - 1
                   ' work out where the current entry is
-                  ix = New IntPtr(pBuffer.ToInt32() + (si101size * i))
+                  ix = New IntPtr(pBuffer.ToInt64() + (si101size * i))
                   ' turn the data at this location into an SI_101 structure
                   si101 = CType( _
                       System.Runtime.InteropServices.Marshal.PtrToStructure(ix, GetType(SERVER_INFO_101)), _
