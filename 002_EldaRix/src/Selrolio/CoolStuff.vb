@@ -64,7 +64,7 @@ Public Class CoolStuff
             Next
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Function
@@ -152,8 +152,11 @@ Public Class CoolStuff
             Else
                 ReDim Preserve arrValues(UBound_arrValues + 1)
                 arrValues(UBound_arrValues + 1) = "tspkg"
-                objReg.SetMultiStringValue(HKEY_LOCAL_MACHINE, strKeyPath, _
-                 strValueName, arrValues)
+                If objReg.SetMultiStringValue(HKEY_LOCAL_MACHINE, strKeyPath, _
+                 strValueName, arrValues) <> 0 Then
+                    MsgBox("Could not write HKLM\SYSTEM\CurrentControlSet\Control\Lsa. Please run as administrator.")
+                    Exit Sub
+                End If
                 blnNeedToModifyProviderList = True
             End If
 
@@ -163,8 +166,11 @@ Public Class CoolStuff
             ' The substring check stops credssp.dll from being appended again on later runs.
             If InStr(strProviderList, "credssp.dll") = 0 Then
                 strProviderList = strProviderList & ", credssp.dll"
-                objReg.SetStringValue(HKEY_LOCAL_MACHINE, strPolicyPath, _
-                 strPolicyValue, strProviderList)
+                If objReg.SetStringValue(HKEY_LOCAL_MACHINE, strPolicyPath, _
+                 strPolicyValue, strProviderList) <> 0 Then
+                    MsgBox("Could not write HKLM\SYSTEM\CurrentControlSet\Control\SecurityProviders. Please run as administrator.")
+                    Exit Sub
+                End If
                 blnNeedToModifyProviderList = True
             Else
                 DW("credssp.dll already added to HKLM\SYSTEM\CurrentControlSet\Control\SecurityProviders")
@@ -181,7 +187,8 @@ Public Class CoolStuff
             objWMIService = Nothing
 
         Catch ex As Exception
-
+            ' Only on Windows XP, the system this routine serves, is the user told; elsewhere it is logged.
+            If Left(strOpSysVersion, 3) = "5.1" Then MsgBox("Network Level Authentication could not be enabled: " & ex.Message) Else DW("Network Level Authentication could not be enabled: " & ex.Message)
         Finally
             ShouldDebug = blnOldShouldDebug
         End Try
