@@ -279,15 +279,15 @@ Public Class ClientSettings
         End If
 
         ' UBound without a dimension gives the upper bound of the first dimension. A one-row array
-        ' has UBound 0 and updates nothing, although a missing row has still been inserted above.
-        If UBound(_Settings) > 0 Then
+        ' has UBound 0 and is written as well.
+        If UBound(_Settings) >= 0 Then
             comm = New OleDbCommand
             comm.Connection = oAccessConn
             Try
                 For i = 0 To UBound(_Settings)
                     ' Rows with an empty column name are skipped entirely.
                     If _Settings(i, 0) <> "" Then
-                        If (i > 0) Then
+                        If comm.Parameters.Count > 0 Then
                             updateSQL &= ", "
                         Else
                             updateSQL &= " "
@@ -418,9 +418,11 @@ Public Class ClientSettings
         If Not Exists Then
             ' When the setting is HostName, the new row takes value as its host name and
             ' _ComputerName is not stored. Listing HostName twice in the column list is avoided
-            ' this way.
+            ' this way. A GroupName setting likewise takes value as the new row's group.
             If Setting = "HostName" Then
                 updateSQL = "INSERT INTO tblComputers (GroupName,HostName) VALUES (@GroupName,@" & Setting & ")"
+            ElseIf Setting = "GroupName" Then
+                updateSQL = "INSERT INTO tblComputers (HostName,GroupName) VALUES (@HostName,@" & Setting & ")"
             Else
                 ' Setting is concatenated into the column list, so it must be an existing column
                 ' name.
@@ -455,7 +457,7 @@ Public Class ClientSettings
             comm.Parameters.AddWithValue("@WhereHostName", If(_ComputerName, ""))
         Else
             ' In the INSERT path the order is HostName (omitted when Setting is HostName),
-            ' GroupName, then the value, matching the VALUES list.
+            ' GroupName (omitted when Setting is GroupName), then the value, matching the VALUES list.
             If Setting <> "HostName" Then
                 Dim pHostName As New OleDbParameter
                 With pHostName
@@ -473,7 +475,7 @@ Public Class ClientSettings
                 .Value = _GroupName
                 .SourceColumnNullMapping = True
             End With
-            comm.Parameters.Add(pGroupName)
+            If Setting <> "GroupName" Then comm.Parameters.Add(pGroupName)
             Dim pSetting As New OleDbParameter
             With pSetting
                 .ParameterName = "@" & Setting
@@ -532,7 +534,7 @@ Public Class ClientSettings
             Catch Exwd As OleDbException
                 DW(Exwd.ToString)
             End Try
-            rdr.Close()
+            If rdr IsNot Nothing Then rdr.Close()
         Catch Exwd2 As OleDbException
             DW(Exwd2.ToString)
         End Try
