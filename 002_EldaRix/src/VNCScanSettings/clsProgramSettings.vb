@@ -1714,6 +1714,8 @@ Public Class clsProgramSettings
                 End If
             Catch ex As Exception
 
+            Finally
+                regKey.Close()
             End Try
 
 
@@ -1868,6 +1870,7 @@ Public Class clsProgramSettings
             End If
 
             dr.Close()
+            dbcon.Close()
         Else
 
             Dim tmp_Settings As New clsXML.Settings("Test", PS.GroupsPath)
