@@ -33,12 +33,18 @@ Public Class frmSendNote
             objMail.Body = "Message is from " & txtEmailAddress.Text & vbCrLf & vbCrLf & txtNote.Text
 
 
+            Dim sent As Boolean = False
             Try
                 out = New Net.Mail.SmtpClient("smtp.helpdesk.example")
                 out.Send(objMail)
+                sent = True
             Catch ex As Exception
                 MsgBox("Could not send email.  Error: " & ex.ToString)
+            Finally
+                objMail.Dispose()
+                If out IsNot Nothing Then out.Dispose()
             End Try
+            If sent Then out_SendCompleted(out, New System.ComponentModel.AsyncCompletedEventArgs(Nothing, False, Nothing))
 
         End If
     End Sub
