@@ -10,6 +10,7 @@ Public Class frmServiceStart
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        tmStatus.SynchronizingObject = Me
 
     End Sub
 
@@ -67,15 +68,15 @@ Public Class frmServiceStart
 
     Sub StartService(ByVal CompName As String)
         MyComputer = CompName
+        Label1.Text = "Starting the VNCScan service on " & MyComputer & " ...."
+        ProgressBar.Minimum = 0
+        ProgressBar.Maximum = 60
         Dim startit As New System.Threading.Thread(AddressOf Me.StartThread)
         startit.Start()
     End Sub
 
     Private Sub StartThread()
         Me.Role = "start"
-        Label1.Text = "Starting the VNCScan service on " & MyComputer & " ...."
-        ProgressBar.Minimum = 0
-        ProgressBar.Maximum = 60
         tmStatus.Interval = 500
         tmStatus.Enabled = True
         Try
@@ -93,6 +94,7 @@ Public Class frmServiceStart
             End If
 
         Catch e As Exception
+            tmStatus.Enabled = False
             RaiseEvent NewMessage(e.Message & "-------" & vbCrLf & e.ToString)
             MyBase.Visible = False
         End Try
@@ -101,15 +103,15 @@ Public Class frmServiceStart
 
     Public Sub StopService(ByVal compname As String)
         MyComputer = compname
+        Label1.Text = "Stopping the VNCScan service on " & MyComputer & " ...."
+        ProgressBar.Minimum = 0
+        ProgressBar.Maximum = 60
         Dim stopit As New System.Threading.Thread(AddressOf Me.StopThread)
         stopit.Start()
     End Sub
 
     Private Sub StopThread()
         Me.Role = "stop"
-        Label1.Text = "Stopping the VNCScan service on " & MyComputer & " ...."
-        ProgressBar.Minimum = 0
-        ProgressBar.Maximum = 60
         tmStatus.Interval = 500
         tmStatus.Enabled = True
 
@@ -123,6 +125,7 @@ Public Class frmServiceStart
                 MyBase.Dispose()
             End If
         Catch exc As Exception
+            tmStatus.Enabled = False
             ' Errors whose text contains "The pipe has been ended" are not shown, but the form is
             ' still hidden.
             If InStr(exc.ToString, "The pipe has been ended") < 1 Then
