@@ -132,11 +132,10 @@ Public Class clsClientListComputers
                 Dim u As Integer = 0
                 While (r.Read)
                     ee = New Entry
-                    ' In this branch only ComputerName is filled from the HostName column, and
-                    ' Entry.HostName stays Nothing.
+                    ' In this branch ComputerName and HostName are both filled from the HostName column.
                     t.Add(r("HostName").ToString)
                     ee.ComputerName = r("HostName").ToString
-                    ee.ComputerName = r("HostName").ToString
+                    ee.HostName = r("HostName").ToString
                     ' Each column is read in its own Try, so a missing column or a failed
                     ' conversion leaves only that field at its default and the rest still load.
                     Try
@@ -222,6 +221,8 @@ Public Class clsClientListComputers
             Else
                 'no rows returned
             End If
+            r.Close()
+            oAccessConn.Close()
         Else
             ' XMLFileName is set only here and in GetComputersList. SaveDocument and the
             ' SaveSettingStr methods write to it, so one of these must run first.
@@ -267,7 +268,7 @@ Public Class clsClientListComputers
                             ee.Online = CBool(v)
                         End If
                     Catch ex As Exception
-                        MsgBox(ex)
+                        MsgBox(ex.Message)
                     End Try
                     l.Add(ee)
                 Catch ex As Exception
@@ -312,7 +313,7 @@ Public Class clsClientListComputers
                     ee = New Entry
                     t.Add(r("HostName").ToString)
                     ee.ComputerName = r("HostName").ToString
-                    ee.ComputerName = r("HostName").ToString
+                    ee.HostName = r("HostName").ToString
                     Try
                         ee.Comment = r("Comments").ToString
                     Catch ex As Exception
@@ -394,6 +395,8 @@ Public Class clsClientListComputers
             Else
                 'no rows returned
             End If
+            r.Close()
+            oAccessConn.Close()
         Else
             XMLFileName = GetClientsPath() & "\" & MyGroup & ".xml"
             _OpenXMLFile()
@@ -432,7 +435,7 @@ Public Class clsClientListComputers
                             ee.Online = CBool(v)
                         End If
                     Catch ex As Exception
-                        MsgBox(ex)
+                        MsgBox(ex.Message)
                     End Try
                     l.Add(ee)
                 Catch ex As Exception
@@ -463,9 +466,11 @@ Public Class clsClientListComputers
 
             m_xmlDocument = New XmlDocument
 
-            m_xmlDocument.Load(oStreamReader)
-
-            oStreamReader.Close()
+            Try
+                m_xmlDocument.Load(oStreamReader)
+            Finally
+                oStreamReader.Close()
+            End Try
             oStreamReader = Nothing
         Catch ex As Exception
             Debug.WriteLine("Settings Constructor Error: " & ex.ToString)
@@ -511,8 +516,8 @@ Public Class clsClientListComputers
 
 
     ''' <summary>
-    ''' The array is sized to all Section nodes, but only non-empty names are stored. For example, 3
-    ''' sections with one empty name give {"A", "B", Nothing}.
+    ''' Only non-empty names are stored, and the array is trimmed to them. For example, 3
+    ''' sections with one empty name give {"A", "B"}.
     ''' </summary>
     Public Function GetSectionNames() As String()
 
@@ -534,6 +539,7 @@ Public Class clsClientListComputers
                     i += 1
                 End If
             Next oNode
+            ReDim Preserve SectionNames(i - 1)
         End If
 
 
@@ -652,7 +658,7 @@ Public Class clsClientListComputers
 
 
     ''' <summary>
-    ''' Writes the in-memory document to XMLFileName; save errors are ignored.
+    ''' Writes the in-memory document to XMLFileName; save errors are shown in a message box.
     ''' </summary>
     Public Sub SaveDocument()
 
@@ -660,7 +666,7 @@ Public Class clsClientListComputers
         Try
             m_xmlDocument.Save(XMLFileName)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
