@@ -36,13 +36,17 @@ Public Class clsFindUser
 
     Public Function LocateUser() As String()
         Dim tmparr As String()
+        Dim found As New System.Collections.Generic.List(Of String)
 
         'For each computer in mComputers, collect the usernames logged on
         For x = 0 To UBound(mComputers)
 
             tmparr = WhosLoggedOn(mComputers(x))
+            found.AddRange(tmparr)
 
         Next
+
+        Return found.ToArray()
 
     End Function
 
@@ -74,6 +78,7 @@ Public Class clsFindUser
 
                     rsid = strdirs(i)
                     'Translate the sid and assign the results to result.
+                    result = ""
                     Try
                         result = MBC.Security.SidTranslator.GetName(rsid)
                     Catch ex As Exception
@@ -89,6 +94,8 @@ Public Class clsFindUser
 
         Catch ex As Exception
 
+        Finally
+            If r IsNot Nothing Then r.Close()
         End Try
 
         Return resarray
