@@ -11,6 +11,9 @@ Public Class clsNetworkManagement
     Private Force As Boolean
     Private WaitTime As Integer
     Private WithEvents WaitTimer As New Timers.Timer
+    Private UseGivenCredentials As Boolean
+    Private GivenUser As String
+    Private GivenPass As String
 
     Public Property ForceReboot() As Boolean
         Get
@@ -90,6 +93,7 @@ Public Class clsNetworkManagement
     ''' </summary>
     Public Sub Reboot()
         If WaitTime > 0 Then
+            UseGivenCredentials = False
             WaitTimer.Interval = WaitTime
             WaitTimer.Start()
         Else
@@ -129,6 +133,9 @@ Public Class clsNetworkManagement
                     ' Win32Shutdown flags: 2 (reboot) plus 4 (force) gives 6.
                     oInputArgs(0) = "6"
                     oInputArgs(1) = "0"
+                Else
+                    oInputArgs(0) = "2"
+                    oInputArgs(1) = "0"
                 End If
 
                 Servic.InvokeMethod("Win32Shutdown", oInputArgs)
@@ -141,6 +148,9 @@ Public Class clsNetworkManagement
 
     Public Sub Reboot(username As String, password As String)
         If WaitTime > 0 Then
+            UseGivenCredentials = True
+            GivenUser = username
+            GivenPass = password
             WaitTimer.Interval = WaitTime
             WaitTimer.Start()
         Else
@@ -155,6 +165,7 @@ Public Class clsNetworkManagement
         oConnectOptions = New ConnectionOptions()
         Dim namespace2 As String = "\\" & ComputerName & "\root\cimv2"
         Dim UserPass As String() = GetUserName(SelectedGroup, ComputerName)
+        If Not Username = "" Then UserPass = New String() {Username, Password}
         Dim UserName2, Password2 As String
         'Pass your user id/password
         If Not UserPass(0) = "" And Not UserPass(1) = "" Then
@@ -183,6 +194,7 @@ Public Class clsNetworkManagement
                 Servic.InvokeMethod("Reboot", oInputArgs)
             Next
         Catch excp As Exception
+            MsgBox(excp.Message)
         End Try
     End Sub
 
@@ -190,7 +202,11 @@ Public Class clsNetworkManagement
         ' Timers.Timer repeats by default, so it is stopped first to act only once per Reboot
         ' call.
         WaitTimer.Stop()
-        Reboot2()
+        If UseGivenCredentials Then
+            Reboot2(GivenUser, GivenPass)
+        Else
+            Reboot2()
+        End If
     End Sub
 
 End Class
