@@ -75,8 +75,11 @@ Public Class clsXML
             Try
                 Dim xmlTextReader As New Xml.XmlTextReader(XMLFileName)
                 m_xmlDocument = New Xml.XmlDocument
-                m_xmlDocument.Load(xmlTextReader)
-                xmlTextReader.Close()
+                Try
+                    m_xmlDocument.Load(xmlTextReader)
+                Finally
+                    xmlTextReader.Close()
+                End Try
                 xmlTextReader = Nothing
             Catch ex As Exception
                 Debug.WriteLine("Settings Constructor Error: " & ex.ToString)
@@ -91,7 +94,7 @@ Public Class clsXML
         End Function
         ''' <summary>
         ''' Names are placed inside single quotes in the XPath, so a name containing an apostrophe
-        ''' makes the query throw and this returns Nothing, not NOTFOUND. The first matching Key at
+        ''' makes the query throw and this returns NOTFOUND. The first matching Key at
         ''' any depth in the section wins.
         ''' </summary>
         Private Function _GetSetting(ByVal SectionName As String, ByVal KeyName As String) As String
@@ -110,11 +113,12 @@ Public Class clsXML
                     Return NOTFOUND
                 End If
 
-                ' A Key without a Value attribute throws here, and the result is Nothing.
+                ' A Key without a Value attribute throws here, and the result is NOTFOUND.
                 _GetSetting = xmlNode.Attributes("Value").Value
                 xmlNode = Nothing
                 sectionNode = Nothing
             Catch ex As Exception
+                Return NOTFOUND
             End Try
         End Function
         ''' <summary>
@@ -212,7 +216,7 @@ Public Class clsXML
                     xmlNodeList = sectionNode.SelectNodes("descendant::Key")
 
                     If Not xmlNodeList Is Nothing Then
-                        ReDim GetSettingAll(xmlNodeList.Count, 2)
+                        ReDim GetSettingAll(xmlNodeList.Count - 1, 1)
                         ' values refers to the same array as the result, so the writes below fill
                         ' the returned array.
                         Dim values As String(,) = GetSettingAll
@@ -262,6 +266,10 @@ Public Class clsXML
         ''' Unsaved changes are not written here; call SaveDocument first.
         ''' </summary>
         Public Sub Dispose()
+            If Not SaveTimer Is Nothing Then
+                SaveTimer.Stop()
+                SaveTimer.Dispose()
+            End If
             Me.Finalize()
         End Sub
         ''' <summary>
