@@ -22,6 +22,8 @@ Public Class dlgNewGroupsPath
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            Browser.Dispose()
         End Try
     End Sub
 End Class
