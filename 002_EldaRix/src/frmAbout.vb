@@ -6,8 +6,10 @@ Public Class frmAbout
         Me.lblVersion.Text = "Build " & Application.ProductVersion
         Dim reg As RegistryKey
         reg = Registry.CurrentUser.CreateSubKey("Software\vncscan")
+        reg.Close()
         Dim Settings As clsXML.Settings
         reg = Registry.CurrentUser.CreateSubKey("Software\vncscan")
+        reg.Close()
         Settings = New clsXML.Settings("VNCScan", SettingsPath)
 
         Try
