@@ -68,7 +68,7 @@ Public Class frmAddCommand
 
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
         End If
         ' Runs on Cancel too, rebuilding the list from the file.
@@ -96,8 +96,13 @@ Public Class frmAddCommand
                     CC.SaveSettingStr(dlgNew.CommandName, "Command", dlgNew.CommandLine)
                     CC.SaveSettingStr(dlgNew.CommandName, "Folder", dlgNew.Subfolder)
                     CC.SaveSettingStr(dlgNew.CommandName, "commandwindowopen", dlgNew.KeepOpen.ToString)
+                    If org <> dlgNew.CommandName Then
+                        CC.DeleteKey(org, "Name")
+                        CC.DeleteKey(org, "Command")
+                        CC.DeleteKey(org, "commandwindowopen")
+                    End If
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
 
