@@ -63,8 +63,9 @@ Partial Public Class frmCompanyManager
         End If
     End Sub
     Private Sub InfoClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cInfo.Closed
+        Dim LastCompany As String = MyCompany
         FillCompanies()
-        SelectCompany(MyCompany)
+        SelectCompany(LastCompany)
     End Sub
     Private Sub cmbCompany_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCompany.SelectedIndexChanged
         MyCompany = cmbCompany.Text
@@ -196,7 +197,7 @@ Partial Public Class frmCompanyManager
             ' With nothing selected this throws, nothing is deleted, and the list is still
             ' refilled.
             PS = New VNCScanSettings.Users(lstUsers.SelectedItems(0).Text, MyCompany)
-            For X = 0 To lstUsers.SelectedItems.Count
+            For X = 0 To lstUsers.SelectedItems.Count - 1
                 PS.DeleteUser(lstUsers.SelectedItems(X).Text)
             Next
         Catch ex As Exception
@@ -205,9 +206,7 @@ Partial Public Class frmCompanyManager
         FillUserList()
     End Sub
     Private Sub ImportUsers(ByVal DomainName As String)
-        ' Under On Error Resume Next, an attribute missing from a result throws at Item(0), and
-        ' only that statement is skipped.
-        On Error Resume Next
+        ' An attribute missing from a result is read as an empty string.
         If MyCompany = "" Then MyCompany = cmbCompany.Text
         If MyCompany = "" Then
             MsgBox("Please fill in a company name before importing users.")
@@ -216,13 +215,16 @@ Partial Public Class frmCompanyManager
         Domain = DomainName
         Dim DomainPath As String = "LDAP://" & DomainName
         Dim entry As New DirectoryEntry(DomainPath)
+        Dim objSearcher As DirectorySearcher = Nothing
+        Dim AllResults As SearchResultCollection = Nothing
+        Try
         ' Stored credentials are used only when both the name and the password are set. Otherwise
         ' the bind uses the current Windows account.
         If PS.WindowsUserName <> "" And PS.WindowsPassword <> "" Then
             entry.Username = PS.WindowsUserName
             entry.Password = Decrypt(PS.WindowsPassword, PS.WindowsUserName)
         End If
-        Dim objSearcher As New DirectorySearcher(entry)
+        objSearcher = New DirectorySearcher(entry)
         Dim Results As SearchResult
         ' Matching objectCategory as well as objectClass keeps computer accounts out, since their
         ' objectClass also includes user.
@@ -246,31 +248,50 @@ Partial Public Class frmCompanyManager
         Dim DomainArray() As String
         Dim D As String
         ' One Users object serves every result and only its properties are set here.
-        For Each Results In objSearcher.FindAll
-            ' Entries with an empty account name are skipped.
-            If Results.Properties("sAMAccountName").Item(0) <> "" Then
-                User.UserName = Results.Properties("sAMAccountName").Item(0)
+        AllResults = objSearcher.FindAll
+        For Each Results In AllResults
+            Try
+            ' Entries with an empty account name are skipped; a user that cannot be stored is logged
+            ' and the import goes on with the next.
+            If FirstValue(Results, "sAMAccountName") <> "" Then
+                User.UserName = FirstValue(Results, "sAMAccountName")
                 With User
                     .Company = MyCompany
-                    .Department = Results.Properties("department").Item(0)
-                    .Description = Results.Properties("description").Item(0)
-                    .EmailAddress = Results.Properties("mail").Item(0)
-                    .FirstName = Results.Properties("givenName").Item(0)
-                    .Initials = Results.Properties("initials").Item(0)
-                    .LastName = Results.Properties("sn").Item(0)
-                    .Notes = Results.Properties("notes").Item(0)
-                    .Telephone = Results.Properties("telephoneNumber").Item(0)
-                    .Title = Results.Properties("title").Item(0)
-                    .UserName = Results.Properties("sAMAccountName").Item(0)
-                    D = Results.Properties("userPrincipalName").Item(0)
+                    .Department = FirstValue(Results, "department")
+                    .Description = FirstValue(Results, "description")
+                    .EmailAddress = FirstValue(Results, "mail")
+                    .FirstName = FirstValue(Results, "givenName")
+                    .Initials = FirstValue(Results, "initials")
+                    .LastName = FirstValue(Results, "sn")
+                    .Notes = FirstValue(Results, "notes")
+                    .Telephone = FirstValue(Results, "telephoneNumber")
+                    .Title = FirstValue(Results, "title")
+                    .UserName = FirstValue(Results, "sAMAccountName")
+                    D = FirstValue(Results, "userPrincipalName")
                     If InStr(D, "@") Then
                         DomainArray = Split(D, "@")
                         .Domain = DomainArray(1)
                     End If
                 End With
             End If
+            Catch ex As Exception
+                DW("Importing a user from " & DomainName & ": " & ex.Message)
+            End Try
         Next
+        Catch ex As Exception
+            MsgBox("Failed to import users from " & DomainName & "." & vbCrLf & vbCrLf & ex.Message)
+        Finally
+            If AllResults IsNot Nothing Then AllResults.Dispose()
+            If objSearcher IsNot Nothing Then objSearcher.Dispose()
+            entry.Dispose()
+        End Try
     End Sub
+    Private Function FirstValue(ByVal Result As SearchResult, ByVal Name As String) As String
+        If Result.Properties.Contains(Name) AndAlso Result.Properties(Name).Count > 0 Then
+            Return CStr(Result.Properties(Name).Item(0))
+        End If
+        Return ""
+    End Function
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Close()
