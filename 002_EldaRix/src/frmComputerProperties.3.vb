@@ -25,8 +25,7 @@ Partial Public Class frmComputerProperties
 
             If NewComputer = False Then 'set captions/caption bar
                 Text = _ComputerName & " properties (" & _ScanName & ")"
-                Dim MyThread As New Thread(AddressOf FillValues)
-                MyThread.Start()
+                FillValues()
 
             Else
                 Text = "New Computer for " & _ScanName
@@ -70,6 +69,7 @@ Partial Public Class frmComputerProperties
         For i = 0 To UBound(fi)
             Dim ico As New Drawing.Icon(fi(i).FullName)
             LargeImageList.Images.Add(ico)
+            ico.Dispose()
         Next i
 
         IconCount = UBound(fi)
@@ -146,6 +146,7 @@ Partial Public Class frmComputerProperties
         For i = 0 To UBound(fi)
             Dim ico As New Drawing.Icon(fi(i).FullName)
             LargeImageList.Images.Add(ico)
+            ico.Dispose()
         Next i
         IconCount = UBound(fi)
         lblPreview.ImageList = LargeImageList
@@ -402,7 +403,8 @@ Partial Public Class frmComputerProperties
 
         If txtRDPLogin.Text <> "" And txtRDPPassword.Text <> "" Then
             mComputer.TS_Password(txtHostName.Text, m_CurrScanName) = Encrypt(txtRDPPassword.Text, txtRDPLogin.Text)
-
+        Else
+            mComputer.TS_Password(txtHostName.Text, m_CurrScanName) = ""
         End If
 
         mComputer.TS_Resolution(txtHostName.Text, m_CurrScanName) = TrackBar1.Value
