@@ -37,7 +37,7 @@ Public Class frmConnectStatusOld
         GroupName = _GroupName
         CheckFirst = _CheckFirst
         _IPAddress = IPAddress
-        If IPAddress = "" Then _IPAddress = HostName
+        If IPAddress = "" Then _IPAddress = _HostName
         _PortNumber = PortNum
         _TimeOut = TimeOut
         Dim cS As New Selrolio.CoolStuff
@@ -157,10 +157,11 @@ Public Class frmConnectStatusOld
                 Catch ex As Exception
 
                 End Try
+                If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close)) Else Me.Close()
             Catch ex As Exception
                 MsgBox("Failed to connect.  Error: " & ex.Message)
                 cLog.DisconnectAction(HostName, GroupName, StartTime)
-                Me.Close()
+                If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close)) Else Me.Close()
             End Try
         Catch ex As Exception
 
