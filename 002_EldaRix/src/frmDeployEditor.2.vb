@@ -15,7 +15,7 @@ Partial Public Class frmDeployEditor
         PushPathFolder = System.IO.Path.GetDirectoryName(PS.PushPath)
 
         ' A blank name exits before anything is written. If creating the folder fails, the error
-        ' is only logged and saving continues into that folder.
+        ' is logged and shown and the save stops.
         If MyProfileName <> "" Then 'We have a valid profile name to try to create
             MyProfileFolder = AllProfilesFolder & "\" & MyProfileName 'Append the profile name to the root profile folder name
             Try
@@ -24,6 +24,7 @@ Partial Public Class frmDeployEditor
                 End If
             Catch ex As Exception
                 DW("Error creating " & MyProfileFolder & ": " & ex.ToString)
+                MsgBox("I'm sorry, the profile folder " & MyProfileFolder & " could not be created: " & ex.Message) : Exit Sub
             End Try
         Else
             MsgBox("I'm sorry, you need to enter a profile name to continue.") : Exit Sub
@@ -313,7 +314,7 @@ Partial Public Class frmDeployEditor
                             If System.IO.File.Exists(CryptoPath) Then
                                 Dim startfolder As String = ""
                                 Try
-                                    Process.Start(CryptoPath, "-k " & PushPathFolder & "\ultra\rc4.key")
+                                    Process.Start(CryptoPath, "-k """ & PushPathFolder & "\ultra\rc4.key""").WaitForExit()
                                     If File.Exists(PushPathFolder & "\ultra\rc4.key") Then
                                         Try
                                             ' The copy replaces any rc4.key already in the startup
@@ -376,13 +377,14 @@ Partial Public Class frmDeployEditor
                 If Flavor = "UltraVNC" Or Flavor = "UltraVNC 1.1.8" Then ini.AddToINI("admin", "CaptureAlphaBlending", "1", UltraIni)
 
             Catch ex As Exception
-
+                Throw
             End Try
         Catch ex As Exception
-
+            DW("Error saving profile settings: " & ex.ToString)
+            MsgBox("Some profile settings could not be saved: " & ex.Message)
         End Try
-        ' The empty Catch blocks above mean a failure partway through still reaches CreateProfile
-        ' with whatever was written so far. Only a blank profile name keeps the form open.
+        ' A failure partway through is logged and shown; the profile is still created from what
+        ' was written so far. Only a blank profile name keeps the form open.
         CreateProfile()
         Me.Close()
     End Sub
