@@ -140,7 +140,7 @@ Partial Public Class frmDeployEditor
                         ' The original content is kept and the block is appended after it.
                         ' WriteLine adds one more line break at the end.
                         AppendStr = CustomRegStr & vbCrLf
-                        AppendStr = AppendStr & "[HKEY__CURRENT_USER\SOFTWARE\orl\winvnc3\default]" & vbCrLf
+                        AppendStr = AppendStr & "[HKEY_CURRENT_USER\SOFTWARE\orl\winvnc3\default]" & vbCrLf
                         AppendStr = AppendStr & """DSMPlugin""=hex:6d,73,72,63,34,70,6c,75,67,69,6e,5f,6e,6f,72,65,67,2e,64,73,6d,\" & vbCrLf
                         AppendStr = AppendStr & "   00,00,00,00,00,00,00,00,b0,fd,7f,fc,07,30,c0,14,9c,6c,f7,cf,cb,44,80,00,a0,\" & vbCrLf
                         AppendStr = AppendStr & "   fd,7f,00,00,00,00,00,00,00,00,00,a0,fd,7f,88,81,14,fd,01,51,a7,fd,00,00,00,\" & vbCrLf
@@ -170,7 +170,7 @@ Partial Public Class frmDeployEditor
                 ' same block.
                 Dim MyStr As String = "REGEDIT4" & vbCrLf & vbCrLf
 
-                MyStr = MyStr & "[HKEY__CURRENT_USER\SOFTWARE\orl\winvnc3\default]" & vbCrLf
+                MyStr = MyStr & "[HKEY_CURRENT_USER\SOFTWARE\orl\winvnc3\default]" & vbCrLf
                 MyStr = MyStr & """DSMPlugin""=hex:6d,73,72,63,34,70,6c,75,67,69,6e,5f,6e,6f,72,65,67,2e,64,73,6d,\" & vbCrLf
                 MyStr = MyStr & "   00,00,00,00,00,00,00,00,b0,fd,7f,fc,07,30,c0,14,9c,6c,f7,cf,cb,44,80,00,a0,\" & vbCrLf
                 MyStr = MyStr & "   fd,7f,00,00,00,00,00,00,00,00,00,a0,fd,7f,88,81,14,fd,01,51,a7,fd,00,00,00,\" & vbCrLf
@@ -381,9 +381,9 @@ Partial Public Class frmDeployEditor
 
         MsgBox("You may be prompted for authentication from UAC so that the registry access can happen", MsgBoxStyle.Information)
         Try
-            ' Runs without waiting. The batch file is rewritten below, and only the second Shell
-            ' waits for its batch to finish.
-            Shell(My.Computer.FileSystem.SpecialDirectories.Temp & "\vncscan.cmd", AppWinStyle.Hide)
+            ' Waits for this batch to finish before the batch file is rewritten below; the second
+            ' Shell also waits for its batch to finish.
+            Shell(My.Computer.FileSystem.SpecialDirectories.Temp & "\vncscan.cmd", AppWinStyle.Hide, True)
         Catch ex As Exception
 
         End Try
