@@ -9,6 +9,8 @@ Partial Public Class frmDeployEditor
     Inherits System.Windows.Forms.Form
 
 #Region "Variables"
+    Private vncTabPage3 As TabPage
+    Private vncTabPage4 As TabPage
 #End Region
 #Region "Registry Connection Writing"
     ''' <summary>
@@ -52,7 +54,7 @@ Partial Public Class frmDeployEditor
                     settingsBatFile.WriteLine(pathCommand)
                     ' The pushvnc4 dump goes to its own file, tmp2.tmp, which later becomes
                     ' vnc4.ini, not machine.ini.
-                    pathCommand = """" & RegDirPath & """" & " \registry\machine\software\vncscan\pushvnc4 >> """ & Application.UserAppDataPath & "\tmp2.tmp" & """"
+                    pathCommand = """" & RegDirPath & """" & " \registry\machine\software\vncscan\pushvnc4 > """ & Application.UserAppDataPath & "\tmp2.tmp" & """"
                     settingsBatFile.WriteLine(pathCommand)
                     settingsBatFile.Flush()
                     settingsBatFile.Close()
@@ -75,6 +77,9 @@ Partial Public Class frmDeployEditor
 
                 End Try
 
+            Else
+                DW("RegDir not found at " & RegDirPath)
+                Exit Sub
             End If
             Try
 
@@ -340,34 +345,45 @@ Partial Public Class frmDeployEditor
                 lblUltraVNC.Visible = True
                 ' Tabs are addressed by index 3 and 4, so reordering the tab pages changes which
                 ' pages these cases toggle.
-                Tabs.TabPages(3).Hide()
-                Tabs.TabPages(4).Hide()
+                SetVersionTabs(False, False)
             Case "TightVNC"
                 lblTightVNC.Visible = False
                 lblUltraVNC.Visible = True
-                Tabs.TabPages(3).Hide()
-                Tabs.TabPages(4).Show()
+                SetVersionTabs(False, True)
             Case "UltraVNC"
                 lblTightVNC.Visible = True
                 lblUltraVNC.Visible = False
-                Tabs.TabPages(3).Show()
-                Tabs.TabPages(4).Hide()
+                SetVersionTabs(True, False)
             Case "UltraVNC 1.1.8"
                 lblTightVNC.Visible = True
                 lblUltraVNC.Visible = False
-                Tabs.TabPages(3).Show()
-                Tabs.TabPages(4).Hide()
+                SetVersionTabs(True, False)
             Case "Legacy TightVNC"
                 lblTightVNC.Visible = False
                 lblUltraVNC.Visible = True
-                Tabs.TabPages(3).Hide()
-                Tabs.TabPages(4).Show()
+                SetVersionTabs(False, True)
             Case "Legacy UltraVNC"
                 lblTightVNC.Visible = True
                 lblUltraVNC.Visible = False
-                Tabs.TabPages(3).Show()
-                Tabs.TabPages(4).Hide()
+                SetVersionTabs(True, False)
         End Select
+    End Sub
+
+    Private Sub SetVersionTabs(ByVal showPage3 As Boolean, ByVal showPage4 As Boolean)
+        If vncTabPage3 Is Nothing Then
+            vncTabPage3 = Tabs.TabPages(3)
+            vncTabPage4 = Tabs.TabPages(4)
+        End If
+        Tabs.TabPages.Remove(vncTabPage3)
+        Tabs.TabPages.Remove(vncTabPage4)
+        Dim index As Integer = 3
+        If showPage3 Then
+            Tabs.TabPages.Insert(index, vncTabPage3)
+            index = 4
+        End If
+        If showPage4 Then
+            Tabs.TabPages.Insert(index, vncTabPage4)
+        End If
     End Sub
 
     Private Sub connections_txtJavaPort_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles connections_txtJavaPort.TextChanged
