@@ -218,7 +218,7 @@ Partial Public Class frmDeployEditor
             'pointer and keyboard
             inputs_chkAcceptPointerEvents.Checked = CBool(SettingsFile.GetSettingStr("Settings", "AcceptPointerEvents", "False"))
             inputs_chkAcceptKeyboard.Checked = CBool(SettingsFile.GetSettingStr("Settings", "AcceptKeyboard", "False"))
-            inputs_chkAcceptClipboard.Checked = CBool(SettingsFile.GetSettingStr("Settings", "AcceptKeyboard", "False"))
+            inputs_chkAcceptClipboard.Checked = CBool(SettingsFile.GetSettingStr("Settings", "AcceptClipboard", "False"))
             inputs_chkSendClipboard.Checked = CBool(SettingsFile.GetSettingStr("Settings", "SendClipboard", "False"))
             inputs_chkAffectScreenSaver.Checked = CBool(SettingsFile.GetSettingStr("Settings", "AffectScreenSaver", "False"))
             inputs_chkDisableServerInputs.Checked = CBool(SettingsFile.GetSettingStr("Settings", "DisableLocalInputs", "False"))
