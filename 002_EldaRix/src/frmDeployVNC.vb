@@ -328,7 +328,9 @@ Public Class frmDeployVNC
 
         Else
             Try
-                IP = Selrolio.CoolStuff.ResolveToHostName(mc)
+                For Each addr As System.Net.IPAddress In System.Net.Dns.GetHostAddresses(mc)
+                    If addr.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork Then IP = addr.ToString() : Exit For
+                Next
                 Dim mymac As Object = GetMac(IP)
                 sc.IPAddress(mc, Groupname) = IP
                 sc.Mac(mc, Groupname) = mymac
@@ -390,18 +392,19 @@ Public Class frmDeployVNC
             End Try
 
             Try
-                ' CreateSubKey opens the key, or creates it if missing. A missing service
-                ' therefore leaves ImagePath as Nothing, which equals "" in VB, so the next
-                ' service name is tried.
-                RegKey = myRegKey.CreateSubKey("SYSTEM\CurrentControlSet\Services\WinVNC")
+                ' OpenSubKey returns Nothing for a missing key, so GetValue throws and path
+                ' stays Nothing, which equals "" in VB, so the next service name is tried.
+                RegKey = myRegKey.OpenSubKey("SYSTEM\CurrentControlSet\Services\WinVNC")
                 path = RegKey.GetValue("ImagePath")
+                RegKey.Close()
             Catch ex As Exception
                 Dim errstr As String = ex.ToString
             End Try
             If path = "" Then
                 Try
-                    RegKey = myRegKey.CreateSubKey("SYSTEM\CurrentControlSet\Services\tvnserver")
+                    RegKey = myRegKey.OpenSubKey("SYSTEM\CurrentControlSet\Services\tvnserver")
                     path = RegKey.GetValue("ImagePath")
+                    RegKey.Close()
                 Catch ex As Exception
                     Dim errstr As String = ex.ToString
                 End Try
@@ -410,26 +413,30 @@ Public Class frmDeployVNC
 
             If path = "" Then
                 Try
-                    RegKey = myRegKey.CreateSubKey("SYSTEM\CurrentControlSet\Services\WinVNC4")
+                    RegKey = myRegKey.OpenSubKey("SYSTEM\CurrentControlSet\Services\WinVNC4")
                     path = RegKey.GetValue("ImagePath")
+                    RegKey.Close()
                 Catch ex As Exception
                 End Try
             End If
             If path = "" Then
                 Try
-                    RegKey = myRegKey.CreateSubKey("SYSTEM\CurrentControlSet\Services\winvnc.exe")
+                    RegKey = myRegKey.OpenSubKey("SYSTEM\CurrentControlSet\Services\winvnc.exe")
                     path = RegKey.GetValue("ImagePath")
+                    RegKey.Close()
                 Catch ex As Exception
                 End Try
             End If
 
             If path = "" Then
                 Try
-                    RegKey = myRegKey.CreateSubKey("SYSTEM\CurrentControlSet\Services\uvnc_service")
+                    RegKey = myRegKey.OpenSubKey("SYSTEM\CurrentControlSet\Services\uvnc_service")
                     path = RegKey.GetValue("ImagePath")
+                    RegKey.Close()
                 Catch ex As Exception
                 End Try
             End If
+            myRegKey.Close()
 
             If path = "" Then
                 Try
@@ -493,9 +500,11 @@ Public Class frmDeployVNC
                 ' Files\UltraVNC\winvnc.exe once the switch and quotes are removed.
                 path = Trim(path)
                 Dim DriveLetter As String
-                DriveLetter = Strings.Left(path, 1)
-                path = Replace(path, Strings.Left(path, 2), "")
-                path = "\\" & sServer & "\" & DriveLetter & "$" & path
+                If Strings.Left(path, 2) <> "\\" Then
+                    DriveLetter = Strings.Left(path, 1)
+                    path = Replace(path, Strings.Left(path, 2), "")
+                    path = "\\" & sServer & "\" & DriveLetter & "$" & path
+                End If
 
                 ' If the converted path does not exist, two fixed install locations are tried
                 ' before giving up with nothing recorded.
@@ -719,7 +728,7 @@ Public Class frmDeployVNC
     Private Sub cmdRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemove.Click
         Dim o As Object
         Try
-            For Each o In lstSelected.SelectedItems
+            For Each o In New ArrayList(lstSelected.SelectedItems)
                 lstSelected.Items.Remove(o)
             Next
         Catch ex As Exception
