@@ -18,12 +18,36 @@ Public Class frmDownloadpsexec
     Private Sub WizardPage1_NextButtonClick(ByVal sender As Object, ByVal e As ActiproSoftware.Wizard.WizardPageCancelEventArgs) Handles WizardPage1.NextButtonClick
         Dim thread As New Threading.Thread(AddressOf DownloadFile)
         thread.Start()
-        WizardPage2.FinishButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.True
-        WizardPage2.BackButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.True
+        WizardPage2.FinishButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.False
+        WizardPage2.BackButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.False
 
     End Sub
     Private Sub DownloadProgress(ByVal bytesRead As Integer, ByVal totalBytes As Integer)
+        If Me.InvokeRequired Then
+            Me.Invoke(New RJH.Utils.WebDownload.DownloadProgressHandler(AddressOf DownloadProgress), New Object() {bytesRead, totalBytes})
+            Return
+        End If
         lststatus.Items.Item(4) = "Downloading: " & bytesRead & " bytes..."
+    End Sub
+
+    Private Delegate Sub StatusDelegate(ByVal text As String)
+
+    Private Sub AddStatus(ByVal text As String)
+        If lststatus.InvokeRequired Then
+            lststatus.Invoke(New StatusDelegate(AddressOf AddStatus), New Object() {text})
+            Return
+        End If
+        lststatus.Items.Add(text)
+    End Sub
+
+    Private Sub DownloadFinished()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf DownloadFinished))
+            Return
+        End If
+        WizardPage2.FinishButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.Default
+        WizardPage2.CancelButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.True
+        WizardPage2.BackButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.True
     End Sub
 
     Private Sub DownloadCompleted(ByVal dataDownloaded As Byte())
@@ -31,10 +55,10 @@ Public Class frmDownloadpsexec
     End Sub
     Private Sub DownloadFile()
         Try
-            lststatus.Items.Add("Notice: this process will not complete if you are")
-            lststatus.Items.Add("behind a proxy server.  If so, please download")
-            lststatus.Items.Add("it from http://www.northwind.example/vncscan")
-            lststatus.Items.Add("Downloading file...")
+            AddStatus("Notice: this process will not complete if you are")
+            AddStatus("behind a proxy server.  If so, please download")
+            AddStatus("it from http://www.northwind.example/vncscan")
+            AddStatus("Downloading file...")
 
             'Setup the downloader
             Dim myWebDownload As RJH.Utils.WebDownload.WebDownload
@@ -44,28 +68,28 @@ Public Class frmDownloadpsexec
             Dim progressHandler As RJH.Utils.WebDownload.DownloadProgressHandler = New RJH.Utils.WebDownload.DownloadProgressHandler(AddressOf DownloadProgress)
             Dim completeHandler As RJH.Utils.WebDownload.DownloadCompleteHandler = New RJH.Utils.WebDownload.DownloadCompleteHandler(AddressOf DownloadCompleted)
 
-            lststatus.Items.Add("Downloading: ")
+            AddStatus("Downloading: ")
             Dim bytFile As Byte()
             bytFile = myWebDownload.Download("http://www.northwind.example/psexec.exe", progressHandler)
 
             Dim fsSave As New FileStream(Application.StartupPath & "\psexec.exe", FileMode.Create)
             fsSave.Write(bytFile, 0, bytFile.Length)
             fsSave.Close()
-            lststatus.Items.Add("Download completed!")
+            AddStatus("Download completed!")
 
             Try
                 Dim PsexecPath As String = Replace(PS.PushPath, "vnc7.cmd", "")
-                lststatus.Items.Add("Placing files...")
-                File.Copy(Application.StartupPath & "\psexec.exe", PsexecPath & "utils\psexec.exe")
+                AddStatus("Placing files...")
+                File.Copy(Application.StartupPath & "\psexec.exe", PsexecPath & "utils\psexec.exe", True)
             Catch ex As Exception
-                lststatus.Items.Add(ex.Message)
+                AddStatus(ex.Message)
             End Try
 
-            lststatus.Items.Add("Finished!")
-            WizardPage2.FinishButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.Default
-            WizardPage2.CancelButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.True
+            AddStatus("Finished!")
+            DownloadFinished()
         Catch ex As Exception
             MsgBox(ex.ToString)
+            DownloadFinished()
         End Try
 
 
