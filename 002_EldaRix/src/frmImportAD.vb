@@ -25,7 +25,7 @@ Public Class frmImportAD
 
     Private Sub cmdApplyDomain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApplyDomain.Click
 
-        Flasher = New Timers.Timer
+        If Flasher Is Nothing Then Flasher = New Timers.Timer
         ' The button caption doubles as the state: "Fetch" starts a search, any other caption asks
         ' the running search to stop.
         If cmdApplyDomain.Text = "Fetch" Then
@@ -88,7 +88,13 @@ Public Class frmImportAD
         Flasher.Interval = 2000
         Flasher.Start()
         lblStatus.Visible = True
-        For Each rst In srch.FindAll()
+        Err.Clear()
+        Dim results As System.DirectoryServices.SearchResultCollection = srch.FindAll()
+        If Err.Number <> 0 Then
+            MsgBox("The directory could not be read: " & Err.Description)
+            Err.Clear()
+        End If
+        For Each rst In results
             Dim name As String = rst.Properties("Name")(0)
             If name <> "" Then
                 Dim q As New ListViewItem
@@ -105,7 +111,7 @@ Public Class frmImportAD
                     ' not resolved.
                     q.SubItems.Add("0.0.0.0")
                 End If
-                q.SubItems.Add(rst.Properties("description")(0))
+                If rst.Properties.Contains("description") Then q.SubItems.Add(rst.Properties("description")(0)) Else q.SubItems.Add("")
                 lstComputers.Items.Add(q)
                 ' Every fetched computer starts out selected, so all are imported unless the user
                 ' deselects some.
@@ -116,6 +122,9 @@ Public Class frmImportAD
                 Exit For
             End If
         Next
+        results.Dispose()
+        srch.Dispose()
+        entry.Dispose()
         cmdApplyDomain.Text = "Fetch"
         Flasher.Stop()
         lblStatus.Text = "Idle."
@@ -185,7 +194,7 @@ Public Class frmImportAD
             Exit Sub
         End If
         Dim mValue As String
-        Dim c As Integer, IP As String, v As Integer
+        Dim c As Integer, IP As String, v As Integer, failed As Boolean
         For v = 0 To lstComputers.SelectedItems.Count - 1
             c = v
             mValue = lstComputers.SelectedItems(v).Text
@@ -196,12 +205,17 @@ Public Class frmImportAD
             gComputer.IPAddress(mValue, txtGroupName.Text) = lstComputers.SelectedItems(c).SubItems(1).Text
             gComputer.Comments(mValue, txtGroupName.Text) = lstComputers.SelectedItems(c).SubItems(2).Text
             gComputer.ScanName(mValue, txtGroupName.Text) = txtGroupName.Text
+            If Err.Number <> 0 Then
+                AddLog("Could not store " & mValue & ": " & Err.Description)
+                failed = True
+                Err.Clear()
+            End If
         Next
 
         ' Import runs once per wizard; afterwards only Close remains.
         Wizard1.CancelButtonText = "Close"
         Wizard1.FinishButtonEnabled = False
-        AddLog("Finished")
+        If failed Then AddLog("Finished with errors") Else AddLog("Finished")
 
 
     End Sub
