@@ -7,6 +7,7 @@ Public Class frmImportFromGroupsXML
     Dim WithEvents MyGroupSettings As VNCScanSettings.clsGroupSettings
     Dim th As Thread
     Dim IsDomain As Boolean = False
+    Private Delegate Sub StringHandler(ByVal text As String)
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
 
         FindFile.InitialDirectory = PS.SettingsRoot & "\data"
@@ -31,6 +32,10 @@ Public Class frmImportFromGroupsXML
     End Sub
 
     Private Sub MyGroupSettings_ConvertingComputer(ByVal output As String) Handles MyGroupSettings.ConvertingComputer
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New StringHandler(AddressOf MyGroupSettings_ConvertingComputer), output)
+            Return
+        End If
         lstOutput.Items.Add(output)
         ' Keep the newest computer in view.
         If lstOutput.Items.Count > 1 Then
@@ -40,11 +45,19 @@ Public Class frmImportFromGroupsXML
     End Sub
 
     Private Sub MyGroupSettings_ConvertingGroup(ByVal GroupName As String) Handles MyGroupSettings.ConvertingGroup
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New StringHandler(AddressOf MyGroupSettings_ConvertingGroup), GroupName)
+            Return
+        End If
         lblProcessing.Visible = True
         lblProcessing.Text = "Processing " & GroupName
     End Sub
 
     Private Sub MyGroupSettings_FinishedConverting() Handles MyGroupSettings.FinishedConverting
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf MyGroupSettings_FinishedConverting))
+            Return
+        End If
         lblProcessing.Visible = False
         cmdImport.Enabled = True
         Me.Close()
@@ -55,16 +68,18 @@ Public Class frmImportFromGroupsXML
         cmdImport.Enabled = False
         ' The import runs off the UI thread so the window keeps repainting and Cancel stays
         ' clickable.
+        GroupsXML = txtFilePath.Text
         th = New Thread(AddressOf Import)
         th.Start()
 
     End Sub
     Private Sub Import()
-        MyGroupSettings.Groups_XML2MDB(txtFilePath.Text)
+        MyGroupSettings.Groups_XML2MDB(GroupsXML)
     End Sub
 
     Private Sub frmImportFromGroupsXML_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-
+        ' Later events of a running import no longer reach this closed window.
+        MyGroupSettings = Nothing
         Try
             Me.Dispose()
         Catch ex As Exception
@@ -74,9 +89,8 @@ Public Class frmImportFromGroupsXML
     End Sub
 
     Private Sub frmImportFromGroupsXML_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Events from the import thread update these controls directly, so the cross-thread check
-        ' is switched off to stop those updates from throwing.
-        Control.CheckForIllegalCrossThreadCalls = False
+        ' Events from the import thread are passed to the UI thread by their handlers before
+        ' they touch these controls.
         MyGroupSettings = New VNCScanSettings.clsGroupSettings
     End Sub
 
