@@ -17,8 +17,8 @@ Public Class frmImportUsers
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
     End Sub
     ''' <summary>
-    ''' Blocks, pumping messages, until OK or Cancel. Returns "" after Cancel. It does not close the
-    ''' form.
+    ''' Blocks, pumping messages, until OK, Cancel or the window is closed. Returns "" after Cancel
+    ''' or close. It does not close the form.
     ''' </summary>
     Public Function GetDomain() As String
         While Finished = False
@@ -35,5 +35,13 @@ Public Class frmImportUsers
         ' Cleared so GetDomain returns "" on cancel.
         txtDomainController.Text = ""
         Finished = True
+    End Sub
+
+    Private Sub frmImportUsers_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Closing without OK or Cancel is treated as Cancel.
+        If Not Finished Then
+            txtDomainController.Text = ""
+            Finished = True
+        End If
     End Sub
 End Class
