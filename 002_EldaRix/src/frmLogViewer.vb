@@ -51,8 +51,8 @@ Public Class frmLogViewer
         Try
             LogSects = XML.GetSectionNames
             Try
-                ' Cleared only after the section names are read. If that read fails, the previous
-                ' computer's entries stay shown.
+                ' Cleared only after the section names are read. If that read fails, the outer
+                ' handler clears the list instead.
                 lstLogs.Items.Clear()
                 Dim i As Integer
                 Dim tStr As String
@@ -73,8 +73,9 @@ Public Class frmLogViewer
                 Dim temp As String = ex.ToString
                 temp = ""
             End Try
-        Catch
-
+        Catch ex As Exception
+            lstLogs.Items.Clear()
+            MsgBox("Unable to read the log file for " & ComputerName & ": " & ex.Message, MsgBoxStyle.Exclamation, "Error")
         End Try
     End Sub
 
@@ -130,6 +131,7 @@ Public Class frmLogViewer
             End Try
 
         Catch ex As Exception
+            MsgBox("Unable to create the report for " & ComputerName & ": " & ex.Message, MsgBoxStyle.Exclamation, "Error")
         End Try
     End Sub
 
