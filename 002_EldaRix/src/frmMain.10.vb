@@ -10,7 +10,7 @@ Partial Public Class frmMain
         ' The argument is Boolean. 1 converts to True, so each host is also authenticated while
         ' the list is built.
         Dim strComputers As String() = GetSelectedComputers(1)
-        If strComputers.GetLength(0) > 0 Then
+        If strComputers IsNot Nothing AndAlso strComputers.GetLength(0) > 0 Then
             For Each strComputer As String In strComputers
                 ' Skips the Nothing slots that GetSelectedComputers leaves at the end of its
                 ' array.
@@ -31,7 +31,7 @@ Partial Public Class frmMain
     Private Sub mnuStopService_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Clients1_3_2.Click
         MyfrmService = New frmRemoteStart
         Dim strComputers As String() = GetSelectedComputers(1)
-        If strComputers.GetLength(0) > 0 Then
+        If strComputers IsNot Nothing AndAlso strComputers.GetLength(0) > 0 Then
             For Each strComputer As String In strComputers
                 If strComputer <> "" Then
 
@@ -47,6 +47,7 @@ Partial Public Class frmMain
     Private Sub mnuReboot_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Clients1_8.Click
         ' Passing 0 (False) builds the address list without authenticating.
         Dim strComputers As String() = GetSelectedComputers(0)
+        If strComputers Is Nothing Then Exit Sub
         Dim tmpA As New ArrayList(strComputers)
 
         RebootForm = New frmRebootWizard(tmpA)
@@ -149,7 +150,8 @@ Partial Public Class frmMain
                     DeleteGroup(SelectedGroup)
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -513,8 +515,8 @@ Partial Public Class frmMain
                     Catch ex As Exception
                     End Try
                     For i = 0 To lstClients.SelectedItems.Count - 1
-                        ' A host with an empty IP column gets no entry here, so its slot stays
-                        ' Nothing and callers skip it.
+                        ' A host with an empty IP column is returned by its host name, as in the
+                        ' branch below that does not use the IP.
                         If hosts(i).IPAddress <> "" Then
                             ' The IP address is used only when IP use is on globally or for this
                             ' host, and IsRealIP accepts the stored value. Otherwise the host name
@@ -541,6 +543,14 @@ Partial Public Class frmMain
 
                                         mAuth = CType(GlobalAuth(hosts(i).HostName, SelectedGroup), Boolean)
                                     End If
+                                End If
+                            End If
+                        Else
+                            comps(i) = hosts(i).HostName
+                            If sPing(hosts(i).HostName) = True Then
+                                If Authenticate = True Then
+                                    sp1.Text = "Authenticating with " + hosts(i).HostName
+                                    mAuth = CType(GlobalAuth(hosts(i).HostName, SelectedGroup), Boolean)
                                 End If
                             End If
                         End If
