@@ -436,8 +436,8 @@ Public Module Module1
             Dim fromAddress As String = PS.FromAddress
             If fromAddress = "" Then fromAddress = toAddress
             Dim msg As New System.Net.Mail.MailMessage(fromAddress, toAddress)
-            ' What went up or down is read from the current and old values: the scan's callers pass
-            ' online True and "Online" on both paths.
+            ' What went up or down is read from the current and old values, not from online and
+            ' status.
             Dim wentDown As Boolean = (oldVnc And Not vnc) Or (oldRdp And Not rdp) Or (oldOnline And Not vnc And Not rdp)
             Dim wentUp As Boolean = (vnc And Not oldVnc) Or (rdp And Not oldRdp) Or (Not oldOnline And Not wentDown)
             If wentUp Then status = "up" Else If wentDown Then status = "down"

@@ -131,10 +131,10 @@ Partial Public Class frmMain
               If VNC = True Then ConnectToVNC(False, False, Host, mGroupname)
             End If
             ' The flag is cleared only after a connection starts, so it stays armed until VNC is
-            ' seen. If ConnectOnUp is also set, ConnectToVNC runs twice.
+            ' seen. If ConnectOnUp is also set, the connection opened above is used.
             If gComputer.ConnectOnUpOnce(Host, mGroupname) = True Then
               If VNC = True Then
-                ConnectToVNC(False, False, Host, mGroupname)
+                If gComputer.ConnectOnUp(Host, mGroupname) = False Then ConnectToVNC(False, False, Host, mGroupname)
                 gComputer.ConnectOnUpOnce(Host, mGroupname) = False
               End If
             End If
@@ -241,11 +241,11 @@ Partial Public Class frmMain
             If gComputer.EmailOnDown(host, mGroupname) = True Then
               If PS.SMTPUser <> "" And PS.SMTPPassword <> "" Then
                 Try
-                  SendEmail(host, VNC, True, RDP, "Online", PS.SMTPUser, Decrypt(PS.SMTPPassword, PS.SMTPUser), PS.SMTPSSL, PS.SMTPPort, OldVNC, OldRDP, OldOnline, "")
+                  SendEmail(host, VNC, False, RDP, "Offline", PS.SMTPUser, Decrypt(PS.SMTPPassword, PS.SMTPUser), PS.SMTPSSL, PS.SMTPPort, OldVNC, OldRDP, OldOnline, "")
                 Catch ex As Exception
                 End Try
               Else
-                SendEmail(host, VNC, True, RDP, "Online", "", "", PS.SMTPSSL, PS.SMTPPort, OldVNC, OldRDP, OldOnline, "")
+                SendEmail(host, VNC, False, RDP, "Offline", "", "", PS.SMTPSSL, PS.SMTPPort, OldVNC, OldRDP, OldOnline, "")
               End If
             End If
             If gComputer.RunCommandOnDown(host, mGroupname) = True Then
@@ -258,11 +258,11 @@ Partial Public Class frmMain
             If GroupSettings.EmailOnDown(mGroupname) = True Then
               If PS.SMTPUser <> "" And PS.SMTPPassword <> "" Then
                 Try
-                  SendEmail(host, VNC, True, RDP, "Online", PS.SMTPUser, Decrypt(PS.SMTPPassword, PS.SMTPUser), PS.SMTPSSL, PS.SMTPPort, OldVNC, OldRDP, OldOnline, "")
+                  SendEmail(host, VNC, False, RDP, "Offline", PS.SMTPUser, Decrypt(PS.SMTPPassword, PS.SMTPUser), PS.SMTPSSL, PS.SMTPPort, OldVNC, OldRDP, OldOnline, "")
                 Catch ex As Exception
                 End Try
               Else
-                SendEmail(host, VNC, True, RDP, "Online", "", "", PS.SMTPSSL, PS.SMTPPort, OldVNC, OldRDP, OldOnline, "")
+                SendEmail(host, VNC, False, RDP, "Offline", "", "", PS.SMTPSSL, PS.SMTPPort, OldVNC, OldRDP, OldOnline, "")
               End If
             End If
             If GroupSettings.RunCommandOnDown(mGroupname) = True Then
@@ -335,14 +335,14 @@ Partial Public Class frmMain
 
     Else
       'Standard Srt
-      SortBy(e.Column)
+      SortBy(e.Column, True)
 
     End If
     ' The column is saved both globally and for the selected group.
     PS.SortOrder = CStr(e.Column)
     GroupSettings.LastSort(SelectedGroup) = CStr(e.Column)
   End Sub
-  Private Sub SortBy(ByVal column As Integer)
+  Private Sub SortBy(ByVal column As Integer, Optional ByVal Toggle As Boolean = False)
     ' Determine whether the ListView is showing the Details view.
     If lstClients.View <> View.Details Then
       Debug.WriteLine("Info: The ColumnClick sort code only works if .View=View.Details.")
@@ -357,6 +357,7 @@ Partial Public Class frmMain
     End If
     c.CultureInfoName = "iv"
     ' Configure the ListViewItemComparer object
+    Dim sameColumn As Boolean = (c.Column = column AndAlso lstClients.ListViewItemSorter Is c)
     c.Column = column
     ' Detect the type of column content
     c.ColumnType = c.DetectColumnType(lstClients, column)
@@ -366,9 +367,12 @@ Partial Public Class frmMain
       c.CompareMethod = CompareMethod.Text
     End If
     c.CompareFromLeftToDiff = False
-    ' Toggle sort order
-    c.InvertSortOrder()
-    c.SortOrder = SortOrder.Ascending
+    ' Toggle sort order on a second click of the same column; a refill keeps the order
+    If Not sameColumn Then
+      c.SortOrder = SortOrder.Ascending
+    ElseIf Toggle Then
+      c.InvertSortOrder()
+    End If
     ' Use the new sorter
     If lstClients.ListViewItemSorter Is Nothing Then
       lstClients.ListViewItemSorter = c
