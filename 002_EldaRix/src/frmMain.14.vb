@@ -171,6 +171,7 @@ Partial Public Class frmMain
                 GroupSettings.PortNum(DomainName) = "5900"
             End If
         End If
+        dlg.Dispose()
         FillDomains()
     End Sub
 
@@ -530,9 +531,10 @@ Partial Public Class frmMain
         Dim L As SaveListView.ListViewSettings = Nothing
         Try
             Dim formatter As System.Runtime.Serialization.IFormatter = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Dim stream As System.IO.Stream = New System.IO.FileStream(System.Windows.Forms.Application.StartupPath & "\ListViewSettings.config", System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
-            L = CType(formatter.Deserialize(stream), SaveListView.ListViewSettings)
-            stream.Close()
+            Using stream As System.IO.Stream = New System.IO.FileStream(System.Windows.Forms.Application.StartupPath & "\ListViewSettings.config", System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
+                L = CType(formatter.Deserialize(stream), SaveListView.ListViewSettings)
+                stream.Close()
+            End Using
             ' The format is applied only after the whole file has been read and the stream closed.
             L.RestoreFormat(Me.lstClients)
         Catch ex As Exception
