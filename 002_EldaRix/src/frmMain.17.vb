@@ -99,10 +99,11 @@ Partial Public Class frmMain
                 Dim sp As String
                 Dim Port As String
                 Try
-                    ' If encryption throws, sp stays unassigned and that is what gets written as
-                    ' the password below.
+                    ' If encryption throws, no shortcut is written for this computer.
                     sp = strEncPass(vp.Password, False)
                 Catch ex As Exception
+                    MsgBox("The password for " & tmpComputer & " could not be prepared, so no shortcut was created for it.")
+                    Continue For
                 End Try
                 Port = gComputer.PortNum(tmpComputer, Groupname)
                 If Port = "" Then Port = "5900"
@@ -505,6 +506,7 @@ Partial Public Class frmMain
                                 ' holds the name.
                                 Mac = clsNetwork.clsStuff.GetMac(LVI.SubItems(1).Text)
                             Catch ex As Exception
+                                Mac = "00-00-00-00-00-00"
                             End Try
 
                             ' An all-zero MAC from the lookup means it could not be resolved, so
