@@ -44,21 +44,21 @@ Partial Public Class frmMain
 
           ' Each lookup step has its own Try so that an unresolvable name does not stop the loop.
           ' The computer is still stored, and strStringIP is left Nothing.
-          Dim oIP As IPHostEntry
+          Dim oIP As IPHostEntry = Nothing
           Try
             oIP = Dns.GetHostByName(sComputer)
           Catch ex As Exception
 
           End Try
 
-          Dim oAddList() As IPAddress
+          Dim oAddList() As IPAddress = Nothing
 
           Try
             oAddList = oIP.AddressList()
           Catch ex As Exception
 
           End Try
-          Dim strStringIP As String
+          Dim strStringIP As String = Nothing
 
           Try
             ' Only the first resolved address is kept. A host with several addresses is stored
@@ -75,10 +75,10 @@ Partial Public Class frmMain
           Try
             ' The search is rooted at the picked object's own path, so the subtree normally holds
             ' just that computer.
-            Dim RootEntry As New System.DirectoryServices.DirectoryEntry(obj.Path)
+            Using RootEntry As New System.DirectoryServices.DirectoryEntry(obj.Path)
 
 
-            Dim mySearcher As New System.DirectoryServices.DirectorySearcher()
+            Using mySearcher As New System.DirectoryServices.DirectorySearcher()
             mySearcher.SearchRoot = RootEntry
             mySearcher.Filter = "(&(objectClass=computer)(objectCategory=computer))"
             mySearcher.SearchScope = DirectoryServices.SearchScope.Subtree
@@ -92,14 +92,18 @@ Partial Public Class frmMain
             Catch ex As Exception
             End Try
             Try
-              For Each objComputer As System.DirectoryServices.SearchResult In mySearcher.FindAll
+              Using results As System.DirectoryServices.SearchResultCollection = mySearcher.FindAll
+              For Each objComputer As System.DirectoryServices.SearchResult In results
                 ' A computer without a description throws on Item(0). The inner Catch then leaves
                 ' strComments as it was. If several results come back, the last one wins.
                 strComments = objComputer.Properties("description").Item(0).ToString
               Next
+              End Using
             Catch ex As Exception
 
             End Try
+            End Using
+            End Using
 
           Catch ex As Exception
 
