@@ -365,6 +365,10 @@ Partial Public Class frmMain
                             ConnecttoTelnet()
                         Case "ssh (putty)"
                             ConnectToSSH()
+                        Case "web browser (80)"
+                            ConnectToBrowser(Host, "80")
+                        Case "web browser (443)"
+                            ConnectToBrowser(Host, "443")
                         Case Else
                             Try
                                 RunCustomCommand(GroupSettings.ConnectAction(Group))
@@ -594,7 +598,7 @@ Partial Public Class frmMain
                 End Try
                 DeleteComputers(SelComputers, SelectedGroup)
             Else
-                ReDim SelComputers(500)
+                ReDim SelComputers(TheSelectedItemCount)
                 ' Items are taken from the end because each Remove shrinks SelectedItems. Going
                 ' forward would skip items.
                 For i = TheSelectedItemCount - 1 To 0 Step -1
