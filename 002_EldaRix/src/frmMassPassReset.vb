@@ -30,7 +30,7 @@ Public Class frmMassPassReset
     Try
       WriteLog("Connecting to registry on " & Computer & "...")
       ' A failed connection is reported with a message box and stops this computer. Failures while
-      ' writing the value below are not reported.
+      ' writing the value below are written to the log.
       RHKLM = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, Computer)
     Catch ex As Exception
       MsgBox("Failed to connect to registry on " & Computer & ". Error was: " & ex.Message)
@@ -42,7 +42,10 @@ Public Class frmMassPassReset
       RUKey = RHKLM.CreateSubKey("SOFTWARE\ORL\WinVNC3")
       RUKey.SetValue("Password", Pass)
     Catch ex As Exception
-
+      WriteLog("Failed to write password on " & Computer & ". Error was: " & ex.Message)
+    Finally
+      If RUKey IsNot Nothing Then RUKey.Close()
+      RHKLM.Close()
     End Try
   End Sub
 
