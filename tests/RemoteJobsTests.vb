@@ -86,7 +86,7 @@ Public Class RemoteJobsTests
         Ui(Sub() log.Close())
         Assert.Contains("Service stopped on 127.0.0.1", lines)
         Assert.Contains("Service started on 127.0.0.1", lines)
-        Assert.Contains("Access Denied or no RPC service on " & off, lines)
+        Assert.Contains(lines, Function(l) l.StartsWith("Could not start service.") AndAlso l.Contains("'" & off & "'"))
         Assert.Equal("WinVNC=Running", ServiceState("WinVNC"))
     End Sub
 

@@ -36,8 +36,7 @@ Public Class frmMassRestart
     Private Sub frmMassRestart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Also recomputed on resize, since the column does not follow the docked list's width.
         lstLog.Columns(0).Width = lstLog.Width - 4
-        ' Worker threads call Addtext directly, so cross-thread checks on the controls are turned
-        ' off here.
+        ' Addtext hands worker-thread calls to the UI thread; cross-thread checks stay off as before.
         CheckForIllegalCrossThreadCalls = False
         Me.Text = Now() & " - VNC Service Log"
         ' One-second pause used by RestartThread between the stop and start requests.
@@ -136,6 +135,8 @@ Public Class frmMassRestart
             Else
                 Addtext(2, "Access Denied or no RPC service on " & mComputer)
             End If
+        Finally
+            If mServiceControl IsNot Nothing Then mServiceControl.Dispose()
         End Try
     End Sub
 
@@ -143,14 +144,23 @@ Public Class frmMassRestart
         Role = "start"
         Try
             mServiceControl = New ServiceController("WinVNC", mComputer)
+            If mServiceControl.Status = ServiceControllerStatus.StopPending Then
+                mServiceControl.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
+            End If
             If (mServiceControl.Status = ServiceControllerStatus.Running) = False Then
                 mServiceControl.Start()
                 Addtext(1, "Service started on " & mComputer)
             Else
                 Addtext(2, "Service alread started on " & mComputer)
             End If
-        Catch
-            Addtext(2, "Access Denied or no RPC service on " & mComputer)
+        Catch ex As Exception
+            If InStr(ex.ToString, "The pipe has been ended") < 1 Then
+                Addtext(2, "Could not start service.  " & vbNewLine & "Error is: " & ex.Message)
+            Else
+                Addtext(2, "Access Denied or no RPC service on " & mComputer)
+            End If
+        Finally
+            If mServiceControl IsNot Nothing Then mServiceControl.Dispose()
         End Try
     End Sub
 
@@ -159,6 +169,14 @@ Public Class frmMassRestart
     ''' status. Any other code adds an item with no text.
     ''' </summary>
     Private Sub Addtext(ByVal MessageCode As Integer, ByVal message As String)
+        If lstLog.InvokeRequired Then
+            Try
+                lstLog.Invoke(New Action(Of Integer, String)(AddressOf Addtext), MessageCode, message)
+            Catch ex As Exception
+                ' The log was closed while the thread still runs.
+            End Try
+            Return
+        End If
         Dim mlvi As New ListViewItem
         Select Case MessageCode
             Case 0
