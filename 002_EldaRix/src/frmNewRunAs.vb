@@ -12,9 +12,9 @@ Public Class frmNewRunAs
 
     ''' <summary>
     ''' OK stays enabled only while both passwords are non-empty and equal and a name is entered;
-    ''' this runs only when either password box changes.
+    ''' this runs when the name or either password box changes.
     ''' </summary>
-    Private Sub txtPassword_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPassword.TextChanged, txtPassword2.TextChanged
+    Private Sub txtPassword_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPassword.TextChanged, txtPassword2.TextChanged, txtName.TextChanged
         If ((txtPassword.Text <> "") And (txtPassword2.Text <> "") And (txtPassword.Text = txtPassword2.Text) And (Me.txtName.Text <> "")) Then
             OK_Button.Enabled = True
         Else
