@@ -54,7 +54,10 @@ Public Class frmOutput
 
                 'Open the file for notepad
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
+                Exit Sub
+            Finally
+                If sw IsNot Nothing Then sw.Close()
             End Try
             ' Shell does not wait, so Notepad opens while this window stays usable.
             Shell("notepad.exe """ & FileName & """", AppWinStyle.MinimizedFocus, False)
