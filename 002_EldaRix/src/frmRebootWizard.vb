@@ -71,13 +71,12 @@ Public Class frmRebootWizard
         Dim intCounter As Integer = 0
         Dim NumFailures As Integer = 0
         Try
-            Me.ProgressBar1.Minimum = 0
             ' Value is set to i before each computer, so with 4 computers it goes 0 to 3 and never
             ' reaches Maximum 4.
-            Me.ProgressBar1.Maximum = Computers.Count
+            SetProgressMaximum(Computers.Count)
             For i As Integer = 0 To Computers.Count - 1
                 Try
-                    Me.ProgressBar1.Value = i
+                    SetProgressValue(i)
                 Catch ex As Exception
 
                 End Try
@@ -103,7 +102,7 @@ Public Class frmRebootWizard
                                 DW("Authenticating against " & Computers(i) & " as " & UserName)
                                 ' The result is only logged; a failed check does not stop the
                                 ' reboot attempt.
-                                authok = AuthUser(UserName, Me.txtWinPassword.Text, Computers(i))
+                                authok = AuthUser(UserName, ControlText(Me.txtWinPassword), Computers(i))
                                 DW("Authenticating against " & Computers(i) & ": " & authok.ToString)
                             Catch ex As Exception
 
@@ -159,7 +158,7 @@ Public Class frmRebootWizard
                                 End If
                             Else
                                 'shedjuhl!
-                                Dim _time As String = txthr.Text & ":" & txtMin.Text
+                                Dim _time As String = ControlText(txthr) & ":" & ControlText(txtMin)
                                 If Me.chkShutDown.Checked = True Then
                                     ' Scheduling knows only shutdown or restart; the safe mode
                                     ' setup is not run on this path.
@@ -180,10 +179,41 @@ Public Class frmRebootWizard
 
         End Try
         ' The form closes whatever the outcome; intCounter and NumFailures are not shown anywhere.
-        Me.Close()
+        Try
+            If Me.InvokeRequired Then
+                Me.Invoke(New MethodInvoker(AddressOf Me.Close))
+            Else
+                Me.Close()
+            End If
+        Catch ex As Exception
+            ' The wizard was closed while the reboots ran.
+        End Try
 
 
     End Sub
+    Private Delegate Sub IntSetter(ByVal Value As Integer)
+    Private Delegate Function TextGetter(ByVal c As Control) As String
+    Private Sub SetProgressMaximum(ByVal Value As Integer)
+        If Me.InvokeRequired Then
+            Me.Invoke(New IntSetter(AddressOf SetProgressMaximum), Value)
+        Else
+            Me.ProgressBar1.Minimum = 0
+            Me.ProgressBar1.Maximum = Value
+        End If
+    End Sub
+    Private Sub SetProgressValue(ByVal Value As Integer)
+        If Me.InvokeRequired Then
+            Me.Invoke(New IntSetter(AddressOf SetProgressValue), Value)
+        Else
+            Me.ProgressBar1.Value = Value
+        End If
+    End Sub
+    Private Function ControlText(ByVal c As Control) As String
+        If c.InvokeRequired Then
+            Return CStr(c.Invoke(New TextGetter(AddressOf ControlText), c))
+        End If
+        Return c.Text
+    End Function
     Private Sub PinglaComputer(ByVal ComputerName As String)
         ' The ping window is shown modeless so the wizard stays usable.
         Me.PingWindow = New frmPing(ComputerName, ComputerName, Module1.SelectedGroup)
@@ -193,7 +223,8 @@ Public Class frmRebootWizard
         Try
 
             ' A boot.ini on the remote C$ share is edited; without one (Vista and later) the
-            ' safeboot entry is deleted with bcdedit through the script engine. False is returned.
+            ' safeboot entry is deleted with bcdedit through the script engine and False is
+            ' returned; True once boot.ini and the registry are reset.
             Dim sTargetBootIni As String = "\\" & Computer & "\c$\boot.ini"
             If IO.File.Exists(sTargetBootIni) = True Then
                 Dim bootFile As New IO.FileInfo(sTargetBootIni)
@@ -213,7 +244,7 @@ Public Class frmRebootWizard
 
                         ' The switch is removed together with its leading space, so the line goes
                         ' back to how SetSafemode found it.
-                        oss = Replace(oss, " /safeboot:network", "")
+                        oss = Replace(oss, " /safeboot:network", "", 1, -1, CompareMethod.Text)
                         ini.AddToINI("operating systems", tbd, oss, sTargetBootIni)
                     End If
                 Catch ex As Exception
@@ -228,6 +259,8 @@ Public Class frmRebootWizard
                     reg.DeleteSubKey("System\CurrentControlSet\Control\Safeboot\Network\WinVNC")
                     reg.DeleteSubKey("System\CurrentControlSet\Control\Safeboot\Network\WinVNC4")
                     reg.Flush()
+                    reg.Close()
+                    Return True
                 Catch ex As Exception
                     Return False
                 End Try
@@ -286,13 +319,15 @@ Public Class frmRebootWizard
                         ' Entries under Safeboot\Network let the named services start in safe mode
                         ' with networking. SetNormalReboot deletes only WinVNC and WinVNC4 of
                         ' these.
-                        subKey = reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\winvnc")
-                        subKey = reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\uvnc_service")
-                        subKey = reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\WinVNC")
-                        subKey = reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\WinVNC4")
-                        subKey = reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\rexesvr")
+                        reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\winvnc").Close()
+                        reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\uvnc_service").Close()
+                        reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\WinVNC").Close()
+                        reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\WinVNC4").Close()
+                        reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\rexesvr").Close()
                         subKey = reg.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\winvnc.exe")
                         subKey.Flush()
+                        subKey.Close()
+                        reg.Close()
                     Catch ext As Exception
                         MsgBox("Error setting safe mode: " & ext.Message & vbCrLf & vbCrLf & "You may be able to succeed if you copy " & Application.StartupPath & "\safeboot.exe to the remote computer and execute it manually throught a VNC session." & vbCrLf & vbCrLf & "Likely cause for this error message: Either there is a firewall blocking Windows SMB traffic or you need to put an Administrator username and password valid on the remote computer into the computer or group properties." & vbCrLf & vbCrLf & ext.Message)
                         Return False
@@ -317,10 +352,10 @@ Public Class frmRebootWizard
     Private Function RebootComputer(ByVal ComputerName As String, ByVal Type As Integer) As Boolean
         Dim arguments As String = "shutdown"
         If Me.chkDisplayMessage.Checked = True Then
-            If Me.txtMessage.Text <> "" Then
+            If ControlText(Me.txtMessage) <> "" Then
                 ' Double quotes are stripped so the message cannot close the -c argument early.
                 ' With the box checked but empty, no -c or -t is added.
-                arguments += " -c """ & Replace(Me.txtMessage.Text, """", "") & """ -t " & Me.txtSeconds.Value
+                arguments += " -c """ & Replace(ControlText(Me.txtMessage), """", "") & """ -t " & Me.txtSeconds.Value
             End If
         Else
             arguments += " -t 2"
@@ -352,8 +387,8 @@ Public Class frmRebootWizard
         Dim arguments As String = "AT \\" & ComputerName & " " & _time & " shutdown"
         If Me.chkDisplayMessage.Checked = True Then
 
-            If Me.txtMessage.Text <> "" Then
-                arguments += " -c """ & Replace(Me.txtMessage.Text, """", "") & """ -t " & Me.txtSeconds.Value
+            If ControlText(Me.txtMessage) <> "" Then
+                arguments += " -c """ & Replace(ControlText(Me.txtMessage), """", "") & """ -t " & Me.txtSeconds.Value
             End If
         Else
             arguments += " -t 2"
@@ -454,8 +489,8 @@ Public Class frmRebootWizard
     Private Sub frmRebootWizard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SetAlternateLogon()
         ' Items are added from high to low so the up arrow raises the value; the hour list
-        ' includes 24.
-        For i As Integer = 24 To 0 Step -1
+        ' runs from 23 to 0.
+        For i As Integer = 23 To 0 Step -1
             txthr.Items.Add(i)
         Next
         For i As Integer = 59 To 0 Step -1
