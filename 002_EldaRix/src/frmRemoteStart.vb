@@ -16,6 +16,7 @@ Public Class frmRemoteStart
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+        tmStatus.SynchronizingObject = Me
     End Sub
 
     Private Sub frmRemoteStart_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -58,6 +59,21 @@ Public Class frmRemoteStart
         End If
     End Sub
 
+    Private Sub BeginWait(ByVal text As String)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of String)(AddressOf BeginWait), text)
+            Exit Sub
+        End If
+        Label1.Text = text
+        ProgressBar.Minimum = 0
+        ' 60 steps at 500 ms per tick give the service about 30 seconds to reach the target status
+        ' before the timeout message.
+        ProgressBar.Maximum = 60
+        ProgressBar.Value = 0
+        tmStatus.Interval = 500
+        tmStatus.Enabled = True
+    End Sub
+
     Public Sub StartService(ByVal CompName As String)
         MyComputer = CompName
         ' The work runs on a new thread so the caller returns immediately.
@@ -67,14 +83,7 @@ Public Class frmRemoteStart
 
     Private Sub StartThread()
         Role = "start"
-        Label1.Text = "Starting the VNC service on " + MyComputer + " ...."
-
-        ProgressBar.Minimum = 0
-        ' 60 steps at 500 ms per tick give the service about 30 seconds to reach the target status
-        ' before the timeout message.
-        ProgressBar.Maximum = 60
-        tmStatus.Interval = 500
-        tmStatus.Enabled = True
+        BeginWait("Starting the VNC service on " + MyComputer + " ....")
         Try
             mServiceControl = New System.ServiceProcess.ServiceController("WinVNC", MyComputer)
             mServiceControl.Start()
@@ -82,15 +91,15 @@ Public Class frmRemoteStart
 
         End Try
 
-        ' Both service names are tried and their failures ignored; the timer polls whichever
-        ' controller was assigned last.
+        ' Both service names are tried and their failures ignored; the timer polls the second
+        ' controller only when its start call succeeded.
         Try
-            mServiceControl = New System.ServiceProcess.ServiceController("WinVNC4", MyComputer)
-            mServiceControl.Start()
+            Dim secondControl As New System.ServiceProcess.ServiceController("WinVNC4", MyComputer)
+            secondControl.Start()
+            mServiceControl = secondControl
         Catch ex As Exception
 
         End Try
-        Me.Visible = False
     End Sub
 
     Public Sub StopService(ByVal compname As String)
@@ -101,12 +110,7 @@ Public Class frmRemoteStart
 
     Private Sub StopThread()
         Role = "stop"
-        Label1.Text = "Stopping the VNC service on " + MyComputer + " ...."
-
-        ProgressBar.Minimum = 0
-        ProgressBar.Maximum = 60
-        tmStatus.Interval = 500
-        tmStatus.Enabled = True
+        BeginWait("Stopping the VNC service on " + MyComputer + " ....")
         Try
             mServiceControl = New System.ServiceProcess.ServiceController("WinVNC", MyComputer)
             mServiceControl.Stop()
@@ -121,6 +125,6 @@ Public Class frmRemoteStart
 
         End Try
 
-        Me.Visible = False
+        If Me.InvokeRequired Then Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf Hide))
     End Sub
 End Class
