@@ -8,6 +8,9 @@ Public Class frmRemoteStartups
     ''' Holds only the most recently started load, because each Refresh replaces it.
     ''' </summary>
     Private WithEvents th As System.Threading.Thread
+    Private ReadOnly LoadLock As New Object
+    Private Delegate Sub AddItemDelegate(ByVal Index As Integer, ByVal FileName As String, ByVal Path As String)
+    Private Delegate Sub StatusDelegate(ByVal Text As String)
     Public Property Address() As String
         Get
             Return HostAddress
@@ -38,13 +41,13 @@ Public Class frmRemoteStartups
     ''' key, then each profile's Startup folder.
     ''' </summary>
     Public Sub GetAutoRuns()
-        lstItems.Items.Clear()
-        Me.Text = "Remote AutoRun Editor - " & HostAddress
+        SyncLock LoadLock
+        ResetList()
         Dim RegKey As Microsoft.Win32.RegistryKey
         Dim RKey As Microsoft.Win32.RegistryKey
 
         Try
-            lblStatus.Text = "Connecting to the remote registry service on " & HostAddress
+            SetStatus("Connecting to the remote registry service on " & HostAddress)
             ' If the remote hive cannot be opened, nothing else is read and the status keeps the
             ' connecting message instead of "idle".
             RegKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, HostAddress)
@@ -54,10 +57,10 @@ Public Class frmRemoteStartups
         End Try
 
         Try
-            lblStatus.Text = "Connecting to 'HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Run'"
-            ' CreateSubKey opens the key writable and creates it if absent. If it fails, RKey
+            SetStatus("Connecting to 'HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Run'")
+            ' OpenSubKey opens the key read-only. If it fails or the key is absent, RKey
             ' stays Nothing and the next block lists nothing for the machine.
-            RKey = RegKey.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
+            RKey = RegKey.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
         Catch ex As Exception
             MsgBox("I was unable to connect to '" & "HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Run' on the remote computer." & vbNewLine & vbNewLine & "Error: " & ex.Message, vbOKOnly)
         End Try
@@ -68,7 +71,7 @@ Public Class frmRemoteStartups
             For i As Integer = 0 To UBound(sKeys)
                 Try
                     Dim a As String = RKey.GetValue(sKeys(i))
-                    lblStatus.Text = "Adding " & a
+                    SetStatus("Adding " & a)
                     AddItem(0, "HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Run", a)
                 Catch ex As Exception
 
@@ -78,22 +81,25 @@ Public Class frmRemoteStartups
         Catch ex As Exception
 
         End Try
+        If RKey IsNot Nothing Then RKey.Close()
+        RegKey.Close()
 
         Try
 
             Dim uKey As Microsoft.Win32.RegistryKey
             Dim sKey As Microsoft.Win32.RegistryKey
-            lblStatus.Text = "Connecting to user registry hive..."
+            SetStatus("Connecting to user registry hive...")
             uKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.Users, HostAddress)
             Dim users() As String = uKey.GetSubKeyNames()
             For ui As Integer = 0 To UBound(users)
                 ' Skips the .default profile and the per-user class hives whose names contain
                 ' "Classes". InStr here is case-sensitive.
                 If Not LCase(users(ui)) = ".default" And InStr(users(ui), "Classes") < 1 Then
+                    sKey = Nothing
                     Try
                         Try
-                            lblStatus.Text = "Connecting to HKEY_USERS\" & users(ui)
-                            sKey = uKey.CreateSubKey(users(ui) & "\Software\Microsoft\Windows\CurrentVersion\Run")
+                            SetStatus("Connecting to HKEY_USERS\" & users(ui))
+                            sKey = uKey.OpenSubKey(users(ui) & "\Software\Microsoft\Windows\CurrentVersion\Run")
                         Catch ex As Exception
                             MsgBox("error connecting to " & users(ui) & "\Software\Microsoft\Windows\CurrentVersion\Run" & vbNewLine & ex.ToString)
                         End Try
@@ -105,22 +111,25 @@ Public Class frmRemoteStartups
                             Try
                                 Dim a As String = sKey.GetValue(sKeys(i))
                                 DW("sKeys(i) = " & sKeys(i) & " i = " & i & " a = " & a)
-                                lblStatus.Text = "Adding " & a
+                                SetStatus("Adding " & a)
                                 ' Empty values are not listed for users.
                                 If Not a = "" Then AddItem(0, "HKEY_USERS\" & users(ui) & "\Software\Microsoft\Windows\CurrentVersion\Run", a)
                             Catch ex As Exception
                             End Try
                         Next
                     Catch ex As Exception
+                    Finally
+                        If sKey IsNot Nothing Then sKey.Close()
                     End Try
                 End If
             Next ui
+            uKey.Close()
         Catch ex As Exception
         End Try
 
         ' Only profiles under Documents and Settings on the c$ admin share are scanned.
         Dim ProgFiles As String = "\\" & HostAddress & "\c$\Documents and Settings"
-        lblStatus.Text = "Checking for \\" & HostAddress & "\c$\Documents and Settings"
+        SetStatus("Checking for \\" & HostAddress & "\c$\Documents and Settings")
         If System.IO.Directory.Exists(ProgFiles) Then
             Try
                 Dim di As New System.IO.DirectoryInfo(ProgFiles)
@@ -128,7 +137,7 @@ Public Class frmRemoteStartups
                 Try
                     For i As Integer = 0 To UBound(diar)
                         Try
-                            lblStatus.Text = "Checking for " & diar(i).FullName & "\Start Menu\Programs\Startup"
+                            SetStatus("Checking for " & diar(i).FullName & "\Start Menu\Programs\Startup")
                             If System.IO.Directory.Exists(diar(i).FullName & "\Start Menu\Programs\Startup") Then
                                 Dim Startup As New System.IO.DirectoryInfo(diar(i).FullName & "\Start Menu\Programs\Startup")
                                 Dim Files() As System.IO.FileInfo = Startup.GetFiles()
@@ -136,7 +145,7 @@ Public Class frmRemoteStartups
                                     ' desktop.ini holds Explorer's folder settings and is not a
                                     ' startup program.
                                     If Not LCase(Files(fi).Name) = "desktop.ini" Then
-                                        lblStatus.Text = "Adding " & Files(fi).Name
+                                        SetStatus("Adding " & Files(fi).Name)
                                         AddItem(1, diar(i).FullName & "\Start Menu\Programs\Startup", Files(fi).Name)
                                     End If
                                 Next
@@ -152,7 +161,8 @@ Public Class frmRemoteStartups
 
             End Try
         End If
-        lblStatus.Text = "idle"
+        SetStatus("idle")
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -160,11 +170,32 @@ Public Class frmRemoteStartups
     ''' FileName fills the Started From column and Path fills the Executable Path column.
     ''' </summary>
     Private Sub AddItem(ByVal Index As Integer, ByVal FileName As String, ByVal Path As String)
+        If lstItems.InvokeRequired Then
+            lstItems.Invoke(New AddItemDelegate(AddressOf AddItem), Index, FileName, Path)
+            Exit Sub
+        End If
         Dim lstItem As New ListViewItem
         lstItem.Text = FileName
         lstItem.ImageIndex = Index
         lstItem.SubItems.Add(Path)
         lstItems.Items.Add(lstItem)
+    End Sub
+
+    Private Sub SetStatus(ByVal Text As String)
+        If lblStatus.InvokeRequired Then
+            lblStatus.Invoke(New StatusDelegate(AddressOf SetStatus), Text)
+        Else
+            lblStatus.Text = Text
+        End If
+    End Sub
+
+    Private Sub ResetList()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf ResetList))
+        Else
+            lstItems.Items.Clear()
+            Me.Text = "Remote AutoRun Editor - " & HostAddress
+        End If
     End Sub
 
     Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
@@ -182,6 +213,7 @@ Public Class frmRemoteStartups
                         Try
                             System.IO.File.Delete(lstItems.SelectedItems.Item(i).Text & "\" & lstItems.SelectedItems.Item(i).SubItems.Item(1).Text)
                         Catch ex As Exception
+                            MsgBox("I was unable to remove '" & lstItems.SelectedItems.Item(i).Text & "\" & lstItems.SelectedItems.Item(i).SubItems.Item(1).Text & "' from the remote computer." & vbNewLine & vbNewLine & "Error: " & ex.Message, vbOKOnly)
 
                         End Try
                     Else
@@ -212,6 +244,9 @@ Public Class frmRemoteStartups
                                 RegKey.Flush()
                             Catch ex As Exception
 
+                            Finally
+                                RegKey.Close()
+                                Reg.Close()
                             End Try
                         Catch ex As Exception
 
