@@ -189,17 +189,27 @@ Public Class DeployJobsTests
         Dim kit As String = NewKit()
         Dim pc As String = Unique("pc-j102")
         ShowGroup("J102", pc, "127.0.0.102")
-        Ui(Sub() MainForm.Clients1_2.PerformClick())
-        Dim remove As frmRemove = OpenForms(Of frmRemove)().Single()
-        Ui(Sub()
-               remove.Radio2.Checked = True
-               remove.txtUserName.Text = "OFFICE\admin"
-               remove.txtPassword.Text = "pw102"
-               remove.Button1.PerformClick()
-           End Sub)
-        Dim script As String() = Lines(File.ReadAllText(Path.Combine(kit, "uninst.bat")))
+        ' The login is checked first: the host answers on 445 and shows its admin$ share.
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Parse("127.0.0.102"), 445)
+        listener.Start()
+        Directory.CreateDirectory("/127.0.0.102/admin$")
+        Dim script As String()
+        Try
+            Ui(Sub() MainForm.Clients1_2.PerformClick())
+            Dim remove As frmRemove = OpenForms(Of frmRemove)().Single()
+            Ui(Sub()
+                   remove.Radio2.Checked = True
+                   remove.txtUserName.Text = "OFFICE\admin"
+                   remove.txtPassword.Text = "pw 102"
+                   remove.Button1.PerformClick()
+               End Sub)
+            script = Lines(File.ReadAllText(Path.Combine(kit, "uninst.bat")))
+        Finally
+            listener.Stop()
+            Directory.Delete("/127.0.0.102", True)
+        End Try
         Dim engine As String = Ui(Function() """" & Application.StartupPath & "\" & PS.ScriptEngine & """")
-        Assert.Contains(engine & " \\127.0.0.102 -u OFFICE\admin -p pw102 c:\temp\remove.cmd", script)
+        Assert.Contains(engine & " \\127.0.0.102 -u OFFICE\admin -p ""pw 102"" c:\temp\remove.cmd", script)
         Assert.Contains("call """ & Path.Combine(kit, "vnc7.cmd") & """ 127.0.0.102 /remove", script)
         Assert.Contains("del /q /s ""\\127.0.0.102\c$\Program Files\ultravnc\*.*""", script)
         Assert.Contains("reg delete \\127.0.0.102\HKLM\Software\ultravnc /va /f", script)

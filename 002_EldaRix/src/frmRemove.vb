@@ -71,7 +71,6 @@ Public Class frmRemove
         AdmnUser = Replace(AdmnUser, "<", "^<")
         AdmnUser = Replace(AdmnUser, "&", "^&")
         AdmnUser = Replace(AdmnUser, "%", "%%")
-        txtPassword.Text = AdmnUser
 
         Dim ScriptPath As String = PS.PushPath
         If System.IO.File.Exists(ScriptPath) And System.IO.File.Exists(Replace(ScriptPath, System.IO.Path.GetFileName(ScriptPath), "") & "\common\machine.ini") Then
@@ -109,9 +108,10 @@ Public Class frmRemove
 
                     Else
                         AllTrue = AuthUser(txtUserName.Text, txtPassword.Text, compname)
+                        If AllTrue Then
                         Action = Action & "mkdir \\" & compArg & "\c$\temp" & vbNewLine
                         Action = Action & "copy /y """ & System.IO.Path.GetDirectoryName(PS.PushPath) & "\ultra106\remove.cmd"" \\" & compArg & "\c$\temp\remove.cmd" & vbNewLine
-                        Action = Action & """" & Application.StartupPath & "\" & PS.ScriptEngine & """ \\" & compArg & " -u " & userArg & " -p " & txtPassword.Text & " c:\temp\remove.cmd" & vbNewLine
+                        Action = Action & """" & Application.StartupPath & "\" & PS.ScriptEngine & """ \\" & compArg & " -u " & userArg & " -p """ & Replace(txtPassword.Text, "%", "%%") & """ c:\temp\remove.cmd" & vbNewLine
                         Action = Action & "call """ & ScriptPath & """ " & compArg & " /remove" & vbNewLine
                         Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\Orl\*.*""" & vbNewLine
                         Action = Action & "del /q /s ""\\" & compQuoted & "\c$\Program Files\ultravnc\drivers\*.*""" & vbNewLine
@@ -121,6 +121,7 @@ Public Class frmRemove
                         Action = Action & "del /q /s ""\\" & compQuoted & "\c$\ProgramData\Microsoft\Windows\Start Menu\Programs\UltraVNC\*.*""" & vbNewLine
                         Action = Action & "reg delete \\" & compArg & "\HKLM\Software\orl /va /f" & vbNewLine
                         Action = Action & "reg delete \\" & compArg & "\HKLM\Software\ultravnc /va /f" & vbNewLine
+                        End If
                     End If
                 End If
             Next i
@@ -144,6 +145,7 @@ Public Class frmRemove
         Dim pid As Integer
         Try
             pid = Shell(ScriptDir & "\uninst.bat", AppWinStyle.NormalFocus, True)
+            System.IO.File.Delete(ScriptDir & "\uninst.bat")
         Catch ex As Exception
             Dim errstr As String
             errstr = ex.Message.ToString & vbNewLine
