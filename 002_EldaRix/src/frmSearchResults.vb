@@ -67,8 +67,8 @@ Public Class frmSearchResults
             mSearch = New clsComputerSearcher(MyHostName)
             Results = New ArrayList
             Results = mSearch.FindNow()
-            ' Only the host name search clears the list. When both names are given, user matches
-            ' are added after the host matches.
+            ' The host name search clears the list, and so does a user name search without a host
+            ' name. When both names are given, user matches are added after the host matches.
             lstResults.Items.Clear()
 
             If Results.Count > 0 Then
@@ -113,6 +113,9 @@ Public Class frmSearchResults
 
             ' When both names are given, the box ends up showing the user name.
             txtSearch.Text = UserName
+            If HostName = "" Then
+                lstResults.Items.Clear()
+            End If
 
             uSearch = New clsUserSearcher(UserName)
             Results = New ArrayList
@@ -121,7 +124,7 @@ Public Class frmSearchResults
             If Results.Count > 0 Then
                 For i = 0 To Results.Count - 1
 
-                    ' A failing row is skipped without a message, unlike the host name loop.
+                    ' A failing row is reported with a message, as in the host name loop.
                     Try
 
                         L = New System.Windows.Forms.ListViewItem()
@@ -138,7 +141,8 @@ Public Class frmSearchResults
                         End If
 
                     Catch ex As Exception
-
+                        e = ex
+                        MsgBox("Error: " & e.ToString)
                     End Try
 
 
