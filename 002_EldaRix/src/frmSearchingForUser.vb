@@ -20,6 +20,7 @@ Public Class frmSearchingForUser
     Dim GetComputersDone As Boolean
     Dim Cancel As Boolean
     Dim cl As String
+    Dim connectError As Exception
     Private WithEvents TimeOut As New Timers.Timer
     Dim CheckThread As Threading.Thread
     Dim intTimeOut As Integer
@@ -313,12 +314,15 @@ Public Class frmSearchingForUser
                 myThread = New System.Threading.Thread(AddressOf Connect)
                 ' Connect reads cl, so cl must be set before the thread starts.
                 cl = textPath
+                connectError = Nothing
                 myThread.Start()
                 ' Shell is called without waiting, so this loop only lasts while the viewer
                 ' process is being started.
                 While myThread.ThreadState = Threading.ThreadState.Running
                     Windows.Forms.Application.DoEvents()
                 End While
+                myThread.Join()
+                If connectError IsNot Nothing Then Throw connectError
 
 
             Catch ex As Exception
@@ -332,7 +336,11 @@ Public Class frmSearchingForUser
 
     End Sub
     Private Sub Connect()
-        Shell(cl, AppWinStyle.MinimizedFocus, False)
+        Try
+            Shell(cl, AppWinStyle.MinimizedFocus, False)
+        Catch ex As Exception
+            connectError = ex
+        End Try
         System.Threading.Thread.CurrentThread.Abort()
     End Sub
 
