@@ -5,7 +5,7 @@ Public Class frmSelectProfile
     ''' <summary>
     ''' Reloads the list whenever the editor closes so saved profiles appear.
     ''' </summary>
-    Private Sub Editor_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Editor.FormClosed
+    Private Sub Editor_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
         FillProfiles()
     End Sub
 #End Region
@@ -74,6 +74,7 @@ Public Class frmSelectProfile
             If lstProfiles.SelectedItems.Count > 0 Then
                 ' Only the first selected profile is opened.
                 Editor = New frmDeployEditor(lstProfiles.SelectedItems.Item(0).Text)
+                AddHandler Editor.FormClosed, AddressOf Editor_FormClosed
                 Editor.Visible = True
                 Editor.Show()
             End If
@@ -85,6 +86,7 @@ Public Class frmSelectProfile
     Private Sub cmdNewProfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNewProfile.Click
         Try
             Editor = New frmDeployEditor("")
+            AddHandler Editor.FormClosed, AddressOf Editor_FormClosed
             Editor.Visible = True
             Editor.Show()
         Catch ex As Exception
