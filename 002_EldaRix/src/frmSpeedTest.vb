@@ -75,7 +75,7 @@ Public Class frmSpeedTest
 
                     ' The file opens in append mode, which is why the old file is deleted first.
                     ' Otherwise the read pass would also count lines left by an earlier run.
-                    Dim sw As New StreamWriter(MyFile, True)
+                    Using sw As New StreamWriter(MyFile, True)
 
                     Updater.Start()
 
@@ -86,7 +86,7 @@ Public Class frmSpeedTest
                     ' Each chunk ends with CR LF so that TestRead's ReadLine takes back exactly
                     ' one chunk per line, and both passes count 1024 steps.
                     Dim Chunk As String = New String("x", Size) & Chr(13) & Chr(10) 'Unit of data transfer (Full size of file? **Test with mirrored drives As well.)
-                    TotalSize = Size * Count
+                    TotalSize = CLng(Size) * Count
                     Start = Environment.TickCount
 
                     For X As Integer = 1 To Count
@@ -104,6 +104,7 @@ Public Class frmSpeedTest
 
                     sw.Flush()
                     sw.Close()
+                    End Using
 
 
                 Else
@@ -121,6 +122,8 @@ Public Class frmSpeedTest
 
         Else
             MsgBox("Windows was not detected on the remote computer. Could be a firewall in the way of TCP Port 443?")
+            cmdTest.Text = "Start"
+            GroupBox2.Enabled = True
         End If
 
     End Sub
@@ -142,7 +145,7 @@ Public Class frmSpeedTest
 
             If File.Exists(MyFile) Then
 
-                Dim sr As New StreamReader(MyFile, True)
+                Using sr As New StreamReader(MyFile, True)
                 Dim Size As Integer = 1024 * Val(txtSize.Text) 'In bytes (Kilobytes * 1024 = Bytes)
                 Dim Chunk As String
                 ' The clock restarts here so the download time excludes the upload.
@@ -166,6 +169,7 @@ Public Class frmSpeedTest
                 Loop
 
                 sr.Close()
+                End Using
 
             Else
                 MsgBox("** The remote file doesn't exist or access is denied.")
@@ -187,15 +191,15 @@ Public Class frmSpeedTest
         If Stat = 1 Then
             Try
                 Dim Ticks As Double = Environment.TickCount
-                ' Elapsed is rounded to whole seconds. Before 0.5 s the divisor is 0, the Long
-                ' conversion overflows, and the speed shows 0. After 2.4 s with 5,120 KB sent it
-                ' shows 2,560 KB/Sec.
+                ' The shown time is rounded to whole seconds, but the speed uses the exact elapsed
+                ' time. At 0 s the divisor is 0, the Long conversion overflows, and the speed
+                ' shows 0.
                 Dim Elapsed As Double = Math.Floor(Ticks - Start) / 1000
                 Dim sElapsed As Double = Math.Round(Elapsed, 0)
 
                 Dim BytesSec As Long = 0
                 Try
-                    BytesSec = Transferred / sElapsed
+                    BytesSec = Transferred / Elapsed
                     BytesSec = Convert.ToInt64(Math.Round(BytesSec, 2))
                 Catch ex As Exception
                 End Try
@@ -211,7 +215,7 @@ Public Class frmSpeedTest
 
                 Dim BytesSec As Long = 0
                 Try
-                    BytesSec = Transferred / sElapsed
+                    BytesSec = Transferred / Elapsed
                     BytesSec = Convert.ToInt64(Math.Round(BytesSec, 2))
                 Catch ex As Exception
                 End Try
@@ -236,6 +240,7 @@ Public Class frmSpeedTest
                     ProgressBar1.Maximum = 1024
                     ProgressBar1.Value = 0
                     GroupBox2.Enabled = False
+                    cmdTest.Text = "Stop"
                     Dim TestSpeed As New System.Threading.Thread(AddressOf TestWrite)
                     TestSpeed.Start()
                 Else
