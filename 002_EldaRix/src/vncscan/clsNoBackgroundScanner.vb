@@ -54,7 +54,7 @@ Public Class clsNoBackgroundScanner
                         ' stored address is left as it was.
                         If tmpIPAddress <> tmp3.Item(loopx) Then
                             gComputer.IPAddress(tmp3.Item(loopx), _Group) = tmpIPAddress
-                            RaiseEvent UpdatedIP(tmp3.Item(loopx), tmpIPAddress, _Group, Computers.Item(loopx))
+                            RaiseEvent UpdatedIP(tmp3.Item(loopx), tmpIPAddress, _Group, tmp3.Item(loopx))
                         End If
 
                     Catch ex As Exception
@@ -218,6 +218,7 @@ Public Class clsNoBackgroundScanner
                             End If
 
                         Else
+                            ipadd = gComputer.IPAddress(Computers.Item(loopx), GroupName)
                             vnc = False
                             rdp = False
                             PreAlive = False
