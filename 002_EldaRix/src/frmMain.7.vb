@@ -99,10 +99,9 @@ Partial Public Class frmMain
                     If VNCVer <> "Access Denied" Then
 
                         Try
-                            ' CreateSubKey returns the key, creating it when absent. A missing
-                            ' service therefore gives a Nothing ImagePath, which VB compares equal
-                            ' to "", rather than an exception.
-                            R1 = R2.CreateSubKey("SYSTEM\CurrentControlSet\Services\WinVNC")
+                            ' OpenSubKey returns Nothing for a missing service, so GetValue throws
+                            ' and r keeps its value; a Nothing r compares equal to "" in VB.
+                            R1 = R2.OpenSubKey("SYSTEM\CurrentControlSet\Services\WinVNC")
                             r = R1.GetValue("ImagePath")
                         Catch e0 As Exception
                             Dim ErrText As String = e0.ToString
@@ -110,14 +109,14 @@ Partial Public Class frmMain
 
 
                         Try
-                            R1 = R2.CreateSubKey("SYSTEM\CurrentControlSet\Services\tvnservice")
+                            R1 = R2.OpenSubKey("SYSTEM\CurrentControlSet\Services\tvnservice")
                             r = R1.GetValue("ImagePath")
                         Catch e9 As Exception
                             Dim ErrText As String = e9.ToString
                         End Try
 
                         Try
-                            R1 = R2.CreateSubKey("SYSTEM\CurrentControlSet\Services\tvnserver")
+                            R1 = R2.OpenSubKey("SYSTEM\CurrentControlSet\Services\tvnserver")
                             r = R1.GetValue("ImagePath")
                         Catch e9 As Exception
                             Dim ErrText As String = e9.ToString
@@ -128,7 +127,7 @@ Partial Public Class frmMain
                         ' wins.
                         If r = "" Then
                             Try
-                                R1 = R2.CreateSubKey("SYSTEM\CurrentControlSet\Services\WinVNC4")
+                                R1 = R2.OpenSubKey("SYSTEM\CurrentControlSet\Services\WinVNC4")
                                 r = R1.GetValue("ImagePath")
                             Catch e1 As Exception
                             End Try
@@ -137,12 +136,13 @@ Partial Public Class frmMain
 
                         If r = "" Then
                             Try
-                                R1 = R2.CreateSubKey("SYSTEM\CurrentControlSet\Services\winvnc.exe")
+                                R1 = R2.OpenSubKey("SYSTEM\CurrentControlSet\Services\winvnc.exe")
                                 r = R1.GetValue("ImagePath")
                             Catch e2 As Exception
                             End Try
 
                         End If
+                        R2.Close()
 
 
                         If r = "" Then
@@ -209,8 +209,10 @@ Partial Public Class frmMain
                             ' "C:\Program Files\UltraVNC\winvnc.exe" on host PC1 becomes
                             ' "\\PC1\C$\Program Files\UltraVNC\winvnc.exe". The drive letter is
                             ' taken from the first character.
-                            r = Replace(r, Microsoft.VisualBasic.Left(r, 2), "")
-                            r = "\\" & Address & "\" & dd & "$" & r
+                            If Microsoft.VisualBasic.Left(r, 2) <> "\\" Then
+                                r = Replace(r, Microsoft.VisualBasic.Left(r, 2), "")
+                                r = "\\" & Address & "\" & dd & "$" & r
+                            End If
 
                             If File.Exists(r) = True Then
                                 Dim myVersion As FileVersionInfo
