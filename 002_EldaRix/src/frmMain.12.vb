@@ -213,9 +213,8 @@ Partial Public Class frmMain
                     Dim defaultBootLoader As String = ini.GetFromINI("default", "boot loader", "", BootFile)
                     Dim softwareDefault As String = ini.GetFromINI(defaultBootLoader, "operating systems", "", BootFile)
                     If InStr(LCase(softwareDefault), "/safeboot:network") <> 0 Then
-                        ' Detection ignores case, but removal matches only the exact lowercase
-                        ' text with its leading space, as the safe-mode command appends it.
-                        softwareDefault = Replace(softwareDefault, " /safeboot:network", "")
+                        ' The switch is removed with its leading space, in any letter case.
+                        softwareDefault = Replace(softwareDefault, " /safeboot:network", "", 1, -1, CompareMethod.Text)
                     End If
                     ini.AddToINI("operating systems", defaultBootLoader, softwareDefault, BootFile)
                 Catch ex As Exception
