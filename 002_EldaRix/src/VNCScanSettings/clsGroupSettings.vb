@@ -441,9 +441,8 @@ B:
         Dim myParam() As OleDbParameter
 
         ' UBound of a two-dimensional array returns the upper bound of the first dimension. An
-        ' array with a single row (UBound 0) issues no UPDATE, although the group row is still
-        ' created above.
-        If UBound(_Settings) > 0 Then
+        ' array with a single row (UBound 0) is written as well.
+        If UBound(_Settings) >= 0 Then
             ReDim myParam(UBound(_Settings))
             Dim command As New OleDbCommand
             command.Connection = oAccessConn
@@ -451,7 +450,7 @@ B:
 
             For i = 0 To UBound(_Settings)
                 If _Settings(i, 0) <> "" Then
-                    If i > 0 Then
+                    If command.Parameters.Count > 0 Then
                         sql = sql & ", "
                     Else
                         sql = sql & " "
