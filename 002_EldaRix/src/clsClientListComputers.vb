@@ -78,7 +78,7 @@ Public Class clsClientListComputers
             For Each dr In dt.Rows
                 ee = New Entry
                 ee.ComputerName = dr("HostName").ToString
-                ee.ComputerName = dr("HostName").ToString
+                ee.HostName = dr("HostName").ToString
                 ee.Comment = dr("Comments").ToString
                 ee.FoundVNC = dr("FoundVNC").ToString
                 ee.HasRDP = dr("HasRDP").ToString

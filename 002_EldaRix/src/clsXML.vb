@@ -148,9 +148,8 @@ Public Class clsXML
             Dim sectionNodes As Xml.XmlNodeList = _
                 m_xmlDocument.SelectNodes("//Section")
             If Not sectionNodes Is Nothing Then
-                ' The array is sized for every section, so skipped names leave Nothing at the end:
-                ' 3 sections with one empty name give 3 slots, the last Nothing. No sections give
-                ' an empty array.
+                ' Only non-empty names are kept, and the array is trimmed to them: 3 sections with
+                ' one empty name give 2 slots. No sections give an empty array.
                 ReDim GetSectionNames(sectionNodes.Count - 1)
                 Dim names As String() = GetSectionNames
                 For Each node In sectionNodes
@@ -159,6 +158,7 @@ Public Class clsXML
                         i = i + 1
                     End If
                 Next
+                ReDim Preserve GetSectionNames(i - 1)
             End If
             node = Nothing
             sectionNodes = Nothing

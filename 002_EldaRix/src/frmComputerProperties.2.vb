@@ -18,12 +18,7 @@ Partial Public Class frmComputerProperties
 
         NewComputer = True
         mComputer = New VNCScanSettings.ClientSettings
-        ' A new Thread is a foreground thread unless IsBackground is set. If FillScripts is still
-        ' running, the process stays alive after the dialog closes.
-        Dim th As New Threading.Thread(AddressOf FillScripts)
-        ' The constructor returns without waiting for FillScripts, so the form can appear before
-        ' it finishes.
-        th.Start()
+        FillScripts()
     End Sub
 
 #End Region
