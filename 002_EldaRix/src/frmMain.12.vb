@@ -235,6 +235,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             Exit Sub
         End Try
+        If pcNames Is Nothing Then Exit Sub
         ' The form gets its own list built from the selected names.
         Dim pcNamesA As New ArrayList(pcNames)
         Dim NewPasswordForm As New frmVNCPasswordWizard(pcNamesA)

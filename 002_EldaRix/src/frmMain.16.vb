@@ -613,6 +613,7 @@ Partial Public Class frmMain
     Private Sub SpeedTestToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpeedTestToolStripMenuItem.Click
         ' Only the first selected computer is speed tested.
         Dim cName() As String = GetSelectedComputers(True)
+        If cName Is Nothing Then Exit Sub
         Dim sf As New frmSpeedTest2(cName(0))
         sf.Show()
     End Sub

@@ -334,6 +334,7 @@ Partial Public Class frmMain
         ' Empty entries in the returned array are skipped; each computer gets its own snapshot
         ' window.
         Comp = GetSelectedComputers(True)
+        If Comp Is Nothing Then Exit Sub
         For t = 0 To UBound(Comp)
             If Comp(t) <> "" Then
                 Dim CaptureForm As New frmSnapShot(Comp(t), Groupname)
@@ -403,6 +404,7 @@ Partial Public Class frmMain
                 Groupname = SelectedGroup
                 Dim Comp() As String
                 Comp = GetSelectedComputers(True)
+                If Comp Is Nothing Then Exit Sub
                 For t = 0 To UBound(Comp)
                     If Comp(t) <> "" Then
                         Dim CaptureForm As New frmSnapShot(Comp(t), Groupname)
@@ -414,7 +416,9 @@ Partial Public Class frmMain
                 GroupPropertiesForm.Show()
             Case "Reboot Computer"
 
-                Dim StringArrayToList As New ArrayList(GetSelectedComputers(False))
+                Dim RebootComputers As String() = GetSelectedComputers(False)
+                If RebootComputers Is Nothing Then Exit Sub
+                Dim StringArrayToList As New ArrayList(RebootComputers)
                 RebootForm = New frmRebootWizard(StringArrayToList)
                 RebootForm.Show()
             Case "Computer Properties"

@@ -683,6 +683,7 @@ Partial Public Class frmMain
         Dim s As Integer
 
         Dim cp() As String = GetSelectedComputers(True)
+        If cp Is Nothing Then Exit Sub
 
 
         For s = 0 To UBound(cp)

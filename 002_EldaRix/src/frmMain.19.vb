@@ -165,6 +165,7 @@ Partial Public Class frmMain
     Dim Ctr As Integer
     Dim SnapShot As frmSnapShot
     Dim Computers() As String = GetSelectedComputers(True)
+    If Computers Is Nothing Then Exit Sub
     For Ctr = 0 To UBound(Computers)
       If Not Computers(Ctr) = "" Then
         SnapShot = New frmSnapShot(Computers(Ctr), thisGroup)
@@ -175,6 +176,7 @@ Partial Public Class frmMain
 
   Private Sub ButtonItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonItem2.Click
     Dim thiscomputers() As String = GetSelectedComputers(True)
+    If thiscomputers Is Nothing Then Exit Sub
     Dim Speed As New frmSpeedTest2(thiscomputers(0))
     Speed.Show()
   End Sub
@@ -445,6 +447,7 @@ Partial Public Class frmMain
 
   Private Sub cmdReboot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReboot.Click
     Dim tComputers() As String = GetSelectedComputers(False)
+    If tComputers Is Nothing Then Exit Sub
     Dim arrComputers As New ArrayList(tComputers)
     RebootForm = New frmRebootWizard(arrComputers)
     RebootForm.Show()
@@ -462,6 +465,7 @@ Partial Public Class frmMain
 
   Private Sub GetVerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetVerToolStripMenuItem.Click
     Dim Computers() As String = GetSelectedComputers(True)
+    If Computers Is Nothing Then Exit Sub
     Dim sys As New clsNewRemoteInfo
     Dim dets As clsNewRemoteInfo.HostDetails = sys.GetInfo(CStr(Computers(0)))
     MsgBox(dets.OSName & " " & dets.OSVersion)
