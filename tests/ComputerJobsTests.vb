@@ -172,10 +172,11 @@ Public Class ComputerJobsTests
     Public Sub J37_ConvertGroupsXml_AddsGroupAndComputers()
         Dim group As String = Unique("J37")
         Dim host As String = Unique("pc-xml")
+        Dim one As String = Unique("pc-one")
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Unique("xml"))
         IO.Directory.CreateDirectory(folder)
         IO.File.WriteAllText(IO.Path.Combine(folder, "groups.xml"), "<ApplicationSettings><Section Name=""" & group & """><Key Name=""StartIP"" Value=""127.0.0.1"" /><Key Name=""EndIP"" Value=""127.0.0.9"" /></Section></ApplicationSettings>")
-        IO.File.WriteAllText(IO.Path.Combine(folder, group & ".xml"), "<ApplicationSettings><Section Name=""" & host & """><Key Name=""IPAddress"" Value=""127.0.0.37"" /><Key Name=""Comments"" Value=""old list"" /></Section></ApplicationSettings>")
+        IO.File.WriteAllText(IO.Path.Combine(folder, group & ".xml"), "<ApplicationSettings><Section Name=""" & host & """><Key Name=""IPAddress"" Value=""127.0.0.37"" /><Key Name=""Comments"" Value=""old list"" /></Section><Section Name=""" & one & """><Key Name=""IPAddress"" Value=""127.0.0.38"" /></Section></ApplicationSettings>")
         Ui(Sub() MainForm.FromGroupsxmlFileToolStripMenuItem.PerformClick())
         Ui(Sub()
                Dim import As frmImportFromGroupsXML = OpenForms(Of frmImportFromGroupsXML)().Single()
@@ -186,6 +187,8 @@ Public Class ComputerJobsTests
         WaitFor(Function() MainForm.GroupsTree.Nodes(0).Nodes.Cast(Of TreeNode)().Any(Function(n) n.Text = group))
         Assert.Equal({"127.0.0.1", "127.0.0.9"}, Ui(Function() {GroupSettings.StartIP(group), GroupSettings.EndIP(group)}))
         Assert.Equal({"127.0.0.37", "old list"}, Ui(Function() {gComputer.IPAddress(host, group), gComputer.Comments(host, group)}))
+        ' A computer with a single setting keeps it.
+        Assert.Equal("127.0.0.38", Ui(Function() gComputer.IPAddress(one, group)))
     End Sub
 
     ''' <summary>J38: Export to HTML writes the group's computers as a table to the file chosen in the save dialog.</summary>
@@ -364,6 +367,11 @@ Public Class ComputerJobsTests
         Raise(MainForm.lstClients, "OnColumnClick", New ColumnClickEventArgs(1))
         Raise(MainForm.lstClients, "OnColumnClick", New ColumnClickEventArgs(0))
         Assert.Equal({"pc-a", "pc-b", "pc-c"}, ListedNames())
+        ' A second click on the same column reverses the order, and a refresh keeps it.
+        Raise(MainForm.lstClients, "OnColumnClick", New ColumnClickEventArgs(0))
+        Assert.Equal({"pc-c", "pc-b", "pc-a"}, ListedNames())
+        Ui(Sub() MainForm.RefreshClients())
+        Assert.Equal({"pc-c", "pc-b", "pc-a"}, ListedNames())
         Assert.Equal("0", Ui(Function() GroupSettings.LastSort(group)))
         Ui(Sub() MainForm.lstClients.ListViewItemSorter = Nothing)
     End Sub

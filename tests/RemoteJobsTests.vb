@@ -260,7 +260,7 @@ Public Class RemoteJobsTests
             Answers.Enqueue("Yes")
             Answers.Enqueue("Yes")
             Assert.Equal("ping -t localhost", Logged("^ping", Sub() MainForm.mnuRebootSafemode.PerformClick()))
-            Assert.Contains("Win32Shutdown", File.ReadAllLines(wmi).Skip(rebooted).Single())
+            Assert.Contains("Win32Shutdown 2 0", File.ReadAllLines(wmi).Skip(rebooted).Single())
             Assert.Equal(Text.Encoding.ASCII.GetBytes(BootIni.Replace("/fastdetect", "/fastdetect /safeboot:network")), File.ReadAllBytes(c & "/boot.ini"))
             Assert.Equal(BootIni, File.ReadAllText(c & "/boot.vnc"))
             Assert.Contains("copy c:\boot.vnc boot.ini", File.ReadAllLines(c & "/restorebootini.cmd"))
