@@ -621,12 +621,12 @@ Public Class frmDeployVNC
 
     Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
         ProfilesEditor = New frmDeployEditor("")
-
+        AddHandler ProfilesEditor.FormClosed, AddressOf ProfilesEditor_FormClosed
         ProfilesEditor.Show()
     End Sub
 
-    Private Sub ProfilesEditor_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles ProfilesEditor.FormClosed
-        FillProfiles(ProfilesEditor.MyProfileName)
+    Private Sub ProfilesEditor_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+        FillProfiles(CType(sender, frmDeployEditor).MyProfileName)
     End Sub
 
     Private Sub cmbProfiles_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbProfiles.SelectedIndexChanged
