@@ -4,7 +4,7 @@ Imports EldaRix
 Imports Xunit
 
 ''' <summary>
-''' Issue 7: every form of the program can be created, shown and closed.
+''' Every form of the program can be created, shown and closed.
 ''' </summary>
 Public Class AllFormsTests
     ''' <summary>Plain values for a constructor's parameters: empty texts, False, zero, empty lists; a list of

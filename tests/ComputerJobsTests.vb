@@ -2,7 +2,7 @@ Imports EldaRix
 Imports Xunit
 
 ''' <summary>
-''' Issue 12, J30–J52: computer records, import, export and search, each from the main window's trigger.
+''' J30–J52: computer records, import, export and search, each from the main window's trigger.
 ''' (J31, J34, J43, J46 through their triggers are in FormsTests.)
 ''' </summary>
 Public Class ComputerJobsTests

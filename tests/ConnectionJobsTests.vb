@@ -6,7 +6,7 @@ Imports RDPNew
 Imports Xunit
 
 ''' <summary>
-''' Issue 13, connections (J53–J66), through the main window's triggers. The VNC viewer is started
+''' Connections (J53–J66), through the main window's triggers. The VNC viewer is started
 ''' through a .cmd script, which Mono cannot run: these tests read the viewer's config file and the
 ''' script's launch line as the connection writes them (the script's path is made a pipe, so the
 ''' connection waits until both are read). Programs the code starts are read from the stand-ins'

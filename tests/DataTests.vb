@@ -1,7 +1,7 @@
 Imports EldaRix
 Imports Xunit
 
-''' <summary>Issue 4: the data layer (groups, computers, search, logs, settings, passwords, version, debug log).</summary>
+''' <summary>The data layer (groups, computers, search, logs, settings, passwords, version, debug log).</summary>
 Public Class DataTests
     Private Shared Function Id() As String
         Return Guid.NewGuid().ToString("N").Substring(0, 6)

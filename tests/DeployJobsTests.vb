@@ -3,7 +3,7 @@ Imports EldaRix
 Imports Xunit
 
 ''' <summary>
-''' Issue 16, VNC deployment, credentials, companies and users (J98–J107), from the main window's
+''' VNC deployment, credentials, companies and users (J98–J107), from the main window's
 ''' triggers. The push script is a .cmd file, which Mono cannot run: the tests read the script the
 ''' program writes for each host (its path is made a pipe, so the writer waits until it is read) and
 ''' what the output window shows of the run.

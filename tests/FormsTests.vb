@@ -2,7 +2,7 @@ Imports EldaRix
 Imports Xunit
 
 ''' <summary>
-''' Issue 6: the forms the program was missing, each opened the way the program opens it.
+''' Forms, each opened the way the program opens it.
 ''' </summary>
 Public Class FormsTests
     ''' <summary>A new group with the given computers (addresses 127.0.0.x), shown in the main window with them selected.</summary>

@@ -3,7 +3,7 @@ Imports EldaRix
 Imports Xunit
 
 ''' <summary>
-''' Issue 11, J20–J29: groups and domains, each from the main window's menu item, button or tree, then the
+''' J20–J29: groups and domains, each from the main window's menu item, button or tree, then the
 ''' rules and error paths they rest on.
 ''' </summary>
 Public Class GroupJobsTests

@@ -2,8 +2,8 @@ Imports EldaRix
 Imports Xunit
 
 ''' <summary>
-''' Issue 9: the directory stand-in (domain eldarix.test) as the program's directory jobs read it. The other jobs of the
-''' issue are tested in their areas: J07 in ProgramJobsTests, J33 in ComputerJobsTests, J76, J79 and J84 in
+''' The directory stand-in (domain eldarix.test) as the program's directory jobs read it. The other directory
+''' jobs are tested in their areas: J07 in ProgramJobsTests, J33 in ComputerJobsTests, J76, J79 and J84 in
 ''' RemoteJobsTests.
 ''' </summary>
 Public Class HostsTests

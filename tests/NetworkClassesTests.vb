@@ -3,7 +3,7 @@ Imports System.Net.Sockets
 Imports EldaRix
 Imports Xunit
 
-''' <summary>Issue 5: port scan, address ranges, Wake-on-LAN, list sorting, boot.ini editing.</summary>
+''' <summary>Port scan, address ranges, Wake-on-LAN, list sorting, boot.ini editing.</summary>
 Public Class NetworkClassesTests
     Private Shared Function Id() As String
         Return Guid.NewGuid().ToString("N").Substring(0, 6)

@@ -5,7 +5,7 @@ Imports Microsoft.Win32
 Imports Xunit
 
 ''' <summary>
-''' Issue 10: start and licence, options, help and the program's own jobs (J01–J19), each from the menu or
+''' Start and licence, options, help and the program's own jobs (J01–J19), each from the menu or
 ''' button the user uses, then the rules and error paths they rest on.
 ''' </summary>
 Public Class ProgramJobsTests

@@ -6,7 +6,7 @@ Imports EldaRix
 Imports Xunit
 
 ''' <summary>
-''' Issue 15, remote administration (J75–J97), through the main window's triggers. WMI and service control answer
+''' Remote administration (J75–J97), through the main window's triggers. WMI and service control answer
 ''' for this machine (127.x.x.x); a computer's admin share \\host\c$ is the folder /host/c$ (MONO_IOMAP). Programs
 ''' the code starts are read from the stand-ins' commands.log; Mono hands an argument "\\host" of Process.Start to
 ''' the program as "\host". The remote registry and .cmd files can't be had here: those jobs are followed to what

@@ -5,7 +5,7 @@ Imports EldaRix
 Imports Xunit
 
 ''' <summary>
-''' Issue 14, scanning and monitoring (J67–J74), through the main window's triggers. Computers live on
+''' Scanning and monitoring (J67–J74), through the main window's triggers. Computers live on
 ''' 127.14.x.y (loopback), with listeners standing in for VNC (15900), RDP (13389) and file sharing
 ''' (445); the groups resolve no names, so nothing leaves this machine.
 ''' </summary>

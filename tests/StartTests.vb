@@ -2,7 +2,7 @@ Imports EldaRix
 Imports Xunit
 
 Public Class StartTests
-    ''' <summary>Issue 8 / J01, J20: the main window opens behind the trial dialog and lists a group's computers.</summary>
+    ''' <summary>J01, J20: the main window opens behind the trial dialog and lists a group's computers.</summary>
     <Fact>
     Public Sub MainWindow_SelectingAGroup_ListsItsComputers()
         Dim group As String = "Start " & Guid.NewGuid().ToString("N").Substring(0, 6)
