@@ -515,12 +515,12 @@ Public Class clsDatabaseVer
         Dim myConnection As OleDbConnection = New OleDbConnection(strCon)
         Dim dt As DataTable = New DataTable()
         Dim sSQL As String
-        Dim adECO As OleDbDataAdapter
+        Dim adapter As OleDbDataAdapter
         ' TOP 1 keeps the read small. The table is only checked for columns, and Fill still builds
         ' the columns when the table has no rows.
         sSQL = "Select TOP 1 * from " & tblName
-        adECO = New OleDbDataAdapter(sSQL, myConnection)
-        adECO.Fill(dt)
+        adapter = New OleDbDataAdapter(sSQL, myConnection)
+        adapter.Fill(dt)
         Dim i As Integer
 
         ' IndexOf gives -1 when the column is absent.

@@ -72,8 +72,8 @@ Public Class clsNetworkManagement
         Try
             Dim oQuery As ObjectQuery = New ObjectQuery("SELECT * FROM Win32_OperatingSystem")
             Dim oSearcher As ManagementObjectSearcher = New ManagementObjectSearcher(sHandledScope, oQuery)
-            Dim Servics As ManagementObjectCollection = oSearcher.Get()
-            For Each Servic As ManagementObject In Servics
+            Dim results As ManagementObjectCollection = oSearcher.Get()
+            For Each Servic As ManagementObject In results
                 Dim oInputArgs() As String = {""}
                 Servic.InvokeMethod("Reboot", oInputArgs)
                 Reboots = "Rebooting " & Computer
@@ -124,8 +124,8 @@ Public Class clsNetworkManagement
         Try
             Dim oQuery As ObjectQuery = New ObjectQuery("SELECT * FROM Win32_OperatingSystem")
             Dim oSearcher As ManagementObjectSearcher = New ManagementObjectSearcher(sHandledScope, oQuery)
-            Dim Servics As ManagementObjectCollection = oSearcher.Get()
-            For Each Servic As ManagementObject In Servics
+            Dim results As ManagementObjectCollection = oSearcher.Get()
+            For Each Servic As ManagementObject In results
                 ' A size of 2 gives three elements, indices 0 to 2.
                 Dim oInputArgs(2) As String
 
@@ -182,8 +182,8 @@ Public Class clsNetworkManagement
         Try
             Dim oQuery As ObjectQuery = New ObjectQuery("SELECT * FROM Win32_OperatingSystem")
             Dim oSearcher As ManagementObjectSearcher = New ManagementObjectSearcher(sHandledScope, oQuery)
-            Dim Servics As ManagementObjectCollection = oSearcher.Get()
-            For Each Servic As ManagementObject In Servics
+            Dim results As ManagementObjectCollection = oSearcher.Get()
+            For Each Servic As ManagementObject In results
                 Dim oInputArgs(2) As String
 
                 If Force Then

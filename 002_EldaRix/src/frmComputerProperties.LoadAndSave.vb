@@ -222,9 +222,9 @@ Partial Public Class frmComputerProperties
 100:
             Next
         End If
-        Dim lchact = mComputer.ConnectAction(ComputerName, m_CurrScanName)
+        Dim storedAction = mComputer.ConnectAction(ComputerName, m_CurrScanName)
         For i = 0 To cmbLaunchAction.Items.Count - 1
-            If cmbLaunchAction.Items(i) = lchact Then
+            If cmbLaunchAction.Items(i) = storedAction Then
                 cmbLaunchAction.SelectedItem = cmbLaunchAction.Items.Item(i)
                 Exit For
             End If

@@ -222,16 +222,16 @@ Partial Public Class frmComputerProperties
             MACAdd = "00-00-00-00-00-00"
             Try
                 Dim op As New ConnectionOptions
-                Dim oms As ManagementScope
+                Dim wmiScope As ManagementScope
                 Dim userName As String() = GetUserName(m_CurrScanName, ComputerName)
                 If Not userName(0) = "" And Not userName(1) = "" Then
                     op.Username = userName(0)
                     op.Password = userName(1)
-                    oms = New ManagementScope("\\" & IPAdd & "\root\cimv2", op)
+                    wmiScope = New ManagementScope("\\" & IPAdd & "\root\cimv2", op)
                 Else
-                    oms = New ManagementScope("\\" & IPAdd & "\root\cimv2")
+                    wmiScope = New ManagementScope("\\" & IPAdd & "\root\cimv2")
                 End If
-                Dim osearch As New ManagementObjectSearcher(oms, New ObjectQuery("SELECT * FROM Win32_NetworkAdapterConfiguration WHERE IPEnabled = 1"))
+                Dim osearch As New ManagementObjectSearcher(wmiScope, New ObjectQuery("SELECT * FROM Win32_NetworkAdapterConfiguration WHERE IPEnabled = 1"))
                 For Each wmiObj As ManagementObject In osearch.Get()
                     Try
                         Dim ips() As String = wmiObj.Properties.Item("IPAddress").Value
@@ -282,30 +282,30 @@ Partial Public Class frmComputerProperties
     End Sub
 
     Private Sub TrackBar1_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
-        Dim preDa As New Size
+        Dim previewSize As New Size
         Select Case Me.TrackBar1.Value
             Case 0
-                preDa.Height = 30
-                preDa.Width = 30
+                previewSize.Height = 30
+                previewSize.Width = 30
                 Me.lblResolution.Text = "640x480"
             Case 1
-                preDa.Height = 40
-                preDa.Width = 40
+                previewSize.Height = 40
+                previewSize.Width = 40
                 Me.lblResolution.Text = "800x600"
             Case 2
-                preDa.Height = 50
-                preDa.Width = 50
+                previewSize.Height = 50
+                previewSize.Width = 50
                 Me.lblResolution.Text = "1024x768"
             Case 3
-                preDa.Height = 60
-                preDa.Width = 60
+                previewSize.Height = 60
+                previewSize.Width = 60
                 Me.lblResolution.Text = "1280x1024"
             Case Else
-                preDa.Height = 60
-                preDa.Width = 60
+                previewSize.Height = 60
+                previewSize.Width = 60
                 Me.lblResolution.Text = "Fit to Screen"
         End Select
-        Me.MonitorPic.Size = preDa
+        Me.MonitorPic.Size = previewSize
     End Sub
 
     Private Sub txtRDPPassword_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRDPPassword.TextChanged

@@ -282,9 +282,9 @@ Public Class frmDeployVNC
             If clsGeneral.IsRealIP(lstSelected.Items(i)) Then
                 Try
                     mchildren = GroupSettings.GetHostNamesFromIP(lstSelected.Items(i), SNMPThread)
-                    Dim strmc As String
-                    For Each strmc In mchildren
-                        UpdateComputer(strmc, SNMPThread, i)
+                    Dim childName As String
+                    For Each childName In mchildren
+                        UpdateComputer(childName, SNMPThread, i)
                     Next
                 Catch ex As Exception
 
@@ -661,8 +661,8 @@ Public Class frmDeployVNC
     Private Function FlavorOfSelected() As String
 
         Try
-            Dim myselpro As String = cmbProfiles.SelectedItem
-            Dim fname As String = PS.ProfilePath & "\" & myselpro & "\flavor.txt"
+            Dim profileName As String = cmbProfiles.SelectedItem
+            Dim fname As String = PS.ProfilePath & "\" & profileName & "\flavor.txt"
             Dim strline As String
             Dim tr As New StreamReader(fname)
             ' Only the first line of flavor.txt is read.

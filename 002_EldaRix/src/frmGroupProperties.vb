@@ -718,35 +718,35 @@ Public Class frmGroupProperties
             Me.TrackBar1.Value = resolution
             Select Case Me.TrackBar1.Value
                 Case 0
-                    Dim preDa As New Size
-                    preDa.Height = 30
-                    preDa.Width = 30
-                    Me.MonitorPic.Size = preDa
+                    Dim previewSize As New Size
+                    previewSize.Height = 30
+                    previewSize.Width = 30
+                    Me.MonitorPic.Size = previewSize
                     Me.lblResolution.Text = "640x480"
                 Case 1
                     Me.lblResolution.Text = "800x600"
-                    Dim preDa As New Size
-                    preDa.Height = 40
-                    preDa.Width = 40
-                    Me.MonitorPic.Size = preDa
+                    Dim previewSize As New Size
+                    previewSize.Height = 40
+                    previewSize.Width = 40
+                    Me.MonitorPic.Size = previewSize
                 Case 2
                     Me.lblResolution.Text = "1024x768"
-                    Dim preDa As New Size
-                    preDa.Height = 50
-                    preDa.Width = 50
-                    Me.MonitorPic.Size = preDa
+                    Dim previewSize As New Size
+                    previewSize.Height = 50
+                    previewSize.Width = 50
+                    Me.MonitorPic.Size = previewSize
                 Case 3
                     Me.lblResolution.Text = "1280x1024"
-                    Dim preDa As New Size
-                    preDa.Height = 60
-                    preDa.Width = 60
-                    Me.MonitorPic.Size = preDa
+                    Dim previewSize As New Size
+                    previewSize.Height = 60
+                    previewSize.Width = 60
+                    Me.MonitorPic.Size = previewSize
                 Case 4
                     Me.lblResolution.Text = "Fit to Screen"
-                    Dim preDa As New Size
-                    preDa.Height = 60
-                    preDa.Width = 60
-                    Me.MonitorPic.Size = preDa
+                    Dim previewSize As New Size
+                    previewSize.Height = 60
+                    previewSize.Width = 60
+                    Me.MonitorPic.Size = previewSize
             End Select
         Catch ex As Exception
 
@@ -957,35 +957,35 @@ Public Class frmGroupProperties
         i = Me.TrackBar1.Value
         Select Case Me.TrackBar1.Value
             Case 0
-                Dim preDa As New Size
-                preDa.Height = 30
-                preDa.Width = 30
-                Me.MonitorPic.Size = preDa
+                Dim previewSize As New Size
+                previewSize.Height = 30
+                previewSize.Width = 30
+                Me.MonitorPic.Size = previewSize
                 Me.lblResolution.Text = "640x480"
             Case 1
                 Me.lblResolution.Text = "800x600"
-                Dim preDa As New Size
-                preDa.Height = 40
-                preDa.Width = 40
-                Me.MonitorPic.Size = preDa
+                Dim previewSize As New Size
+                previewSize.Height = 40
+                previewSize.Width = 40
+                Me.MonitorPic.Size = previewSize
             Case 2
                 Me.lblResolution.Text = "1024x768"
-                Dim preDa As New Size
-                preDa.Height = 50
-                preDa.Width = 50
-                Me.MonitorPic.Size = preDa
+                Dim previewSize As New Size
+                previewSize.Height = 50
+                previewSize.Width = 50
+                Me.MonitorPic.Size = previewSize
             Case 3
                 Me.lblResolution.Text = "1280x1024"
-                Dim preDa As New Size
-                preDa.Height = 60
-                preDa.Width = 60
-                Me.MonitorPic.Size = preDa
+                Dim previewSize As New Size
+                previewSize.Height = 60
+                previewSize.Width = 60
+                Me.MonitorPic.Size = previewSize
             Case 4
                 Me.lblResolution.Text = "Fit to Screen"
-                Dim preDa As New Size
-                preDa.Height = 60
-                preDa.Width = 60
-                Me.MonitorPic.Size = preDa
+                Dim previewSize As New Size
+                previewSize.Height = 60
+                previewSize.Width = 60
+                Me.MonitorPic.Size = previewSize
         End Select
 
     End Sub

@@ -303,15 +303,15 @@ Partial Public Class frmMain
                             If Grepped = False Then GoTo skip
 
                             Dim mySettings As New VNCScanSettings.ClientSettings
-                            Dim xLstII As New ListViewItem
-                            xLstII.Text = ComputersServerSide(x)
+                            Dim clientItem As New ListViewItem
+                            clientItem.Text = ComputersServerSide(x)
                             Try
                                 ' Val turns the stored text into an index. If reading it throws,
                                 ' ImageIndex keeps its default of -1.
                                 If mySettings.Icon(ComputersServerSide(x), SelectedGroup) <> "" Then
-                                    xLstII.ImageIndex = Val(mySettings.Icon(ComputersServerSide(x), SelectedGroup))
+                                    clientItem.ImageIndex = Val(mySettings.Icon(ComputersServerSide(x), SelectedGroup))
                                 Else
-                                    xLstII.ImageIndex = 0
+                                    clientItem.ImageIndex = 0
                                 End If
                             Catch ex As Exception
                             End Try
@@ -323,51 +323,51 @@ Partial Public Class frmMain
 
                             Try
                                 If mySettings.FoundVNC(ComputersServerSide(x), SelectedGroup) = False Then
-                                    xLstII.StateImageIndex = 1
+                                    clientItem.StateImageIndex = 1
                                 Else
-                                    xLstII.StateImageIndex = 0
+                                    clientItem.StateImageIndex = 0
                                 End If
                             Catch ex As Exception
-                                xLstII.StateImageIndex = 1
+                                clientItem.StateImageIndex = 1
                             End Try
                             ' Nine subitems in this order: address, VNC, RDP, online, last user,
                             ' comments, last polled, last access, purchase date. The first eight
                             ' line up with FillClientList, which ends in last up, VNC version,
                             ' user and location instead.
-                            xLstII.SubItems.Add(mySettings.IPAddress(ComputersServerSide(x), SelectedGroup))
-                            Dim tempStr789 As String = mySettings.FoundVNC(ComputersServerSide(x), SelectedGroup)
+                            clientItem.SubItems.Add(mySettings.IPAddress(ComputersServerSide(x), SelectedGroup))
+                            Dim flagText As String = mySettings.FoundVNC(ComputersServerSide(x), SelectedGroup)
                             ' Blank flags become "False" so the column always holds a value.
-                            If tempStr789 = "" Then tempStr789 = "False"
+                            If flagText = "" Then flagText = "False"
 
-                            xLstII.SubItems.Add(tempStr789)
-                            tempStr789 = ""
-                            tempStr789 = mySettings.HasRDP(ComputersServerSide(x), SelectedGroup)
-                            If tempStr789 = "" Then tempStr789 = "False"
+                            clientItem.SubItems.Add(flagText)
+                            flagText = ""
+                            flagText = mySettings.HasRDP(ComputersServerSide(x), SelectedGroup)
+                            If flagText = "" Then flagText = "False"
 
-                            xLstII.SubItems.Add(tempStr789)
+                            clientItem.SubItems.Add(flagText)
 
-                            xLstII.SubItems.Add(mySettings.Online(ComputersServerSide(x), SelectedGroup))
-                            xLstII.SubItems.Add(mySettings.LastUser(ComputersServerSide(x), SelectedGroup))
-                            xLstII.SubItems.Add(mySettings.Comments(ComputersServerSide(x), SelectedGroup))
-                            xLstII.SubItems.Add(mySettings.LastPolled(ComputersServerSide(x), SelectedGroup))
-                            xLstII.SubItems.Add(mySettings.LastAccess(ComputersServerSide(x), SelectedGroup))
-                            xLstII.SubItems.Add(mySettings.PurchaseDate(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.Online(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.LastUser(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.Comments(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.LastPolled(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.LastAccess(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.PurchaseDate(ComputersServerSide(x), SelectedGroup))
                             Try
 
-                                Me.lstClients.Items.Add(xLstII)
+                                Me.lstClients.Items.Add(clientItem)
 
                             Catch ex As Exception
                                 MsgBox(ex.Message)
                             End Try
                         Else
-                            Dim xLstII As New ListViewItem
-                            xLstII.Text = ComputersServerSide(x)
+                            Dim clientItem As New ListViewItem
+                            clientItem.Text = ComputersServerSide(x)
                             Dim mySettings As New VNCScanSettings.ClientSettings
                             Try
                                 If mySettings.Icon(ComputersServerSide(x), SelectedGroup) <> "" Then
-                                    xLstII.ImageIndex = Val(mySettings.Icon(ComputersServerSide(x), SelectedGroup))
+                                    clientItem.ImageIndex = Val(mySettings.Icon(ComputersServerSide(x), SelectedGroup))
                                 Else
-                                    xLstII.ImageIndex = 0
+                                    clientItem.ImageIndex = 0
                                 End If
                             Catch ex As Exception
                             End Try
@@ -375,31 +375,31 @@ Partial Public Class frmMain
                             ' This branch has no local catch here. If this comparison throws, the
                             ' row is dropped by the catch around the loop body.
                             If mySettings.FoundVNC(ComputersServerSide(x), SelectedGroup) = False Then
-                                xLstII.StateImageIndex = 1
+                                clientItem.StateImageIndex = 1
                             Else
-                                xLstII.StateImageIndex = 0
+                                clientItem.StateImageIndex = 0
                             End If
-                            xLstII.SubItems.Add(mySettings.IPAddress(ComputersServerSide(x), SelectedGroup))
-                            Dim tempStr789 As String = mySettings.FoundVNC(ComputersServerSide(x), SelectedGroup)
-                            If tempStr789 = "" Then tempStr789 = "False"
+                            clientItem.SubItems.Add(mySettings.IPAddress(ComputersServerSide(x), SelectedGroup))
+                            Dim flagText As String = mySettings.FoundVNC(ComputersServerSide(x), SelectedGroup)
+                            If flagText = "" Then flagText = "False"
 
-                            xLstII.SubItems.Add(tempStr789)
-                            tempStr789 = ""
-                            tempStr789 = mySettings.HasRDP(ComputersServerSide(x), SelectedGroup)
-                            If tempStr789 = "" Then tempStr789 = "False"
+                            clientItem.SubItems.Add(flagText)
+                            flagText = ""
+                            flagText = mySettings.HasRDP(ComputersServerSide(x), SelectedGroup)
+                            If flagText = "" Then flagText = "False"
 
-                            xLstII.SubItems.Add(tempStr789)
+                            clientItem.SubItems.Add(flagText)
 
-                            xLstII.SubItems.Add(mySettings.Online(ComputersServerSide(x), SelectedGroup))
-                            xLstII.SubItems.Add(mySettings.LastUser(ComputersServerSide(x), SelectedGroup))
-                            xLstII.SubItems.Add(mySettings.Comments(ComputersServerSide(x), SelectedGroup))
-                            xLstII.SubItems.Add(mySettings.LastPolled(ComputersServerSide(x), SelectedGroup))
-                            xLstII.SubItems.Add(mySettings.LastAccess(ComputersServerSide(x), SelectedGroup))
-                            xLstII.SubItems.Add(mySettings.PurchaseDate(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.Online(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.LastUser(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.Comments(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.LastPolled(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.LastAccess(ComputersServerSide(x), SelectedGroup))
+                            clientItem.SubItems.Add(mySettings.PurchaseDate(ComputersServerSide(x), SelectedGroup))
                             If SelectedGroup = MyGroup Then
                                 Try
 
-                                    Me.lstClients.Items.Add(xLstII)
+                                    Me.lstClients.Items.Add(clientItem)
 
                                 Catch ex As Exception
                                     MsgBox(ex.Message)

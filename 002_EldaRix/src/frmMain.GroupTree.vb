@@ -310,13 +310,13 @@ Partial Public Class frmMain
             Dim active = GroupSettings.IsActiveDirectory(DomainToEnumerate)
             If active = True Then
 
-                Dim ams As New ArrayList
+                Dim adComputers As New ArrayList
                 EnumAD = New clsActiveDirectory
-                ams = EnumAD.GetComputers(DomainToEnumerate)
+                adComputers = EnumAD.GetComputers(DomainToEnumerate)
                 Dim i As Integer
                 Try
-                    For i = 0 To ams.Count
-                        Dim lvi As ListViewItem = CType(ams(i), ListViewItem)
+                    For i = 0 To adComputers.Count
+                        Dim lvi As ListViewItem = CType(adComputers(i), ListViewItem)
                         Dim comp As String = lvi.Text
                         Dim client As New ClientSettings
                         Dim IP As String

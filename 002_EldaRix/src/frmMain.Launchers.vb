@@ -487,9 +487,9 @@ Partial Public Class frmMain
         ofd.ShowDialog()
         If System.IO.File.Exists(ofd.FileName) Then
 
-            Dim fNamae As String = ofd.FileName
+            Dim connectionsFile As String = ofd.FileName
 
-            Dim Settings As New clsXML.Settings("connections", fNamae)
+            Dim Settings As New clsXML.Settings("connections", connectionsFile)
             Dim sAl As New ArrayList
             sAl = Settings.GetSectionNamesAL
             If sAl.Count > 0 Then

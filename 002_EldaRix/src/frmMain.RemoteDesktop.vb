@@ -279,11 +279,11 @@ Partial Public Class frmMain
                                 End Try
 
                                 Try
-                                    Dim tsrp As String = gComputer.RDPPort(lstClients.SelectedItems(X).Text, SelectedGroup)
+                                    Dim storedPort As String = gComputer.RDPPort(lstClients.SelectedItems(X).Text, SelectedGroup)
                                     ' A non-numeric per-computer port falls back to 3389, the
                                     ' standard RDP port.
-                                    If IsNumeric(tsrp) Then
-                                        TermTab.RDP.AdvancedSettings2.RDPPort = tsrp
+                                    If IsNumeric(storedPort) Then
+                                        TermTab.RDP.AdvancedSettings2.RDPPort = storedPort
                                     Else
                                         TermTab.RDP.AdvancedSettings2.RDPPort = "3389"
                                     End If

@@ -28,11 +28,11 @@ Partial Public Class frmMain
         Dim activetabconfigfile As String
         Dim clsTN As clsThumbNail.ThumbnailContainer
         Dim arch As String
-        Dim rhcp As PureComponents.EntrySet.Controls.TabPage
-        For Each rhcp In RightTab.Pages
+        Dim thumbPage As PureComponents.EntrySet.Controls.TabPage
+        For Each thumbPage In RightTab.Pages
             ' Only thumbnail pages whose caption equals the clicked menu item's text receive the
             ' computers.
-            If rhcp.AccessibleDescription = "thumbnails" And rhcp.Text = sender.text Then
+            If thumbPage.AccessibleDescription = "thumbnails" And thumbPage.Text = sender.text Then
 
                 ' An existing tab keeps its own settings in tm_<tab name>.ini next to the
                 ' executable. Its TempFiles and Archives values are passed on to each added
@@ -75,7 +75,7 @@ Partial Public Class frmMain
                     For selectedcomputercount = 0 To listofselectedcomputers.Count - 1
                         ' The thumbnail container is expected as the page's first control, the way
                         ' the new-tab handlers place it.
-                        CType(rhcp.Controls(0), clsThumbNail.ThumbnailContainer).AddComputer(CType(listofselectedcomputers.Item(selectedcomputercount), lComputer).Address, SelectedGroup, CType(listofselectedcomputers.Item(selectedcomputercount), lComputer).HostName, uname, pword, CType(listofselectedcomputers.Item(selectedcomputercount), lComputer).Comment, True, True, thumbloc, arch)
+                        CType(thumbPage.Controls(0), clsThumbNail.ThumbnailContainer).AddComputer(CType(listofselectedcomputers.Item(selectedcomputercount), lComputer).Address, SelectedGroup, CType(listofselectedcomputers.Item(selectedcomputercount), lComputer).HostName, uname, pword, CType(listofselectedcomputers.Item(selectedcomputercount), lComputer).Comment, True, True, thumbloc, arch)
 
                     Next selectedcomputercount
 
@@ -421,25 +421,25 @@ Partial Public Class frmMain
 
                         ' Computers that do not answer sPing are skipped without notice.
                         If sPing(client) Then
-                            Dim csleng As String
-                            csleng = System.Environment.SystemDirectory & "\compmgmt.msc"
+                            Dim compMgmtPath As String
+                            compMgmtPath = System.Environment.SystemDirectory & "\compmgmt.msc"
                             ' The host name is appended unquoted to the mmc command line, so a
                             ' name containing a space or a double quote would split or break the
                             ' arguments; such entries are skipped rather than launched.
-                            If File.Exists(csleng) AndAlso client.IndexOfAny(New Char() {" "c, """"c}) < 0 Then
+                            If File.Exists(compMgmtPath) AndAlso client.IndexOfAny(New Char() {" "c, """"c}) < 0 Then
 
-                                DW("mmc.exe " & csleng & " /s /computer=" & client)
+                                DW("mmc.exe " & compMgmtPath & " /s /computer=" & client)
 
-                                Dim pno As New System.Diagnostics.Process
+                                Dim mmcProcess As New System.Diagnostics.Process
 
-                                Dim siusg As New ProcessStartInfo("mmc.exe", csleng & " /s /computer=" & client)
+                                Dim mmcStartInfo As New ProcessStartInfo("mmc.exe", compMgmtPath & " /s /computer=" & client)
                                 ' Shell execution lets mmc.exe be found by name; the console
                                 ' window is shown.
-                                siusg.UseShellExecute = True
-                                siusg.WindowStyle = ProcessWindowStyle.Normal
-                                siusg.WorkingDirectory = System.Environment.SystemDirectory.ToString
-                                pno.StartInfo = siusg
-                                pno.Start()
+                                mmcStartInfo.UseShellExecute = True
+                                mmcStartInfo.WindowStyle = ProcessWindowStyle.Normal
+                                mmcStartInfo.WorkingDirectory = System.Environment.SystemDirectory.ToString
+                                mmcProcess.StartInfo = mmcStartInfo
+                                mmcProcess.Start()
                             End If
 
                         End If

@@ -289,17 +289,17 @@ Partial Public Class frmMain
         groupnamesAL = PS.GetGroupsSimpleAL
 
         Dim i As Integer
-        Dim Task11 As MenuItem
+        Dim groupItem As MenuItem
 
         Try
             For i = 0 To groupnamesAL.Count - 1
                 Try
-                    Task11 = New MenuItem
+                    groupItem = New MenuItem
                     ' Group items get submenus, so Popup is used rather than Click. Opening a
                     ' group selects it.
-                    AddHandler Task11.Popup, ev
-                    Task11.Text = groupnamesAL.Item(i)
-                    TrayMenu.MenuItems.Item(3).MenuItems.Add(Task11)
+                    AddHandler groupItem.Popup, ev
+                    groupItem.Text = groupnamesAL.Item(i)
+                    TrayMenu.MenuItems.Item(3).MenuItems.Add(groupItem)
                 Catch ex As Exception
 
                 End Try
@@ -322,7 +322,7 @@ Partial Public Class frmMain
     Private Sub FillclientsMenus()
         Dim ev As System.EventHandler
         Dim i As Integer
-        Dim Task11 As MenuItem
+        Dim groupItem As MenuItem
         Try
             ev = AddressOf Me.ClientsMenuClicked
             ' Walks the group items added by FillScangroupsMenu and hangs each group's computers,
@@ -335,10 +335,10 @@ Partial Public Class frmMain
                 Dim j As Integer
                 For j = 0 To clientnames.Count - 1
                     Try
-                        Task11 = New MenuItem
-                        AddHandler Task11.Click, ev
-                        Task11.Text = clientnames.Item(j)
-                        Task4.MenuItems.Item(i).MenuItems.Add(Task11)
+                        groupItem = New MenuItem
+                        AddHandler groupItem.Click, ev
+                        groupItem.Text = clientnames.Item(j)
+                        Task4.MenuItems.Item(i).MenuItems.Add(groupItem)
                     Catch ex As Exception
 
                     End Try

@@ -57,23 +57,23 @@ Partial Public Class frmMain
 
     End Sub
     Private Sub FillScriptsMenu()
-        Dim dars() As System.IO.DirectoryInfo
+        Dim dirs() As System.IO.DirectoryInfo
         Dim scriptsPath As String = ScriptsRoot
         Try
             Dim d As New System.IO.DirectoryInfo(scriptsPath)
-            dars = d.GetDirectories
+            dirs = d.GetDirectories
         Catch ex As Exception
 
         End Try
 
         ' Only subfolders that contain script.xml are listed. If the scripts folder cannot be read
         ' or has no subfolders, the existing entries are kept, because Clear is only reached here.
-        If dars IsNot Nothing AndAlso dars.GetLength(0) > 0 Then
+        If dirs IsNot Nothing AndAlso dirs.GetLength(0) > 0 Then
             cmbScripts.Items.Clear()
             Dim i As Integer
-            For i = 0 To UBound(dars)
-                If System.IO.File.Exists(dars(i).FullName & "\script.xml") Then
-                    cmbScripts.Items.Add(dars(i).Name)
+            For i = 0 To UBound(dirs)
+                If System.IO.File.Exists(dirs(i).FullName & "\script.xml") Then
+                    cmbScripts.Items.Add(dirs(i).Name)
                 End If
             Next
 
@@ -364,7 +364,7 @@ Partial Public Class frmMain
         ConnectToSSH()
     End Sub
     Private Sub ConnectToSSH()
-        Dim AppQ As String = Application.StartupPath & "\putty.exe"
+        Dim puttyCommand As String = Application.StartupPath & "\putty.exe"
         Dim selectedHosts As New ArrayList
         selectedHosts = SelectedComputers(False)
 
@@ -376,8 +376,8 @@ Partial Public Class frmMain
             If oComputer.Address <> "" Then
                 ' Double quotes are stripped from the address before it is wrapped in quotes. This
                 ' keeps it a single argument on the putty command line.
-                AppQ = AppQ & " """ & Replace(oComputer.Address, """", "") & """"
-                Shell(AppQ, AppWinStyle.NormalFocus)
+                puttyCommand = puttyCommand & " """ & Replace(oComputer.Address, """", "") & """"
+                Shell(puttyCommand, AppWinStyle.NormalFocus)
             End If
         Catch ex As Exception
 
@@ -417,7 +417,7 @@ Partial Public Class frmMain
     Private Function ProfilesExist() As Boolean
         Dim path As String = PS.ProfilePath
         Dim DI As System.IO.DirectoryInfo
-        Dim dars() As System.IO.DirectoryInfo
+        Dim dirs() As System.IO.DirectoryInfo
 
         Try
             ' A folder created just now cannot hold profiles yet, so the result is False.
@@ -431,10 +431,10 @@ Partial Public Class frmMain
             Return False
         End Try
         DI = New System.IO.DirectoryInfo(path)
-        dars = DI.GetDirectories()
+        dirs = DI.GetDirectories()
 
         Try
-            If dars.Length > 0 Then
+            If dirs.Length > 0 Then
                 Return True
             Else
                 Return False

@@ -238,14 +238,14 @@ Public Class frmRebootWizard
                 Try
                     ' The default entry named under [boot loader] is the key whose line in
                     ' [operating systems] gets edited.
-                    Dim tbd As String = ini.GetFromINI("default", "boot loader", "", sTargetBootIni)
-                    Dim oss As String = ini.GetFromINI(tbd, "operating systems", "", sTargetBootIni)
-                    If InStr(LCase(oss), "/safeboot:network") <> 0 Then
+                    Dim defaultEntry As String = ini.GetFromINI("default", "boot loader", "", sTargetBootIni)
+                    Dim osLine As String = ini.GetFromINI(defaultEntry, "operating systems", "", sTargetBootIni)
+                    If InStr(LCase(osLine), "/safeboot:network") <> 0 Then
 
                         ' The switch is removed together with its leading space, so the line goes
                         ' back to how SetSafemode found it.
-                        oss = Replace(oss, " /safeboot:network", "", 1, -1, CompareMethod.Text)
-                        ini.AddToINI("operating systems", tbd, oss, sTargetBootIni)
+                        osLine = Replace(osLine, " /safeboot:network", "", 1, -1, CompareMethod.Text)
+                        ini.AddToINI("operating systems", defaultEntry, osLine, sTargetBootIni)
                     End If
                 Catch ex As Exception
                     Return False
@@ -298,14 +298,14 @@ Public Class frmRebootWizard
                     End Try
                     Try
                         Dim myDrive As New vncscan.clsIni(sTargetBootIni, False)
-                        Dim tbd As String = myDrive.getValue("default", "boot loader")
-                        Dim oss As String = myDrive.getValue(tbd, "operating systems")
+                        Dim defaultEntry As String = myDrive.getValue("default", "boot loader")
+                        Dim osLine As String = myDrive.getValue(defaultEntry, "operating systems")
                         ' The switch is appended only when absent, so running safe mode twice does
                         ' not stack it on the line.
-                        If InStr(LCase(oss), "/safeboot:network") = 0 Then
-                            oss = oss & " /safeboot:network"
+                        If InStr(LCase(osLine), "/safeboot:network") = 0 Then
+                            osLine = osLine & " /safeboot:network"
                         End If
-                        myDrive.ChangeValue(tbd, "operating systems", oss)
+                        myDrive.ChangeValue(defaultEntry, "operating systems", osLine)
                         myDrive.Save(sTargetBootIni)
                     Catch ext As Exception
                         MsgBox("Error setting safe mode: " & ext.Message & vbCrLf & vbCrLf & "You may be able to succeed if you copy " & Application.StartupPath & "\safeboot.exe to the remote computer and execute it manually throught a VNC session." & vbCrLf & vbCrLf & "Likely cause for this error message: Either there is a firewall blocking Windows SMB traffic or you need to put an Administrator username and password valid on the remote computer into the computer or group properties.")

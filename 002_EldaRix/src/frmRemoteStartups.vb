@@ -133,20 +133,20 @@ Public Class frmRemoteStartups
         If System.IO.Directory.Exists(ProgFiles) Then
             Try
                 Dim di As New System.IO.DirectoryInfo(ProgFiles)
-                Dim diar() As System.IO.DirectoryInfo = di.GetDirectories()
+                Dim dirs() As System.IO.DirectoryInfo = di.GetDirectories()
                 Try
-                    For i As Integer = 0 To UBound(diar)
+                    For i As Integer = 0 To UBound(dirs)
                         Try
-                            SetStatus("Checking for " & diar(i).FullName & "\Start Menu\Programs\Startup")
-                            If System.IO.Directory.Exists(diar(i).FullName & "\Start Menu\Programs\Startup") Then
-                                Dim Startup As New System.IO.DirectoryInfo(diar(i).FullName & "\Start Menu\Programs\Startup")
+                            SetStatus("Checking for " & dirs(i).FullName & "\Start Menu\Programs\Startup")
+                            If System.IO.Directory.Exists(dirs(i).FullName & "\Start Menu\Programs\Startup") Then
+                                Dim Startup As New System.IO.DirectoryInfo(dirs(i).FullName & "\Start Menu\Programs\Startup")
                                 Dim Files() As System.IO.FileInfo = Startup.GetFiles()
                                 For fi As Integer = 0 To UBound(Files)
                                     ' desktop.ini holds Explorer's folder settings and is not a
                                     ' startup program.
                                     If Not LCase(Files(fi).Name) = "desktop.ini" Then
                                         SetStatus("Adding " & Files(fi).Name)
-                                        AddItem(1, diar(i).FullName & "\Start Menu\Programs\Startup", Files(fi).Name)
+                                        AddItem(1, dirs(i).FullName & "\Start Menu\Programs\Startup", Files(fi).Name)
                                     End If
                                 Next
                             End If

@@ -120,14 +120,14 @@ Public Class frmRenameComputer
                     DW(ex.ToString)
                 End Try
                 Try
-                    Dim interVarWriter As New StreamWriter("\\" & MyIP & "\c$\temp\rename.cmd")
-                    interVarWriter.WriteLine(mycmd)
+                    Dim scriptWriter As New StreamWriter("\\" & MyIP & "\c$\temp\rename.cmd")
+                    scriptWriter.WriteLine(mycmd)
                     If chkReboot.Checked = True Then
-                        interVarWriter.WriteLine("shutdown -r -f")
+                        scriptWriter.WriteLine("shutdown -r -f")
                     End If
-                    interVarWriter.WriteLine("pause")
-                    interVarWriter.Flush()
-                    interVarWriter.Close()
+                    scriptWriter.WriteLine("pause")
+                    scriptWriter.Flush()
+                    scriptWriter.Close()
                 Catch ex As Exception
                     DW(ex.ToString)
                 End Try

@@ -198,19 +198,19 @@ Public Class frmResolveMACAddresses
             Dim strnewpath As String = "\\" + IPAdd + "\root\cimv2"
 
             Dim userName As String() = GetUserName(MyGroup, HostName)
-            Dim oms As ManagementScope
+            Dim wmiScope As ManagementScope
             ' Credentials are set only when both the user name and the password are non-empty.
             ' Otherwise the connection runs as the current user.
             If Not userName(0) = "" And Not userName(1) = "" Then
                 op.Username = userName(0)
                 op.Password = userName(1)
-                oms = New ManagementScope(strnewpath, op)
+                wmiScope = New ManagementScope(strnewpath, op)
             Else
-                oms = New ManagementScope(strnewpath)
+                wmiScope = New ManagementScope(strnewpath)
             End If
             Dim PathString As String = "SELECT * FROM Win32_NetworkAdapterConfiguration WHERE IPEnabled = 1"
-            Dim opq As New ObjectQuery(PathString)
-            Dim osearch As New ManagementObjectSearcher(oms, opq)
+            Dim wmiQuery As New ObjectQuery(PathString)
+            Dim osearch As New ManagementObjectSearcher(wmiScope, wmiQuery)
             Dim objQueryCollection As ManagementObjectCollection
             objQueryCollection = osearch.Get()
 

@@ -1432,18 +1432,18 @@ B:
         If AccessDb Then
 
             Dim s As New clsXML.Settings("Settings", GetClientsPath() & "\" & GroupName & "wf.xml")
-            Dim arCe(,) As String = s.GetSettingAll("WordFilter")
+            Dim filterRows(,) As String = s.GetSettingAll("WordFilter")
 
-            Dim ampfilt() As String
+            Dim filterWords() As String
             Try
-                ReDim ampfilt(UBound(arCe))
+                ReDim filterWords(UBound(filterRows))
             Catch ex As Exception
                 Return ""
             End Try
             Try
-                For i As Integer = 0 To UBound(arCe)
-                    If arCe(i, 0) <> "" Then
-                        ampfilt(i) = arCe(i, 0)
+                For i As Integer = 0 To UBound(filterRows)
+                    If filterRows(i, 0) <> "" Then
+                        filterWords(i) = filterRows(i, 0)
                     End If
                 Next
             Catch ex As Exception
@@ -1451,7 +1451,7 @@ B:
             End Try
 
             Try
-                strReadFilter = Join(ampfilt, ",")
+                strReadFilter = Join(filterWords, ",")
                 If strReadFilter = "," Then strReadFilter = ""
                 If Right(strReadFilter, 1) = "," Then strReadFilter = Left(strReadFilter, Len(strReadFilter) - 1)
             Catch ex As Exception
@@ -1469,18 +1469,18 @@ B:
         Else
 
             Dim s As New clsXML.Settings("Settings", GetClientsPath() & "\" & GroupName & "wf.xml")
-            Dim arCe(,) As String = s.GetSettingAll("Excludes")
+            Dim filterRows(,) As String = s.GetSettingAll("Excludes")
 
-            Dim ampfilt() As String
+            Dim filterWords() As String
             Try
-                ReDim ampfilt(UBound(arCe))
+                ReDim filterWords(UBound(filterRows))
             Catch ex As Exception
                 Return ""
             End Try
             Try
-                For i As Integer = 0 To UBound(arCe)
-                    If arCe(i, 0) <> "" Then
-                        ampfilt(i) = arCe(i, 0)
+                For i As Integer = 0 To UBound(filterRows)
+                    If filterRows(i, 0) <> "" Then
+                        filterWords(i) = filterRows(i, 0)
                     End If
                 Next
             Catch ex As Exception
@@ -1488,7 +1488,7 @@ B:
             End Try
 
             Try
-                strReadExceptions = Join(ampfilt, ",")
+                strReadExceptions = Join(filterWords, ",")
                 If strReadExceptions = "," Then strReadExceptions = ""
                 If Right(strReadExceptions, 1) = "," Then strReadExceptions = Left(strReadExceptions, Len(strReadExceptions) - 1)
             Catch ex As Exception
@@ -1508,12 +1508,12 @@ B:
         Else
 
             Dim s As New clsXML.Settings("Settings", GetClientsPath() & "\" & GroupName & "wf.xml")
-            Dim arCe(,) As String = s.GetSettingAll("WordFilter")
+            Dim filterRows(,) As String = s.GetSettingAll("WordFilter")
 
             Try
-                For i As Integer = 0 To UBound(arCe)
-                    If arCe(i, 0) <> "" Then
-                        arFilt.Add(arCe(i, 0))
+                For i As Integer = 0 To UBound(filterRows)
+                    If filterRows(i, 0) <> "" Then
+                        arFilt.Add(filterRows(i, 0))
                     End If
                 Next
             Catch ex As Exception

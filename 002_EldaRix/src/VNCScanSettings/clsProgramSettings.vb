@@ -1901,17 +1901,17 @@ Public Class clsProgramSettings
     Public Function GetAllTags() As ArrayList
         Dim retval As New ArrayList
         Try
-            Dim mygros As New ArrayList
+            Dim groupNames As New ArrayList
             Dim i As Integer
-            mygros = GetGroupsSimpleAL()
-            For i = 0 To mygros.Count - 1
+            groupNames = GetGroupsSimpleAL()
+            For i = 0 To groupNames.Count - 1
 
 
                 Try
-                    If GroupSettings.Tag(mygros(i)) <> "" Then
+                    If GroupSettings.Tag(groupNames(i)) <> "" Then
 
 
-                        retval.Add(GroupSettings.Tag(mygros(i)))
+                        retval.Add(GroupSettings.Tag(groupNames(i)))
 
                     End If
                 Catch ex As Exception
@@ -1932,26 +1932,26 @@ Public Class clsProgramSettings
     ''' bounds are (0 To 3, 0 To 2).
     ''' </summary>
     Public Function GetGroups() As String(,)
-        Dim tal As New ArrayList
+        Dim groupList As New ArrayList
         Dim sort2 As New iSelrolio.MDAs.Sorting
         Dim util As New iSelrolio.MDAs.Utility
         Dim i As Integer
 
 
-        tal = GetGroupsSimpleAL()
-        Dim Groups(0 To tal.Count, 0 To 2) As String
+        groupList = GetGroupsSimpleAL()
+        Dim Groups(0 To groupList.Count, 0 To 2) As String
         If PS.SortSpecial Then
-            Dim sortedGroups(0 To tal.Count - 1, 0 To 2) As String
-            For i = 0 To tal.Count - 1
+            Dim sortedGroups(0 To groupList.Count - 1, 0 To 2) As String
+            For i = 0 To groupList.Count - 1
 
 
 
-                sortedGroups(i, 1) = tal(i)
+                sortedGroups(i, 1) = groupList(i)
 
 
                 ' A group with no rank takes its position in the alphabetical list. Rank text is
                 ' read with Val, so "2a" counts as 2 and non-numeric text as 0.
-                Dim rank As String = GroupSettings.Ranking(tal(i))
+                Dim rank As String = GroupSettings.Ranking(groupList(i))
 
 
                 If rank <> "" Then
@@ -1996,8 +1996,8 @@ Public Class clsProgramSettings
 
         Else
 
-            For i = 0 To tal.Count - 1
-                Groups(i, 0) = tal(i)
+            For i = 0 To groupList.Count - 1
+                Groups(i, 0) = groupList(i)
                 Groups(i, 1) = CStr(i)
 
             Next
