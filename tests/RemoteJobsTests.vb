@@ -153,7 +153,7 @@ Public Class RemoteJobsTests
                    For Each row As ListViewItem In procs.lstProc.Items
                        row.Selected = pids.Contains(row.SubItems(1).Text)
                    Next
-                   procs.StartToolStripMenuItem.PerformClick()
+                   procs.KillToolStripMenuItem.PerformClick()
                End Sub)
             Assert.True(sleepers.All(Function(p) p.WaitForExit(10000)))
             Ui(Sub() procs.Close())

@@ -111,23 +111,19 @@ Public Class IP_Mask
         End If
     End Sub
     Public Function IP1() As String
-        Dim s As String = Me.txtIP1.Text
-        Return s
+        Return Me.txtIP1.Text
     End Function
     Public Function IP2() As String
-        Dim s As String = Me.txtIP2.Text
-        Return s
+        Return Me.txtIP2.Text
 
     End Function
     Public Function IP3() As String
-        Dim s As String = Me.txtIP3.Text
-        Return s
+        Return Me.txtIP3.Text
 
     End Function
 
     Public Function IP4() As String
-        Dim s As String = Me.txtIP4.Text
-        Return s
+        Return Me.txtIP4.Text
 
 
     End Function

@@ -303,8 +303,7 @@ Public Class ExportComputers
 
     Public Function GetXML() As String
 
-        Dim xml As String = ""
-        Return xml
+        Return ""
     End Function
 
 End Class

@@ -239,8 +239,7 @@ Public Class frmGroupProperties
         End If
 
         Try
-            Dim ts As Boolean = CBool(GroupSettings.UseDSM(GroupName))
-            Me.chkUseDSM.Checked = ts
+            Me.chkUseDSM.Checked = CBool(GroupSettings.UseDSM(GroupName))
         Catch ex As Exception
         End Try
         Me.chkuseWindowsLogin.Checked = GroupSettings.UseWindowsLogon(GroupName)

@@ -46,13 +46,13 @@ Partial Public Class frmMain
         ' Only enabled probes overwrite stored state. A disabled probe keeps its last value and
         ' can never raise a notification.
         If bgVNC = True Then
-          gComputer.FoundVNC(Host, mGroupname) = CBool(VNC.ToString)
+          gComputer.FoundVNC(Host, mGroupname) = VNC
         End If
         If bgRDP = True Then
-          gComputer.HasRDP(Host, mGroupname) = CBool(RDP.ToString)
+          gComputer.HasRDP(Host, mGroupname) = RDP
         End If
         If bgPing = True Then
-          gComputer.Online(Host, mGroupname) = CBool("True")
+          gComputer.Online(Host, mGroupname) = True
         End If
         gComputer.LastPolled(Host, mGroupname) = Now.ToString
         gComputer.LastUp(Host, mGroupname) = Now.ToString

@@ -156,8 +156,7 @@ Partial Public Class frmMain
                 End If
                 sp4.Text = MyGroup & " - " & tb.Rows.Count & " computers"
             Catch ex As Exception
-                Dim Errr As String = ex.ToString()
-                MsgBox(Errr)
+                MsgBox(ex.ToString())
             End Try
             If lstClients.Items.Count > 0 Then
                 lstClients.ContextMenuStrip = ClientsMenu

@@ -261,7 +261,7 @@ Partial Public Class frmMain
 
         m_tnSource = e.Item
         ' The dragged item is kept in m_tnSource. Only a copy effect is offered.
-        Me.DoDragDrop(CType(m_tnSource, ListViewItem), DragDropEffects.Copy)
+        Me.DoDragDrop(m_tnSource, DragDropEffects.Copy)
 
     End Sub
 
@@ -338,13 +338,13 @@ Partial Public Class frmMain
             ' SP() decides which RDP ActiveX type the page holds. The client is the first control
             ' on the page, or the RDP control of the panel there.
             If SP() = True Then
-                Dim mVNCAX As AxMSTSCLib.AxMsRdpClient6NotSafeForScripting
-                mVNCAX = If(TypeOf RightTab.Pages(RightTab.SelectedIndex).Controls(0) Is RDPNew.SelrolioRDP, CType(RightTab.Pages(RightTab.SelectedIndex).Controls(0), RDPNew.SelrolioRDP).RDP, RightTab.Pages(RightTab.SelectedIndex).Controls(0))
-                mVNCAX.FullScreen = True
+                Dim rdpClient As AxMSTSCLib.AxMsRdpClient6NotSafeForScripting
+                rdpClient = If(TypeOf RightTab.Pages(RightTab.SelectedIndex).Controls(0) Is RDPNew.SelrolioRDP, CType(RightTab.Pages(RightTab.SelectedIndex).Controls(0), RDPNew.SelrolioRDP).RDP, RightTab.Pages(RightTab.SelectedIndex).Controls(0))
+                rdpClient.FullScreen = True
             Else
-                Dim mVNCAX As AxMSTSCLib.AxMsRdpClient3
-                mVNCAX = RightTab.Pages(RightTab.SelectedIndex).Controls(0)
-                mVNCAX.FullScreen = True
+                Dim rdpClient As AxMSTSCLib.AxMsRdpClient3
+                rdpClient = RightTab.Pages(RightTab.SelectedIndex).Controls(0)
+                rdpClient.FullScreen = True
             End If
 
         End If
@@ -368,13 +368,13 @@ Partial Public Class frmMain
             ' Same control type rule as full screen: the session client is Controls(0) of the
             ' selected page, or the RDP control of the panel there.
             If SP() = True Then
-                Dim mVNCAX As AxMSTSCLib.AxMsRdpClient6NotSafeForScripting
-                mVNCAX = If(TypeOf RightTab.Pages(RightTab.SelectedIndex).Controls(0) Is RDPNew.SelrolioRDP, CType(RightTab.Pages(RightTab.SelectedIndex).Controls(0), RDPNew.SelrolioRDP).RDP, RightTab.Pages(RightTab.SelectedIndex).Controls(0))
-                mVNCAX.Connect()
+                Dim rdpClient As AxMSTSCLib.AxMsRdpClient6NotSafeForScripting
+                rdpClient = If(TypeOf RightTab.Pages(RightTab.SelectedIndex).Controls(0) Is RDPNew.SelrolioRDP, CType(RightTab.Pages(RightTab.SelectedIndex).Controls(0), RDPNew.SelrolioRDP).RDP, RightTab.Pages(RightTab.SelectedIndex).Controls(0))
+                rdpClient.Connect()
             Else
-                Dim mVNCAX As AxMSTSCLib.AxMsRdpClient3
-                mVNCAX = RightTab.Pages(RightTab.SelectedIndex).Controls(0)
-                mVNCAX.Connect()
+                Dim rdpClient As AxMSTSCLib.AxMsRdpClient3
+                rdpClient = RightTab.Pages(RightTab.SelectedIndex).Controls(0)
+                rdpClient.Connect()
 
             End If
         Catch ex As Exception
@@ -541,7 +541,7 @@ Partial Public Class frmMain
                                     If Authenticate = True Then
                                         sp1.Text = "Authenticating with " + hosts(i).HostName
 
-                                        mAuth = CType(GlobalAuth(hosts(i).HostName, SelectedGroup), Boolean)
+                                        mAuth = GlobalAuth(hosts(i).HostName, SelectedGroup)
                                     End If
                                 End If
                             End If
@@ -550,7 +550,7 @@ Partial Public Class frmMain
                             If sPing(hosts(i).HostName) = True Then
                                 If Authenticate = True Then
                                     sp1.Text = "Authenticating with " + hosts(i).HostName
-                                    mAuth = CType(GlobalAuth(hosts(i).HostName, SelectedGroup), Boolean)
+                                    mAuth = GlobalAuth(hosts(i).HostName, SelectedGroup)
                                 End If
                             End If
                         End If
@@ -569,7 +569,7 @@ Partial Public Class frmMain
                                 comps(0) = hosts(0).IPAddress
                                 If Authenticate = True Then
                                     sp1.Text = "Authenticating with " + hosts(0).IPAddress
-                                    mAuth = CType(GlobalAuth(hosts(0).HostName, SelectedGroup, hosts(0).IPAddress), Boolean)
+                                    mAuth = GlobalAuth(hosts(0).HostName, SelectedGroup, hosts(0).IPAddress)
                                 End If
                             Else
                                 comps(0) = hosts(0).HostName
@@ -579,7 +579,7 @@ Partial Public Class frmMain
                                 comps(0) = hosts(0).HostName
                                 If Authenticate = True Then
                                     sp1.Text = "Authenticating with " + hosts(0).HostName
-                                    mAuth = CType(GlobalAuth(comps(0), SelectedGroup), Boolean)
+                                    mAuth = GlobalAuth(comps(0), SelectedGroup)
                                 End If
                             Catch ex As Exception
                             End Try

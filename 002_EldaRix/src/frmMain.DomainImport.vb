@@ -62,7 +62,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub MyProperties_close(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyProperties.VisibleChanged
+    Private Sub MyProperties_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyProperties.VisibleChanged
         ' This fires on every visibility change, so it acts only once the options window has been
         ' hidden without being cancelled.
         If MyProperties.FormCancelled = False And MyProperties.Visible = False Then

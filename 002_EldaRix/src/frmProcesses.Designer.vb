@@ -19,7 +19,7 @@ Partial Class frmProcesses
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents StartToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KillToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents RefreshToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
@@ -52,7 +52,7 @@ Partial Class frmProcesses
         Me.ColumnHeader4 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader5 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
-        Me.StartToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.KillToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator()
         Me.RefreshToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuStartProcess = New System.Windows.Forms.MenuItem()
@@ -108,15 +108,15 @@ Partial Class frmProcesses
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StartToolStripMenuItem, Me.ToolStripMenuItem1, Me.RefreshToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.KillToolStripMenuItem, Me.ToolStripMenuItem1, Me.RefreshToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(153, 76)
         '
-        'StartToolStripMenuItem
+        'KillToolStripMenuItem
         '
-        Me.StartToolStripMenuItem.Name = "StartToolStripMenuItem"
-        Me.StartToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
-        Me.StartToolStripMenuItem.Text = "Kill"
+        Me.KillToolStripMenuItem.Name = "KillToolStripMenuItem"
+        Me.KillToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
+        Me.KillToolStripMenuItem.Text = "Kill"
         '
         'ToolStripMenuItem1
         '

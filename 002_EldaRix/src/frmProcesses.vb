@@ -222,7 +222,7 @@ Public Class frmProcesses
     ''' <summary>
     ''' Each selected PID is terminated in turn, then the list is reloaded once.
     ''' </summary>
-    Private Sub mnuKill_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartToolStripMenuItem.Click
+    Private Sub mnuKill_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KillToolStripMenuItem.Click
         If lstProc.SelectedItems.Count > 0 Then
             Dim i As Integer
             For i = 0 To lstProc.SelectedItems.Count - 1
@@ -266,7 +266,7 @@ Public Class frmProcesses
 
     End Sub
 
-    Private Sub mnuRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartToolStripMenuItem.Click
+    Private Sub mnuRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KillToolStripMenuItem.Click
         TH = New Threading.Thread(AddressOf FillLists)
         TH.Start()
 

@@ -741,10 +741,9 @@ B:
             ' becomes 1000. Example: "250" returns "250" and "" returns "1000".
             Dim i As Integer = Val(GetSetting("TimeOut", GroupName))
             If i < 1 Then
-                i = "1000"
+                i = 1000
             End If
-            Dim s As String = i
-            Return s
+            Return CStr(i)
         End Get
         Set(ByVal Value As String)
             SetSetting("TimeOut", Value, GroupName)

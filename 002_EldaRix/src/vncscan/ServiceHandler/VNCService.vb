@@ -53,9 +53,7 @@ Public Class VNCService
 
     Public Function ServiceStatus() As ServiceProcess.ServiceControllerStatus
         Try
-            Dim ServStatus As ServiceControllerStatus = mServiceControl.Status
-
-            Return ServStatus
+            Return mServiceControl.Status
         Catch ex As Exception
             Return ""
         End Try
