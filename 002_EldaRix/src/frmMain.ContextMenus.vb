@@ -515,41 +515,29 @@ Partial Public Class frmMain
                     Catch ex As Exception
                     End Try
                     For i = 0 To lstClients.SelectedItems.Count - 1
-                        ' A host with an empty IP column is returned by its host name, as in the
-                        ' branch below that does not use the IP.
-                        If hosts(i).IPAddress <> "" Then
-                            ' The IP address is used only when IP use is on globally or for this
-                            ' host, and IsRealIP accepts the stored value. Otherwise the host name
-                            ' is returned.
-                            If (PS.UseIP = True) Or (gComputer.UseIP(hosts(i).HostName, SelectedGroup) = True) Then
-                                If clsGeneral.IsRealIP(hosts(i).IPAddress) = True Then
-                                    comps(i) = hosts(i).IPAddress
-                                    ' Authentication is attempted only for hosts that answer the
-                                    ' ping. The returned address is kept either way.
-                                    If sPing(hosts(i).IPAddress) = True Then
-                                        If Authenticate = True Then
-                                            sp1.Text = "Authenticating with " + hosts(i).HostName
-                                            mAuth = GlobalAuth(hosts(i).HostName, SelectedGroup, hosts(i).IPAddress)
-                                        End If
+                        ' The IP address is used only when the IP column is filled, IP use is on
+                        ' globally or for this host, and IsRealIP accepts the stored value.
+                        ' Otherwise the host name is returned.
+                        If hosts(i).IPAddress <> "" AndAlso ((PS.UseIP = True) Or (gComputer.UseIP(hosts(i).HostName, SelectedGroup) = True)) Then
+                            If clsGeneral.IsRealIP(hosts(i).IPAddress) = True Then
+                                comps(i) = hosts(i).IPAddress
+                                ' Authentication is attempted only for hosts that answer the
+                                ' ping. The returned address is kept either way.
+                                If sPing(hosts(i).IPAddress) = True Then
+                                    If Authenticate = True Then
+                                        sp1.Text = "Authenticating with " + hosts(i).HostName
+                                        mAuth = GlobalAuth(hosts(i).HostName, SelectedGroup, hosts(i).IPAddress)
                                     End If
-                                Else
-                                    comps(i) = hosts(i).HostName
                                 End If
                             Else
                                 comps(i) = hosts(i).HostName
-                                If sPing(hosts(i).HostName) = True Then
-                                    If Authenticate = True Then
-                                        sp1.Text = "Authenticating with " + hosts(i).HostName
-
-                                        mAuth = GlobalAuth(hosts(i).HostName, SelectedGroup)
-                                    End If
-                                End If
                             End If
                         Else
                             comps(i) = hosts(i).HostName
                             If sPing(hosts(i).HostName) = True Then
                                 If Authenticate = True Then
                                     sp1.Text = "Authenticating with " + hosts(i).HostName
+
                                     mAuth = GlobalAuth(hosts(i).HostName, SelectedGroup)
                                 End If
                             End If
