@@ -35,14 +35,12 @@ Public Class clsFindUser
 #End Region
 
     Public Function LocateUser() As String()
-        Dim tmparr As String()
         Dim found As New System.Collections.Generic.List(Of String)
 
         'For each computer in mComputers, collect the usernames logged on
         For x = 0 To UBound(mComputers)
 
-            tmparr = WhosLoggedOn(mComputers(x))
-            found.AddRange(tmparr)
+            found.AddRange(WhosLoggedOn(mComputers(x)))
 
         Next
 

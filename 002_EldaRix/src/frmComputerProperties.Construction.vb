@@ -12,8 +12,7 @@ Partial Public Class frmComputerProperties
         'Form Fix 
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
 
-        ' The controls must exist before FillScripts runs, so the thread is started only after
-        ' this call.
+        ' The controls must exist before FillScripts runs, so it is called only after this call.
         Me.InitializeComponent()
 
         NewComputer = True

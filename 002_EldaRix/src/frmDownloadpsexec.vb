@@ -86,9 +86,9 @@ Public Class frmDownloadpsexec
             End Try
 
             AddStatus("Finished!")
-            DownloadFinished()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
             DownloadFinished()
         End Try
 

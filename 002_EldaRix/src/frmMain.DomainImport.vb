@@ -533,7 +533,6 @@ Partial Public Class frmMain
             Dim formatter As System.Runtime.Serialization.IFormatter = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             Using stream As System.IO.Stream = New System.IO.FileStream(System.Windows.Forms.Application.StartupPath & "\ListViewSettings.config", System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
                 L = CType(formatter.Deserialize(stream), SaveListView.ListViewSettings)
-                stream.Close()
             End Using
             ' The format is applied only after the whole file has been read and the stream closed.
             L.RestoreFormat(Me.lstClients)

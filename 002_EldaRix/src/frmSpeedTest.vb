@@ -103,7 +103,6 @@ Public Class frmSpeedTest
                     Next
 
                     sw.Flush()
-                    sw.Close()
                     End Using
 
 
@@ -168,7 +167,6 @@ Public Class frmSpeedTest
 
                 Loop
 
-                sr.Close()
                 End Using
 
             Else
