@@ -87,9 +87,9 @@ Public Class GroupJobsTests
         Assert.NotNull(Node(0, group))
     End Sub
 
-    ''' <summary>J22: Properties… of the group menu renames the group (one row, its computers along) and, with
-    ''' "Apply these settings to every computer", gives each computer the group's port; Add IP Range… opens the
-    ''' properties on the scanning pane.</summary>
+    ''' <summary>J22: Properties… of the group menu renames the group (one row, its computers along), keeps a
+    ''' value with an apostrophe as typed and, with "Apply these settings to every computer", gives each computer
+    ''' the group's port; Add IP Range… opens the properties on the scanning pane.</summary>
     <Fact>
     Public Sub J22_GroupProperties_RenameAndApplyToComputers()
         Dim group As String = ShowGroup("J22", "pc-j22")
@@ -102,10 +102,12 @@ Public Class GroupJobsTests
         Ui(Sub()
                props.txtGroupName.Text = renamed
                props.txtPort.Text = "5922"
+               props.txtRDPLogin.Text = "o'neil"
                props.chkforce.Checked = True
                props.cmdOK.PerformClick()
            End Sub)
         Assert.Equal(1, Rows(renamed))
+        Assert.Equal("o'neil", Ui(Function() GroupSettings.RDP_Login(renamed)))
         Assert.Equal(0, Rows(group))
         Assert.Equal("5922", Ui(Function() GroupSettings.PortNum(renamed)))
         Assert.Equal({"pc-j22"}, Ui(Function() GroupSettings.GetComputerNames(renamed).Cast(Of String)().ToArray()))

@@ -255,7 +255,8 @@ Public Class ScanJobsTests
             Dim log As String = Ui(Function() f.txtlog.Text)
             Assert.Contains("SEND SPEED", log)
             Assert.DoesNotContain("Error", log)
-            Assert.Empty(Directory.GetFiles("/127.14.8.2/ADMIN$"))
+            ' The test ends by removing its chunk from the share.
+            WaitFor(Function() Directory.GetFiles("/127.14.8.2/ADMIN$").Length = 0)
             Ui(Sub() f.Close())
         Finally
             ls.ForEach(Sub(l) l.Stop())
@@ -350,6 +351,27 @@ Public Class ScanJobsTests
         Finally
             ls.ForEach(Sub(l) l.Stop())
         End Try
+    End Sub
+
+    ''' <summary>A computer of its own settings set to connect when it comes up is connected and keeps the setting.</summary>
+    <Fact>
+    Public Sub BackgroundScan_ConnectOnUp_StaysSetAfterConnecting()
+        Dim g As String = NewGroup("127.14.3.4")
+        Ui(Sub()
+               gComputer.InheritBackgroundScan("127.14.3.4", g) = False
+               gComputer.bgPing("127.14.3.4", g) = True
+               gComputer.bgVNC("127.14.3.4", g) = True
+               gComputer.ConnectOnUp("127.14.3.4", g) = True
+               gComputer.Online("127.14.3.4", g) = False
+           End Sub)
+        Dim ls = Listen("127.14.3.4:" & VNCPort)
+        Try
+            BackgroundScan(g, Function() New clsConnectionLogs().GetLogs("127.14.3.4", g).Count = 1)
+        Finally
+            ls.ForEach(Sub(l) l.Stop())
+        End Try
+        WaitFor(Function() Not GroupSettings.BGScaning(g))
+        Assert.True(Ui(Function() CBool(gComputer.ConnectOnUp("127.14.3.4", g))))
     End Sub
 
     ''' <summary>The background scan leaves a computer marked "no background scans" as it was.</summary>

@@ -152,6 +152,7 @@ CREATE TABLE [tblComputers] (
     [EmailOnUp] TEXT(255) COLLATE NOCASE,
     [EmailOnDown] TEXT(255) COLLATE NOCASE,
     [ConnectOnUp] TEXT(255) COLLATE NOCASE,
+    [ConnectOnUpOnce] TEXT(255) COLLATE NOCASE,
     [RunCommandOnDown] TEXT(255) COLLATE NOCASE,
     [CommandToRun] TEXT COLLATE NOCASE,
     [PopupOnDown] TEXT(255) COLLATE NOCASE,

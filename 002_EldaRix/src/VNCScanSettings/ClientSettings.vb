@@ -934,12 +934,12 @@ Public Class ClientSettings
 
     Public Property ConnectOnUpOnce(ByVal cn As String, ByVal gn As String) As String
         Get
-            Dim retVal = GetSetting("ConnectOnUp", cn, gn)
+            Dim retVal = GetSetting("ConnectOnUpOnce", cn, gn)
             If retVal = "" Then retVal = "False"
             Return retVal
         End Get
         Set(ByVal Value As String)
-            SetSetting("ConnectOnUp", Value, cn, gn)
+            SetSetting("ConnectOnUpOnce", Value, cn, gn)
         End Set
     End Property
 

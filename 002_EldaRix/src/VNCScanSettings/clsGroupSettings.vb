@@ -528,7 +528,6 @@ B:
                 End If
                 Exists = GroupExists(GroupName)
             End If
-            value = Replace(value, "'", "''")
             Dim sql As String = "UPDATE tblGroups SET [" & Setting & "] = @" & Setting & _
                     " WHERE GroupName = ?"
             Dim command As New OleDbCommand(sql, oAccessConn)
@@ -1429,6 +1428,7 @@ B:
     ''' </summary>
     Public Function strReadFilter(ByVal GroupName As String) As String
         If AccessDb Then
+        Else
 
             Dim s As New clsXML.Settings("Settings", GetClientsPath() & "\" & GroupName & "wf.xml")
             Dim filterRows(,) As String = s.GetSettingAll("WordFilter")
