@@ -472,7 +472,8 @@ Public Class ConnectionJobsTests
         Assert.Contains("8bit=1", options)
     End Sub
 
-    ''' <summary>J54: with a Windows (MS) logon the viewer gets host:port and the credentials on its command line.</summary>
+    ''' <summary>J54: with a Windows (MS) logon the viewer gets host:port and the credentials on its command line;
+    ''' with no viewer found the launch script is still written.</summary>
     <Fact>
     Public Sub J54_WindowsLogon_PassesCredentialsOnCommandLine()
         Dim g = NewGroup(), pc = Unique("ms54")
@@ -487,6 +488,15 @@ Public Class ConnectionJobsTests
         Dim r = CaptureViewerLaunch("127.0.0.74", "", Sub() MainForm.VNCToolStripMenuItem.PerformClick())
         Assert.StartsWith("""" & Ui(Function() VNCPath) & """ 127.0.0.74:5900 /user DOM\admin /password winpw", LastLine(r(1)))
         Assert.Single(LogRows(pc, g))
+        ' With no viewer found anywhere the script is still written, with no viewer folder to change to.
+        Dim viewer As String = Ui(Function() VNCPath)
+        Try
+            Ui(Sub() VNCPath = "")
+            r = CaptureViewerLaunch("127.0.0.74", "", Sub() MainForm.VNCToolStripMenuItem.PerformClick())
+            Assert.StartsWith(""""" 127.0.0.74:5900", LastLine(r(1)))
+        Finally
+            Ui(Sub() VNCPath = viewer)
+        End Try
     End Sub
 
     ''' <summary>J54: a computer that does not answer is not connected when the user says No.</summary>

@@ -431,7 +431,7 @@ Public Class RemoteJobsTests
         Ui(Sub() wizard.Close())
     End Sub
 
-    ''' <summary>J91: Rename Computer without a login still puts wsname and rename.cmd on the computer, runs it and renames the record.</summary>
+    ''' <summary>J91: Rename Computer without a login still puts wsname and rename.cmd (which deletes itself) on the computer, runs it and renames the record.</summary>
     <Fact>
     Public Sub J91_RenameComputer_RunsWsnameAndRenamesTheRecord()
         Const host As String = "127.15.91.1"
@@ -448,7 +448,7 @@ Public Class RemoteJobsTests
                    rename.chkReboot.Checked = True
                    rename.cmdRename.PerformClick()
                End Sub)
-            Assert.Equal({"c:\temp\wsname.exe /N:" & newName & " /rcid", "shutdown -r -f", "pause"}, File.ReadAllLines(c & "/temp/rename.cmd"))
+            Assert.Equal({"c:\temp\wsname.exe /N:" & newName & " /rcid", "shutdown -r -f", "pause", "del c:\temp\rename.cmd"}, File.ReadAllLines(c & "/temp/rename.cmd"))
             Assert.True(File.Exists(c & "/temp/wsname.exe"))
             Assert.Contains("beyondexecv2.exe \\" & host & " -h c:\temp\rename.cmd", CommandLog(before))
             WaitFor(Function() MainForm.lstClients.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = newName))
@@ -601,6 +601,37 @@ Public Class RemoteJobsTests
     End Sub
 
     ' ---------------------------------------------------------------- rules and error paths
+
+    ''' <summary>J97: Import in the scripts editor with its file dialog cancelled unpacks and writes nothing.</summary>
+    <Fact>
+    Public Sub ScriptsEditor_ImportCancelled_UnpacksNothing()
+        Dim kit As String = Path.Combine(Path.GetTempPath(), Unique("FastPush"), "vnc7")
+        Directory.CreateDirectory(Path.Combine(kit, "utils", "zip"))
+        Dim unzip As String = Environment.GetEnvironmentVariable("PATH").Split(":"c).Select(Function(d) Path.Combine(d, "7z.exe")).First(Function(f) File.Exists(f))
+        Process.Start("ln", "-s " & unzip & " " & Path.Combine(kit, "utils", "zip", "7z.exe")).WaitForExit()
+        Dim saved As String = Ui(Function() PS.PushPath)
+        Press(MainForm.cmdEditScripts)
+        Dim editor As frmEditScripts = OpenForms(Of frmEditScripts)().Single()
+        Dim before As Integer = CommandLog().Length
+        FormHandler = Function(f)
+                          Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                          If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
+                          CType(GetType(FileDialog).GetField("cancelButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner.GetValue(f)), Button).PerformClick()
+                          Return True
+                      End Function
+        Try
+            Ui(Sub()
+                   PS.PushPath = Path.Combine(kit, "vnc7.cmd")
+                   editor.ImportToolStripMenuItem.PerformClick()
+               End Sub)
+        Finally
+            FormHandler = Nothing
+            Ui(Sub() PS.PushPath = saved)
+        End Try
+        Assert.Empty(CommandLog(before))
+        Assert.False(File.Exists(Path.Combine(Ui(Function() ScriptsRoot).Replace("\", "/"), "script.xml")))
+        Ui(Sub() editor.Close())
+    End Sub
 
     ''' <summary>J84: safe mode edits boot.ini (backup kept), or without boot.ini sets it with bcdedit; shut down and a scheduled restart use their switches.</summary>
     <Fact>

@@ -89,7 +89,7 @@ Public Class frmConnectStatus
         Dim strIP As String
         Dim strCMD As String
 
-        Dim CurrentDirectory As String = System.IO.Path.GetDirectoryName(strPathToVNC)
+        Dim CurrentDirectory As String = If(strPathToVNC = "", "", System.IO.Path.GetDirectoryName(strPathToVNC))
 
         strCMD = PathToExecute
         If _IPAddress = "" Then

@@ -70,7 +70,7 @@ Public Class frmDownloadpsexec
 
             AddStatus("Downloading: ")
             Dim bytFile As Byte()
-            bytFile = myWebDownload.Download("http://www.northwind.example/psexec.exe", progressHandler)
+            bytFile = myWebDownload.Download("https://www.northwind.example/psexec.exe", progressHandler)
 
             Dim fsSave As New FileStream(Application.StartupPath & "\psexec.exe", FileMode.Create)
             fsSave.Write(bytFile, 0, bytFile.Length)

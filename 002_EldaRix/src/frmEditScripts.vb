@@ -157,7 +157,7 @@ Public Class frmEditScripts
             openFileDialog1.CheckFileExists = True
             openFileDialog1.DefaultExt = ".zip"
             openFileDialog1.Filter = ".zip|*.zip"
-            openFileDialog1.ShowDialog()
+            If openFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             FPath = openFileDialog1.FileName
             ' The new script folder takes its name from the archive name without its extension.
             FName = Path.GetFileNameWithoutExtension(FPath)

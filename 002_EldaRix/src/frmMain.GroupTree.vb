@@ -24,6 +24,8 @@ Partial Public Class frmMain
         ' The icons are sorted by file name so their image indexes keep a stable order. Each icon
         ' is added to both lists so that the large and small indexes match.
         Dim icondir As New DirectoryInfo(Application.StartupPath & "\icons")
+        Me.LargeImageList.Images.Clear()
+        Me.SmallImagelist.Images.Clear()
         Try
             Dim files As System.IO.FileInfo()
             Dim i As Integer
@@ -43,7 +45,6 @@ Partial Public Class frmMain
         Catch ex As Exception
 
         End Try
-        Me.LargeImageList.Images.Clear()
         Try
             lstClients.LargeImageList = Me.LargeImageList
             lstClients.SmallImageList = Me.SmallImagelist

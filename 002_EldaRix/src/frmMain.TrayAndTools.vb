@@ -90,7 +90,7 @@ Partial Public Class frmMain
                     'Make safemode work with network
                     Try
                         Dim hkey, skey As Microsoft.Win32.RegistryKey
-                        hkey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.CurrentUser, ComputerName)
+                        hkey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, ComputerName)
                         ' Creates keys for both the WinVNC and WinVNC4 names. Errors, including an
                         ' unreachable remote registry, are ignored.
                         skey = hkey.CreateSubKey("System\CurrentControlSet\Control\Safeboot\Network\WinVNC")

@@ -126,6 +126,7 @@ Public Class frmRenameComputer
                         scriptWriter.WriteLine("shutdown -r -f")
                     End If
                     scriptWriter.WriteLine("pause")
+                    scriptWriter.WriteLine("del c:\temp\rename.cmd")
                     scriptWriter.Flush()
                     scriptWriter.Close()
                 Catch ex As Exception
