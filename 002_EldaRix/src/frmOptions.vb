@@ -193,7 +193,8 @@ Public Class frmOptions
         cmdApply.Enabled = False
         cmdCancel.Enabled = False
 
-        FillThread = New Threading.Thread(AddressOf FillValues)
+        ' The thread hands FillValues to the window's thread, where the controls are filled.
+        FillThread = New Threading.Thread(Sub() Me.BeginInvoke(New MethodInvoker(AddressOf FillValues)))
         FillThread.Start()
 
         SettingsPane.PaneNodes(0).Expanded = True

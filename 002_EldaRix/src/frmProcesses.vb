@@ -266,7 +266,7 @@ Public Class frmProcesses
 
     End Sub
 
-    Private Sub mnuRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KillToolStripMenuItem.Click
+    Private Sub mnuRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         TH = New Threading.Thread(AddressOf FillLists)
         TH.Start()
 

@@ -131,7 +131,7 @@ Public Class frmResolveMACAddresses
 
 
 
-            ComputerName = Me.lstResults.Items.Item(i).Text
+            ComputerName = CStr(Me.Invoke(New Func(Of String)(Function() Me.lstResults.Items.Item(i).Text)))
             Try
                 ComputerIPAdd = ResolveHost(ComputerName)
             Catch ex As Exception
@@ -145,7 +145,7 @@ Public Class frmResolveMACAddresses
 
                 End Try
             End If
-            Me.lstResults.Items.Item(i).SubItems(1).Text = "Connecting..."
+            Me.Invoke(New MethodInvoker(Sub() Me.lstResults.Items.Item(i).SubItems(1).Text = "Connecting..."))
             Try
 
                 If IsValidIP(ComputerIPAdd) Then
@@ -153,12 +153,12 @@ Public Class frmResolveMACAddresses
                     ' GetMac returning the same placeholder that GetMacAddress starts from counts
                     ' as "not found", so the WMI query is tried.
                     If ComputerAddress = "00-00-00-00-00-00" Then
-                        Me.lstResults.Items.Item(i).SubItems(1).Text = "Trying WMI..."
+                        Me.Invoke(New MethodInvoker(Sub() Me.lstResults.Items.Item(i).SubItems(1).Text = "Trying WMI..."))
                         ComputerAddress = GetMacAddress(ComputerIPAdd, ComputerName)
                     End If
                     ' Colons become dashes so WMI results look like GetMac results. Save keys on
                     ' the dash, so "Connecting..." and other status text is never stored.
-                    Me.lstResults.Items.Item(i).SubItems(1).Text = Replace(ComputerAddress, ":", "-")
+                    Me.Invoke(New MethodInvoker(Sub() Me.lstResults.Items.Item(i).SubItems(1).Text = Replace(ComputerAddress, ":", "-")))
                 End If
             Catch ex As Exception
             End Try

@@ -27,8 +27,8 @@ Public Class frmSpeedTest2
     End Sub
 
     ''' <summary>
-    ''' TestSend runs on a worker thread and switches the controls directly, which works only because
-    ''' the cross-thread check is turned off here; its log lines are written on the form's thread.
+    ''' TestSend runs on a worker thread; it switches the controls and writes its log lines on the
+    ''' form's thread.
     ''' </summary>
     Sub New(ByVal HostName As String)
 
@@ -57,10 +57,12 @@ Public Class frmSpeedTest2
         SourceFile = Application.StartupPath & "\" & MyHost & ".tmp"
 
         'disable buttons
-        GroupBox2.Enabled = False
         ' The controls stay disabled until TestReceive finishes, so a second test cannot start
         ' while one is running.
-        cmdTest.Enabled = False
+        Me.Invoke(New MethodInvoker(Sub()
+                                        GroupBox2.Enabled = False
+                                        cmdTest.Enabled = False
+                                    End Sub))
 
         Try
             System.IO.File.Delete(SourceFile)
@@ -131,8 +133,10 @@ Public Class frmSpeedTest2
         SourceFile = Application.StartupPath & "\" & MyHost & ".tmp"
 
         'disable buttons
-        GroupBox2.Enabled = False
-        cmdTest.Enabled = False
+        Me.Invoke(New MethodInvoker(Sub()
+                                        GroupBox2.Enabled = False
+                                        cmdTest.Enabled = False
+                                    End Sub))
 
         Try
             ' The local file is removed before the download, so the copy back writes it fresh from
@@ -174,8 +178,10 @@ Public Class frmSpeedTest2
         uLog("=======================================")
 
         'enable buttons
-        cmdTest.Enabled = True
-        GroupBox2.Enabled = True
+        Me.Invoke(New MethodInvoker(Sub()
+                                        cmdTest.Enabled = True
+                                        GroupBox2.Enabled = True
+                                    End Sub))
 
         'kill temp file
         Try

@@ -182,15 +182,17 @@ Public Class frmWindowsPasswordWizard
         ' Each host's thread counts itself here. The thread that finds Finished already at Count -
         ' 1 is the last, so it restores the cursors and enables Finish. With 3 computers, two
         ' threads raise Finished to 1 and 2, and the third ends the run.
-        If Finished < Count - 1 Then
-            Finished = Finished + 1
-        Else
-            Wizard1.Cursor = Cursors.Default
-            Me.Cursor = Cursors.Default
-            WizardPage4.FinishButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.[Default]
-            Wizard1.FinishButtonEnabled = True
-            Status("Finished updating the computers", 0)
-        End If
+        SyncLock Me
+            If Finished < Count - 1 Then
+                Finished = Finished + 1
+            Else
+                Wizard1.Cursor = Cursors.Default
+                Me.Cursor = Cursors.Default
+                WizardPage4.FinishButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.[Default]
+                Wizard1.FinishButtonEnabled = True
+                Status("Finished updating the computers", 0)
+            End If
+        End SyncLock
     End Sub
 
     Private Sub Status(ByVal Message As String, ByVal Level As Int32)
