@@ -2,7 +2,6 @@ Imports Microsoft.Win32, MagicLibrary, clsGeneral, RDPNew.RDPWrapper, WRM.Window
 
 Public Class frmOptions
 
-    Private WithEvents FillThread As System.Threading.Thread
     Public FormCancelled As Boolean
     Public LocationsChanged As Boolean
 
@@ -193,9 +192,8 @@ Public Class frmOptions
         cmdApply.Enabled = False
         cmdCancel.Enabled = False
 
-        ' The thread hands FillValues to the window's thread, where the controls are filled.
-        FillThread = New Threading.Thread(Sub() Me.BeginInvoke(New MethodInvoker(AddressOf FillValues)))
-        FillThread.Start()
+        ' FillValues runs on the window's thread once Load has returned; Apply and Cancel wait for it.
+        Me.BeginInvoke(New MethodInvoker(AddressOf FillValues))
 
         SettingsPane.PaneNodes(0).Expanded = True
         SettingsPane.SelectedPaneNode = SettingsPane.PaneNodes(0)

@@ -59,10 +59,7 @@ Public Class frmSpeedTest2
         'disable buttons
         ' The controls stay disabled until TestReceive finishes, so a second test cannot start
         ' while one is running.
-        Me.Invoke(New MethodInvoker(Sub()
-                                        GroupBox2.Enabled = False
-                                        cmdTest.Enabled = False
-                                    End Sub))
+        EnableButtons(False)
 
         Try
             System.IO.File.Delete(SourceFile)
@@ -133,10 +130,7 @@ Public Class frmSpeedTest2
         SourceFile = Application.StartupPath & "\" & MyHost & ".tmp"
 
         'disable buttons
-        Me.Invoke(New MethodInvoker(Sub()
-                                        GroupBox2.Enabled = False
-                                        cmdTest.Enabled = False
-                                    End Sub))
+        EnableButtons(False)
 
         Try
             ' The local file is removed before the download, so the copy back writes it fresh from
@@ -178,10 +172,7 @@ Public Class frmSpeedTest2
         uLog("=======================================")
 
         'enable buttons
-        Me.Invoke(New MethodInvoker(Sub()
-                                        cmdTest.Enabled = True
-                                        GroupBox2.Enabled = True
-                                    End Sub))
+        EnableButtons(True)
 
         'kill temp file
         Try
@@ -197,6 +188,12 @@ Public Class frmSpeedTest2
 
         End Try
 
+    End Sub
+
+    Private Sub EnableButtons(ByVal enabled As Boolean)
+        If cmdTest.InvokeRequired Then cmdTest.Invoke(New Action(Of Boolean)(AddressOf EnableButtons), enabled) : Exit Sub
+        GroupBox2.Enabled = enabled
+        cmdTest.Enabled = enabled
     End Sub
 
     Private Sub uLog(ByVal message As String)
