@@ -55,12 +55,14 @@ Public Class DataTests
     ''' <summary>J48/J50: search by name, address and comment; the group's rows for the main window.</summary>
     <Fact>
     Public Sub Search_FindsByNameIpAndComment_AndGroupListHasTheRows()
-        Dim g As String = "Data " & Id(), tag As String = Id()
+        Dim g As String = "Data " & Id(), tag As String = Id(), other As String = "other-" & Id()
         Ui(Sub()
                GroupSettings.AddGroup(g)
                gComputer.AddNewComputer("srch-" & tag, g, "127.0.0.7")
-               gComputer.AddNewComputer("other-" & Id(), g, "127.0.0.8")
+               gComputer.AddNewComputer(other, g, "127.0.0.8")
                gComputer.Comments("srch-" & tag, g) = "printer room " & tag & "x"
+               gComputer.VNCVersion("srch-" & tag, g) = "UltraVNC 1.2"
+               gComputer.VNCVersion(other, g) = "TightVNC 2.8"
            End Sub)
         For Each text As String In {"srch-" & tag, "printer room " & tag, tag & "x"}
             Dim found = Ui(Function() GroupSettings.SearchForComputers(text))
@@ -72,6 +74,8 @@ Public Class DataTests
         Dim rows = Ui(Function() New clsClientListComputers(g).GetComputersDS()).Tables(0).Rows.Cast(Of DataRow)()
         Assert.Equal({"127.0.0.7", "127.0.0.8"}, rows.Select(Function(r) r("IPAddress").ToString()).OrderBy(Function(s) s).ToArray())
         Assert.Contains(rows, Function(r) r("Comments").ToString() = "printer room " & tag & "x")
+        ' Order 10 lists by VNC version.
+        Assert.Equal({other, "srch-" & tag}, Ui(Function() GroupSettings.GetComputersList(g, "10")).Select(Function(c) c.ComputerName).ToArray())
     End Sub
 
     ''' <summary>J65: a session is logged when it starts, closed when it ends and shown in the report, also on a non-US locale.</summary>

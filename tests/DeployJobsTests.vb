@@ -151,6 +151,16 @@ Public Class DeployJobsTests
            End Sub)
         Dim editor As frmDeployEditor = OpenForms(Of frmDeployEditor)().Single()
         Assert.Equal({profile, "secret", "5910", "UltraVNC"}, Ui(Function() {editor.txtProfileName.Text, editor.txtPassword.Text, editor.connections_txtAcceptPort.Text, editor.cmbVNCVersion.Text}))
+        ' A TightVNC profile shows its view-only and control passwords each in its own box.
+        Dim tight As String = NewProfile("5911", "ControlPassword", Encrypt("ctl", "ENCRYPTION_KEY_PLACEHOLDER"), "PasswordViewOnly", Encrypt("view", "ENCRYPTION_KEY_PLACEHOLDER"))
+        File.WriteAllText(Path.Combine(Ui(Function() PS.ProfilePath), tight, "flavor.txt"), "tightvnc" & vbCrLf)
+        Ui(Sub() editor.Close())
+        Ui(Sub()
+               chooser.lstProfiles.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = tight).Selected = True
+               chooser.cmdEdit.PerformClick()
+           End Sub)
+        editor = OpenForms(Of frmDeployEditor)().Single()
+        Assert.Equal({"TightVNC", "view", "ctl"}, Ui(Function() {editor.cmbVNCVersion.Text, editor.txtROPassword.Text, editor.txtControlPanelPassword.Text}))
         Ui(Sub()
                editor.Close()
                chooser.Close()

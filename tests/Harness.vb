@@ -141,6 +141,16 @@ Public Module Harness
                End Function
     End Function
 
+    ''' <summary>Answers the program's file dialog with Cancel.</summary>
+    Public Function FileDialogCancel() As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
+                   CType(GetType(FileDialog).GetField("cancelButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner.GetValue(f)), Button).PerformClick()
+                   Return True
+               End Function
+    End Function
+
     ''' <summary>The programs the stand-ins recorded in commands.log after the first skip ones: name and arguments.</summary>
     Public Function CommandLog(Optional ByVal skip As Integer = 0) As String()
         Dim f As String = IO.Path.Combine(Environment.GetEnvironmentVariable("ELDARIX_STUBS_STATE"), "commands.log")

@@ -228,12 +228,15 @@ Public Class ProgramJobsTests
     <Fact>
     Public Sub Options_OK_WritesTheSettingsFile()
         Dim switches As String = Unique("-j05")
+        Ui(Sub() PS.BackupCount = "9")
         Dim opts As frmOptions = OpenOptions()
         Ui(Sub()
                opts.txtSwitches.Text = switches
                opts.cmdOK.PerformClick()
            End Sub)
         Assert.Equal(switches, PS.Switches)
+        ' An option the user did not touch keeps its stored value.
+        Assert.Equal("9", PS.BackupCount)
         Assert.Contains(switches, File.ReadAllText(PS.SettingsPath))
         Assert.False(Ui(Function() opts.Visible))
     End Sub

@@ -181,6 +181,14 @@ Public Class RemoteJobsTests
         End Try
         Assert.Contains(expected, IO.File.ReadAllLines(file))
         IO.File.Delete(file)
+        ' A later export whose dialog is cancelled writes nothing.
+        FormHandler = FileDialogCancel()
+        Try
+            Ui(Sub() programs.cmdExport.PerformClick())
+        Finally
+            FormHandler = Nothing
+        End Try
+        Assert.False(IO.File.Exists(file))
         Ui(Sub() programs.Close())
     End Sub
 
@@ -263,7 +271,13 @@ Public Class RemoteJobsTests
             Assert.Contains("Win32Shutdown 2 0", File.ReadAllLines(wmi).Skip(rebooted).Single())
             Assert.Equal(Text.Encoding.ASCII.GetBytes(BootIni.Replace("/fastdetect", "/fastdetect /safeboot:network")), File.ReadAllBytes(c & "/boot.ini"))
             Assert.Equal(BootIni, File.ReadAllText(c & "/boot.vnc"))
-            Assert.Contains("copy c:\boot.vnc boot.ini", File.ReadAllLines(c & "/restorebootini.cmd"))
+            Assert.Contains("if exist c:\boot.vnc del c:\boot.ini", File.ReadAllLines(c & "/restorebootini.cmd"))
+            Assert.Contains("copy c:\boot.vnc c:\boot.ini", File.ReadAllLines(c & "/restorebootini.cmd"))
+            ' Set a second time (no restart), the backup still holds the normal boot.ini.
+            Answers.Enqueue("Yes")
+            Answers.Enqueue("No")
+            Ui(Sub() MainForm.mnuRebootSafemode.PerformClick())
+            Assert.Equal(BootIni, File.ReadAllText(c & "/boot.vnc"))
             Ui(Sub() MainForm.mnuUndoSafemode.PerformClick())
             Assert.Equal(BootIni, File.ReadAllText(c & "/boot.ini"))
         Finally
@@ -422,9 +436,13 @@ Public Class RemoteJobsTests
                wizard.txtWinUserName.Text = ""
                wizard.txtNewUserName.Text = account
                wizard.txtNewPassword.Text = "N3w pass"
-               wizard.txtNewPassword2.Text = "N3w pass"
+               wizard.txtNewPassword2.Text = "N3w past"
            End Sub)
-        Dim line As String = Logged("^net user " & account, Sub() Press(wizard.Wizard1, "&Next >", 4))
+        ' Passwords that differ keep the wizard on their page.
+        Press(wizard.Wizard1, "&Next >", 3)
+        Assert.Same(wizard.WizardPage2, Ui(Function() wizard.Wizard1.SelectedPage))
+        Ui(Sub() wizard.txtNewPassword2.Text = "N3w pass")
+        Dim line As String = Logged("^net user " & account, Sub() Press(wizard.Wizard1, "&Next >", 2))
         Assert.Equal("net user " & account & " N3w pass", line)
         WaitFor(Function() wizard.lstStatus.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = "Finished updating the computers"))
         Assert.Contains("Password changed for 127.0.0.1", Ui(Function() wizard.lstStatus.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()))
@@ -597,6 +615,14 @@ Public Class RemoteJobsTests
            End Sub)
         Assert.False(Directory.Exists(folder))
         Assert.DoesNotContain(name, Ui(Function() editor.lstScripts.Items.Cast(Of String)().ToArray()))
+        ' Delete with no script selected removes nothing, not even a folder that is no script.
+        Dim other As String = Directory.CreateDirectory(Path.Combine(Ui(Function() ScriptsRoot).Replace("\", "/"), Unique("notes"))).FullName
+        Ui(Sub()
+               editor.lstScripts.SelectedIndex = -1
+               editor.DeleteScriptToolStripMenuItem.PerformClick()
+           End Sub)
+        Assert.True(Directory.Exists(other))
+        Directory.Delete(other)
         Ui(Sub() editor.Close())
     End Sub
 
@@ -613,12 +639,7 @@ Public Class RemoteJobsTests
         Press(MainForm.cmdEditScripts)
         Dim editor As frmEditScripts = OpenForms(Of frmEditScripts)().Single()
         Dim before As Integer = CommandLog().Length
-        FormHandler = Function(f)
-                          Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                          If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
-                          CType(GetType(FileDialog).GetField("cancelButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner.GetValue(f)), Button).PerformClick()
-                          Return True
-                      End Function
+        FormHandler = FileDialogCancel()
         Try
             Ui(Sub()
                    PS.PushPath = Path.Combine(kit, "vnc7.cmd")
@@ -633,7 +654,7 @@ Public Class RemoteJobsTests
         Ui(Sub() editor.Close())
     End Sub
 
-    ''' <summary>J84: safe mode edits boot.ini (backup kept), or without boot.ini sets it with bcdedit; shut down and a scheduled restart use their switches.</summary>
+    ''' <summary>J84: safe mode edits boot.ini (backup kept), or without boot.ini sets it with bcdedit, and restarts only where it was set; shut down and a scheduled restart use their switches.</summary>
     <Fact>
     Public Sub J84_SafeModeShutDownAndSchedule_UseTheirMeans()
         Const withIni As String = "127.15.84.2", without As String = "127.15.84.3"
@@ -655,7 +676,9 @@ Public Class RemoteJobsTests
                                                                      End Sub)
             Dim log = CommandLog(before)
             Assert.Contains("beyondexecv2.exe \\" & without & " bcdedit /set safeboot network", log)
-            Assert.Contains("shutdown -t 2 -m \\" & withIni & " -f -r", log)
+            Assert.Contains("shutdown -t 2 -m \\" & without & " -f -r", log)
+            ' The services could not be allowed in safe mode (no remote registry here), so that computer is not restarted.
+            Assert.DoesNotContain("shutdown -t 2 -m \\" & withIni & " -f -r", log)
             Assert.Contains("shutdown -t 2 -m \\" & without & " -f -s", log)
             Assert.Contains("AT \\" & without & " 23:5 shutdown -t 2 -f -r", log)
         Finally

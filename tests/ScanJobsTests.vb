@@ -402,6 +402,41 @@ Public Class ScanJobsTests
         Ui(Sub() f.Close())
     End Sub
 
+    ''' <summary>The speed test says so, and can run again, when its local chunk can't be written.</summary>
+    <Fact>
+    Public Sub SpeedTest_ChunkNotWritten_IsReported()
+        Dim g As String = NewGroup("127.14.8.3")
+        Dim chunk As String = Path.Combine(Ui(Function() Application.StartupPath), "127.14.8.3.tmp")
+        Directory.CreateDirectory(chunk)
+        Dim ls = Listen("127.14.8.3:445")
+        Try
+            ShowAndSelect(g, "127.14.8.3")
+            Ui(Sub() MainForm.SpeedTestToolStripMenuItem.PerformClick())
+            Dim f As frmSpeedTest2 = OpenForms(Of frmSpeedTest2)().Last()
+            Ui(Sub()
+                   f.txtSize.Text = "1"
+                   f.cmdTest.PerformClick()
+               End Sub)
+            WaitFor(Function() f.txtlog.Text.Contains("Error creating file") AndAlso f.cmdTest.Enabled)
+            Assert.DoesNotContain("SEND SPEED", Ui(Function() f.txtlog.Text))
+            Ui(Sub() f.Close())
+        Finally
+            ls.ForEach(Sub(l) l.Stop())
+            Directory.Delete(chunk)
+        End Try
+    End Sub
+
+    ''' <summary>J71: a name that does not resolve is pinged on, each try shown as failed.</summary>
+    <Fact>
+    Public Sub PingMonitor_UnresolvedName_KeepsPinging()
+        Dim g As String = NewGroup("nohost.invalid")
+        ShowAndSelect(g, "nohost.invalid")
+        Ui(Sub() MainForm.PingComputerToolStripMenuItem.PerformClick())
+        Dim p As frmPing = OpenForms(Of frmPing)().Last()
+        WaitFor(Function() p.lstPingResponse.Items.Cast(Of String)().Count(Function(l) l.EndsWith("FAILED.")) >= 2)
+        Ui(Sub() p.Button1.PerformClick())
+    End Sub
+
     ''' <summary>The ignore list takes a single address (no end) as one entry and drops a backward range.</summary>
     <Fact>
     Public Sub IgnoreList_TakesOneAddressAndDropsABackwardRange()

@@ -150,11 +150,11 @@ Public Class frmConnectStatus
                     Select Case AfterAction
                         Case "Do Nothing"
                         Case "Stop VNC"
-                            Call GlobalAuth(strIP, SelectedGroup)
+                            Call GlobalAuth(strIP, GroupName)
                             Dim myservice As New frmRemoteStart
                             myservice.StopService(_IPAddress)
                         Case "Remove VNC"
-                            Call GlobalAuth(strIP, SelectedGroup)
+                            Call GlobalAuth(strIP, GroupName)
                             Dim myremoveservice As New frmRemove
                             myremoveservice.RemoveNow(strIP)
                     End Select
@@ -163,7 +163,7 @@ Public Class frmConnectStatus
 
                 Try
                     If ShowLogEntry = True Then
-                        Dim MyEntry As New frmNewEntry(HostName, SelectedGroup)
+                        Dim MyEntry As New frmNewEntry(HostName, GroupName)
                         MyEntry.Show()
                         ' Keeps Connect from returning until the entry form is no longer visible.
                         Do While MyEntry.Visible

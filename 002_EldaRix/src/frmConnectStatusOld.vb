@@ -134,11 +134,11 @@ Public Class frmConnectStatusOld
                     Select Case AfterAction
                         Case "Do Nothing"
                         Case "Stop VNC"
-                            GlobalAuth(hn, SelectedGroup)
+                            GlobalAuth(hn, GroupName)
                             Dim rs As New frmRemoteStart
                             rs.StopService(_IPAddress)
                         Case "Remove VNC"
-                            GlobalAuth(hn, SelectedGroup)
+                            GlobalAuth(hn, GroupName)
                             Dim rs As New frmRemove
                             rs.RemoveNow(hn)
                     End Select
@@ -148,7 +148,7 @@ Public Class frmConnectStatusOld
 
                 Try
                     If ShowLogEntry Then
-                        Dim frm As New frmNewEntry(HostName, SelectedGroup)
+                        Dim frm As New frmNewEntry(HostName, GroupName)
                         frm.Show()
                         While frm.Visible = True
                             System.Windows.Forms.Application.DoEvents()

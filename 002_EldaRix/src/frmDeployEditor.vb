@@ -307,7 +307,7 @@ Partial Public Class frmDeployEditor
                 txtControlPanelPassword.Text = SettingsFile.GetSettingStr("Settings", "ControlPassword", "False")
                 txtControlPanelPassword.Text = Decrypt(txtControlPanelPassword.Text, "ENCRYPTION_KEY_PLACEHOLDER")
                 Try
-                    txtROPassword.Text = Decrypt(SettingsFile.GetSettingStr("Settings", "ControlPassword", "False"), "ENCRYPTION_KEY_PLACEHOLDER")
+                    txtROPassword.Text = Decrypt(SettingsFile.GetSettingStr("Settings", "PasswordViewOnly", "False"), "ENCRYPTION_KEY_PLACEHOLDER")
                 Catch ex As Exception
                     DW(ex.ToString)
                 End Try

@@ -87,8 +87,8 @@ Public Class frmEditScripts
 
     Private Sub DeleteScriptToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteScriptToolStripMenuItem.Click
         Try
-            ' This recursively removes the script folder and every file in it.
-            Directory.Delete(ScriptsRoot & "\" & lstScripts.SelectedItem, True)
+            ' This recursively removes the selected script's folder and every file in it.
+            If lstScripts.SelectedItems.Count > 0 Then Directory.Delete(ScriptsRoot & "\" & lstScripts.SelectedItem, True)
             Filllist()
         Catch ex As Exception
 

@@ -26,6 +26,7 @@ Public Class frmImportAD
     Private Sub cmdApplyDomain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApplyDomain.Click
 
         If Flasher Is Nothing Then Flasher = New Timers.Timer
+        Flasher.SynchronizingObject = Me
         ' The button caption doubles as the state: "Fetch" starts a search, any other caption asks
         ' the running search to stop.
         If cmdApplyDomain.Text = "Fetch" Then
@@ -60,11 +61,7 @@ Public Class frmImportAD
             MsgBox("Nothing was entered!")
             Exit Sub
         End If
-        Wizard1.UseWaitCursor = True
-        WizardPage1.NextButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.[False]
-        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        lblStatus.Text = "Importing Computers..."
-        cmdApplyDomain.Text = "Stop"
+        Me.Invoke(New MethodInvoker(AddressOf ShowFetchStarted))
         Cancel = False
         Dim entry As New System.DirectoryServices.DirectoryEntry(myDomain)
         ' Stored credentials are used only when both user name and password are set; otherwise the
@@ -87,7 +84,7 @@ Public Class frmImportAD
         srch.Sort.PropertyName = "Name"
         Flasher.Interval = 2000
         Flasher.Start()
-        lblStatus.Visible = True
+        Me.Invoke(New MethodInvoker(AddressOf lblStatus.Show))
         Err.Clear()
         Dim results As System.DirectoryServices.SearchResultCollection = srch.FindAll()
         If Err.Number <> 0 Then
@@ -112,10 +109,7 @@ Public Class frmImportAD
                     q.SubItems.Add("0.0.0.0")
                 End If
                 If rst.Properties.Contains("description") Then q.SubItems.Add(rst.Properties("description")(0)) Else q.SubItems.Add("")
-                lstComputers.Items.Add(q)
-                ' Every fetched computer starts out selected, so all are imported unless the user
-                ' deselects some.
-                lstComputers.Items.Item(lstComputers.Items.Count - 1).Selected = True
+                Me.Invoke(New Action(Of ListViewItem)(AddressOf AddFetched), q)
 
             End If
             If Cancel Then
@@ -125,6 +119,27 @@ Public Class frmImportAD
         results.Dispose()
         srch.Dispose()
         entry.Dispose()
+        Me.Invoke(New MethodInvoker(AddressOf ShowFetchEnded))
+
+    End Sub
+
+    ' ImportComputers hands these to the window's thread.
+    Private Sub ShowFetchStarted()
+        Wizard1.UseWaitCursor = True
+        WizardPage1.NextButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.[False]
+        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+        lblStatus.Text = "Importing Computers..."
+        cmdApplyDomain.Text = "Stop"
+    End Sub
+
+    Private Sub AddFetched(ByVal q As ListViewItem)
+        lstComputers.Items.Add(q)
+        ' Every fetched computer starts out selected, so all are imported unless the user
+        ' deselects some.
+        lstComputers.Items.Item(lstComputers.Items.Count - 1).Selected = True
+    End Sub
+
+    Private Sub ShowFetchEnded()
         cmdApplyDomain.Text = "Fetch"
         Flasher.Stop()
         lblStatus.Text = "Idle."
@@ -134,7 +149,6 @@ Public Class frmImportAD
             WizardPage1.NextButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.[True]
         End If
         System.Windows.Forms.Cursor.Current = Cursors.Default
-
     End Sub
 
     Private Sub FillGroups()
@@ -155,8 +169,8 @@ Public Class frmImportAD
     End Sub
 
     Private Sub frmImportAD_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' ImportComputers runs on a worker thread and Flasher fires on a thread-pool thread; both
-        ' touch controls directly, which would otherwise throw in debug builds.
+        ' ImportComputers runs on a worker thread and hands its control changes to the window's
+        ' thread; Flasher raises Elapsed there too.
         Control.CheckForIllegalCrossThreadCalls = False
         FillGroups()
         Try

@@ -45,11 +45,12 @@ Partial Public Class frmMain
                 Catch ex As Exception
                 End Try
 
-                Dim info() As String = GetUserName(SelectedGroup, CType(listofselectedcomputers.Item(selectedcomputercount), lComputer).HostName)
+                Dim info() As String
 
                 Dim uname As String
                 Dim pword As String
                 Try
+                    info = GetUserName(SelectedGroup, CType(listofselectedcomputers.Item(selectedcomputercount), lComputer).HostName)
                     uname = info(0)
                     pword = info(1)
                 Catch ex As Exception

@@ -59,10 +59,10 @@ Partial Public Class frmMain
                     ' remove read only to enable editing
                     Try
                         FileObj.Attributes = FileObj.Attributes And (Not IO.FileAttributes.ReadOnly)
-                        ' The backup is taken before any edit and overwritten on every run, so it
-                        ' holds boot.ini as it was just before this run. If the copy fails,
+                        ' The backup is taken before any edit, and only from a boot.ini not yet set
+                        ' to safe mode, so a second run keeps the normal one. If the copy fails,
                         ' nothing is edited.
-                        FileObj.CopyTo("\\" & ComputerName & "\c$\boot.vnc", True)
+                        If InStr(LCase(IO.File.ReadAllText(BootFile)), "/safeboot:network") = 0 Then FileObj.CopyTo("\\" & ComputerName & "\c$\boot.vnc", True)
                     Catch exc As Exception
                         MsgBox("Could not change the " & BootFile & " to Safe Mode" & vbCrLf & "----" & vbCrLf & exc.ToString)
                         Exit Sub
@@ -105,8 +105,8 @@ Partial Public Class frmMain
                         ' The script is written to the root of c$ and is meant to be run on the
                         ' target itself to put boot.vnc back as boot.ini.
                         Dim writer As New StreamWriter("\\" & ComputerName & "\c$\restorebootini.cmd")
-                        writer.WriteLine("if exists c:\boot.vnc del c:\boot.ini" & vbCrLf)
-                        writer.WriteLine("copy c:\boot.vnc boot.ini")
+                        writer.WriteLine("if exist c:\boot.vnc del c:\boot.ini" & vbCrLf)
+                        writer.WriteLine("copy c:\boot.vnc c:\boot.ini")
                         writer.WriteLine("@echo Your boot.ini has been restored" & vbCrLf)
                         writer.WriteLine("pause")
                         writer.Flush()

@@ -79,6 +79,10 @@ Public Class frmOptions
             txtMinutes.Text = "10"
             chkBackground.Checked = False
         End Try
+        Try
+            txtBackupCount.Value = PS.BackupCount
+        Catch
+        End Try
 
         chkMultithreadBgScans.Checked = PS.ThreadedBackgroundScan
         If PS.UseIP Then

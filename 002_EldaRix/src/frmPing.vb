@@ -73,12 +73,15 @@ Public Class frmPing
         Dim answer As Boolean
 
         Try
-            ' Stopped while pinging so a slow reply cannot overlap the next tick. An exception
-            ' before the restart below leaves pinging stopped.
+            ' Stopped while pinging so a slow reply cannot overlap the next tick. A ping that
+            ' throws (a name that does not resolve) counts as a failed reply.
             PingTimer.Stop()
             Me.Visible = True
             Me.Show()
-            answer = My.Computer.Network.Ping(MyComputer)
+            Try
+                answer = My.Computer.Network.Ping(MyComputer)
+            Catch ex As Exception
+            End Try
             If answer Then
                 lstPingResponse.Items.Add(Now.ToString & " Ping Reply from " & MyComputer & " SUCCESS!")
                 Try

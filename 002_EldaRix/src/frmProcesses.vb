@@ -298,10 +298,9 @@ Public Class frmProcesses
         UpdateTimer.Stop()
         Try
             ' While the form is hidden no refresh is started, and the timer then stays stopped
-            ' until FillLists runs again.
+            ' until FillLists runs again. The refresh runs on the window's thread, as the menu's do.
             If Me.Visible = True Then
-                TH = New Threading.Thread(AddressOf FillLists)
-                TH.Start()
+                Me.BeginInvoke(New MethodInvoker(AddressOf FillLists))
             End If
         Catch ex As Exception
 

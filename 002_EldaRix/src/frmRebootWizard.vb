@@ -139,7 +139,8 @@ Public Class frmRebootWizard
 
                                     End Try
                                     Try
-                                        bRes = RebootComputer(Computers(i), 1)
+                                        ' A computer whose safe mode could not be set is not restarted.
+                                        If bRes Then bRes = RebootComputer(Computers(i), 1)
                                         If Me.chkPing.Checked = True Then
                                         End If
                                     Catch ex As Exception

@@ -60,9 +60,8 @@ Public Class frmRemotePrograms
     End Sub
 
     Private Sub cmdExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdExport.Click
-        ' FileName is used whatever the dialog returns, and a failure to write or open the file is
-        ' ignored.
-        S.ShowDialog()
+        ' A failure to write or open the chosen file is ignored.
+        If S.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim FileName As String = S.FileName
         Dim i As Integer
         Dim SW As StreamWriter

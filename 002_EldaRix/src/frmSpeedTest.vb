@@ -19,13 +19,13 @@ Public Class frmSpeedTest
 
         MyHost = HostName
 
-        ' The test runs on a worker thread and the timer fires on pool threads, and both set
-        ' control properties directly. This line stops WinForms from throwing on those
-        ' cross-thread calls.
+        ' The test runs on a worker thread and hands its control changes to the window's thread,
+        ' where the timer raises Elapsed too.
         CheckForIllegalCrossThreadCalls = False
 
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
+        Updater.SynchronizingObject = Me
 
         ' Add any initialization after the InitializeComponent() call.
 
@@ -54,11 +54,16 @@ Public Class frmSpeedTest
 
         If IsWindows(MyHost) = True Then
 
-            ProgressBar1.Value = ProgressBar1.Minimum
-            Transferred = 0
-            Stat = 1
-            cmdTest.Text = "Stop"
-            lblError.Visible = False
+            Try
+                Me.Invoke(New MethodInvoker(Sub()
+                    ProgressBar1.Value = ProgressBar1.Minimum
+                    Transferred = 0
+                    Stat = 1
+                    cmdTest.Text = "Stop"
+                    lblError.Visible = False
+                End Sub))
+            Catch ex As Exception
+            End Try
 
             Dim MyFile, MyPath As String
             MyPath = "\\" & MyHost & "\" & txtShare.Text
@@ -96,7 +101,7 @@ Public Class frmSpeedTest
                             sw.Write(Chunk)
                             Transferred += Size / 1024
                             Try
-                                ProgressBar1.Value = X
+                                Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Value = X))
                             Catch ex As Exception
                             End Try
                         End If
@@ -121,8 +126,13 @@ Public Class frmSpeedTest
 
         Else
             MsgBox("Windows was not detected on the remote computer. Could be a firewall in the way of TCP Port 443?")
-            cmdTest.Text = "Start"
-            GroupBox2.Enabled = True
+            Try
+                Me.Invoke(New MethodInvoker(Sub()
+                    cmdTest.Text = "Start"
+                    GroupBox2.Enabled = True
+                End Sub))
+            Catch ex As Exception
+            End Try
         End If
 
     End Sub
@@ -134,7 +144,10 @@ Public Class frmSpeedTest
 
     Private Sub TestRead()
 
-        ProgressBar1.Value = ProgressBar1.Minimum
+        Try
+            Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Value = ProgressBar1.Minimum))
+        Catch ex As Exception
+        End Try
         Stat = 2
         Transferred = 0
         Dim MyFile, MyPath As String
@@ -160,7 +173,7 @@ Public Class frmSpeedTest
                         Try
                             ' One step per line matches the Maximum of 1024. Any extra steps throw
                             ' and are ignored.
-                            ProgressBar1.Value += 1
+                            Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Value += 1))
                         Catch ex As Exception
                         End Try
                     End If
@@ -179,8 +192,13 @@ Public Class frmSpeedTest
 
         ' Stat 0 makes the timer stop itself on its next tick.
         Stat = 0
-        cmdTest.Text = "Start"
-        GroupBox2.Enabled = True
+        Try
+            Me.Invoke(New MethodInvoker(Sub()
+                cmdTest.Text = "Start"
+                GroupBox2.Enabled = True
+            End Sub))
+        Catch ex As Exception
+        End Try
 
     End Sub
 

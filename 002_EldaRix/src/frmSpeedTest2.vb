@@ -69,17 +69,22 @@ Public Class frmSpeedTest2
 
         uLog("Creating temporary file chunk of " & txtSize.Text & "MB ...")
 
-        Dim sw As New System.IO.StreamWriter(SourceFile, False)
-
         'write a big chunk of data to file
         Dim bytes As Int64 = Val(txtSize.Text) * 1024
         Dim data As String
         data = New String("x", bytes)
-        For i = 1 To 1024
-            sw.WriteLine(data)
-        Next
-        sw.Flush()
-        sw.Close()
+        Try
+            Using sw As New System.IO.StreamWriter(SourceFile, False)
+                For i = 1 To 1024
+                    sw.WriteLine(data)
+                Next
+                sw.Flush()
+            End Using
+        Catch ex As Exception
+            uLog("Error creating file: " & ex.Message)
+            EnableButtons(True)
+            Exit Sub
+        End Try
 
         StartTime = Environment.TickCount
 

@@ -151,14 +151,16 @@ Public Class frmWindowsPasswordWizard
         'MODIFY COMPUTER INFO LISTBOX
         Dim iX As Int32
         Try
-            For iX = 0 To lstComputers.Items.Count - 1
-                ' This marks the first list entry whose text matches the host. Image 1 shows it is
-                ' in progress.
-                If lstComputers.Items.Item(iX).Text = _Host Then
-                    lstComputers.Items.Item(iX).ImageIndex = 1
-                    Exit For
-                End If
-            Next
+            Me.Invoke(New MethodInvoker(Sub()
+                For iX = 0 To lstComputers.Items.Count - 1
+                    ' This marks the first list entry whose text matches the host. Image 1 shows it is
+                    ' in progress.
+                    If lstComputers.Items.Item(iX).Text = _Host Then
+                        lstComputers.Items.Item(iX).ImageIndex = 1
+                        Exit For
+                    End If
+                Next
+            End Sub))
 
 
         Catch ex As Exception
@@ -168,8 +170,8 @@ Public Class frmWindowsPasswordWizard
 
         Dim wmi As Selrolio.clsWMI = New Selrolio.clsWMI(_Host)
         Dim stat As Boolean
-        ' Alternate credentials are passed whenever the login box is not blank.
-        If txtWinUserName.Text <> "" Then
+        ' Alternate credentials are passed when their option is selected.
+        If chkUseAlternate.Checked Then
             stat = wmi.ChangeWindowsPassword(txtNewUserName.Text, txtNewPassword.Text, txtWinUserName.Text, txtWinPassword.Text)
         Else
             stat = wmi.ChangeWindowsPassword(txtNewUserName.Text, txtNewPassword.Text)
@@ -186,18 +188,28 @@ Public Class frmWindowsPasswordWizard
             If Finished < Count - 1 Then
                 Finished = Finished + 1
             Else
-                Wizard1.Cursor = Cursors.Default
-                Me.Cursor = Cursors.Default
-                WizardPage4.FinishButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.[Default]
-                Wizard1.FinishButtonEnabled = True
-                Status("Finished updating the computers", 0)
+                Try
+                    Me.BeginInvoke(New MethodInvoker(Sub()
+                        Wizard1.Cursor = Cursors.Default
+                        Me.Cursor = Cursors.Default
+                        WizardPage4.FinishButtonEnabled = ActiproSoftware.Wizard.WizardButtonEnabledDefault.[Default]
+                        Wizard1.FinishButtonEnabled = True
+                        Status("Finished updating the computers", 0)
+                    End Sub))
+                Catch ex As Exception
+                End Try
             End If
         End SyncLock
     End Sub
 
     Private Sub Status(ByVal Message As String, ByVal Level As Int32)
-        ' ChangePass runs on its own thread; the list is changed on the window's thread.
-        If Me.InvokeRequired Then Me.Invoke(New Action(Of String, Int32)(AddressOf Status), Message, Level) : Exit Sub
+        ' ChangePass runs on its own thread; the list is changed on the window's thread, and not at
+        ' all once the wizard is closed.
+        Try
+            If Me.InvokeRequired Then Me.Invoke(New Action(Of String, Int32)(AddressOf Status), Message, Level) : Exit Sub
+        Catch ex As Exception
+            Exit Sub
+        End Try
         Dim lvi As New ListViewItem
         lvi.Text = Message
         ' Level is an index into ImageList2. cmdPrint_Click also maps it to a log prefix, so the
@@ -248,8 +260,8 @@ Public Class frmWindowsPasswordWizard
     Private Sub WizardPage2_NextButtonClick(ByVal sender As Object, ByVal e As ActiproSoftware.Wizard.WizardPageCancelEventArgs) Handles WizardPage2.NextButtonClick
         If txtNewPassword.Text <> txtNewPassword2.Text Then
             MsgBox("Your passwords to not match")
-            ' Selecting page 2 again keeps the user there until both passwords match.
-            Wizard1.SelectedPage = WizardPage2
+            ' Cancelling the step keeps the user on page 2 until both passwords match.
+            e.Cancel = True
         End If
     End Sub
 

@@ -1768,7 +1768,7 @@ B:
                 Case 9
                     orderText = "[LastUp]"
                 Case 10
-                    orderText = "[VNCVerson]" 'VNC Version
+                    orderText = "[VNCVersion]" 'VNC Version
             End Select
             str2 = "SELECT * FROM tblComputers WHERE GroupName = ? ORDER BY " & orderText
 
