@@ -131,12 +131,10 @@ Public Module Harness
     ''' <summary>Answers the program's file dialog with path, as typing the name and pressing Save/Open does.</summary>
     Public Function FileDialogAnswer(ByVal path As String) As Func(Of Form, Boolean)
         Return Function(f)
-                   Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                   If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
-                   Dim dlg As FileDialog = CType(owner.GetValue(f), FileDialog)
-                   Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)
-                   CType(field("fileNameComboBox"), ComboBox).Text = path
-                   CType(field("openSaveButton"), Button).PerformClick()
+                   Dim dlg As FileDialog = DialogOf(f)
+                   If dlg Is Nothing Then Return False
+                   CType(DialogField(dlg, "fileNameComboBox"), ComboBox).Text = path
+                   CType(DialogField(dlg, "openSaveButton"), Button).PerformClick()
                    Return True
                End Function
     End Function
@@ -144,11 +142,22 @@ Public Module Harness
     ''' <summary>Answers the program's file dialog with Cancel.</summary>
     Public Function FileDialogCancel() As Func(Of Form, Boolean)
         Return Function(f)
-                   Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                   If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
-                   CType(GetType(FileDialog).GetField("cancelButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner.GetValue(f)), Button).PerformClick()
+                   Dim dlg As FileDialog = DialogOf(f)
+                   If dlg Is Nothing Then Return False
+                   CType(DialogField(dlg, "cancelButton"), Button).PerformClick()
                    Return True
                End Function
+    End Function
+
+    ''' <summary>The file dialog whose window f is (Mono keeps it in the form's owner field), or Nothing.</summary>
+    Private Function DialogOf(ByVal f As Form) As FileDialog
+        Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If owner Is Nothing Then Return Nothing
+        Return TryCast(owner.GetValue(f), FileDialog)
+    End Function
+
+    Private Function DialogField(ByVal dlg As FileDialog, ByVal name As String) As Object
+        Return GetType(FileDialog).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)
     End Function
 
     ''' <summary>The programs the stand-ins recorded in commands.log after the first skip ones: name and arguments.</summary>

@@ -234,6 +234,18 @@ Public Class ScanJobsTests
         WaitFor(Function() Messages.Any(Function(m) m.Contains("WOL was sent to 127.14.7.2")))
     End Sub
 
+    ''' <summary>The speed test opened for host (selected in group g) and started with a 1 MB chunk.</summary>
+    Private Shared Function StartSpeedTest(ByVal g As String, ByVal host As String) As frmSpeedTest2
+        ShowAndSelect(g, host)
+        Ui(Sub() MainForm.SpeedTestToolStripMenuItem.PerformClick())
+        Dim f As frmSpeedTest2 = OpenForms(Of frmSpeedTest2)().Last()
+        Ui(Sub()
+               f.txtSize.Text = "1"
+               f.cmdTest.PerformClick()
+           End Sub)
+        Return f
+    End Function
+
     ''' <summary>
     ''' J73: the speed test writes a chunk to the computer's admin share and reads it back, and reports
     ''' both speeds. The share of the stand-in host is the folder /&lt;address&gt;/ADMIN$.
@@ -244,13 +256,7 @@ Public Class ScanJobsTests
         Directory.CreateDirectory("/127.14.8.2/ADMIN$")
         Dim ls = Listen("127.14.8.2:445")
         Try
-            ShowAndSelect(g, "127.14.8.2")
-            Ui(Sub() MainForm.SpeedTestToolStripMenuItem.PerformClick())
-            Dim f As frmSpeedTest2 = OpenForms(Of frmSpeedTest2)().Last()
-            Ui(Sub()
-                   f.txtSize.Text = "1"
-                   f.cmdTest.PerformClick()
-               End Sub)
+            Dim f As frmSpeedTest2 = StartSpeedTest(g, "127.14.8.2")
             WaitFor(Function() f.txtlog.Text.Contains("DOWNLOAD SPEED"), 60)
             Dim log As String = Ui(Function() f.txtlog.Text)
             Assert.Contains("SEND SPEED", log)
@@ -410,13 +416,7 @@ Public Class ScanJobsTests
         Directory.CreateDirectory(chunk)
         Dim ls = Listen("127.14.8.3:445")
         Try
-            ShowAndSelect(g, "127.14.8.3")
-            Ui(Sub() MainForm.SpeedTestToolStripMenuItem.PerformClick())
-            Dim f As frmSpeedTest2 = OpenForms(Of frmSpeedTest2)().Last()
-            Ui(Sub()
-                   f.txtSize.Text = "1"
-                   f.cmdTest.PerformClick()
-               End Sub)
+            Dim f As frmSpeedTest2 = StartSpeedTest(g, "127.14.8.3")
             WaitFor(Function() f.txtlog.Text.Contains("Error creating file") AndAlso f.cmdTest.Enabled)
             Assert.DoesNotContain("SEND SPEED", Ui(Function() f.txtlog.Text))
             Ui(Sub() f.Close())

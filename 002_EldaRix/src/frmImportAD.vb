@@ -25,8 +25,7 @@ Public Class frmImportAD
 
     Private Sub cmdApplyDomain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApplyDomain.Click
 
-        If Flasher Is Nothing Then Flasher = New Timers.Timer
-        Flasher.SynchronizingObject = Me
+        If Flasher Is Nothing Then Flasher = New Timers.Timer With {.SynchronizingObject = Me}
         ' The button caption doubles as the state: "Fetch" starts a search, any other caption asks
         ' the running search to stop.
         If cmdApplyDomain.Text = "Fetch" Then
