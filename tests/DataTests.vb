@@ -9,7 +9,7 @@ Public Class DataTests
 
     <Fact>
     Public Sub Group_SettingsAreReadBackByANewStore()
-        Dim g As String = "Data " & Id()
+        Dim g As String = "Data " & Id(), h As String = "Data " & Id()
         Ui(Sub()
                GroupSettings.AddGroup(g)
                GroupSettings.StartIP(g) = "127.0.0.1"
@@ -17,12 +17,16 @@ Public Class DataTests
                GroupSettings.PortNum(g) = "5901"
                GroupSettings.NoBackgroundScan(g) = True
                GroupSettings.WindowsUserName(g) = "lab\admin"
+               ' A group not yet stored gets its row with its first setting.
+               GroupSettings.PortNum(h) = "5902"
            End Sub)
         Dim fresh As VNCScanSettings.clsGroupSettings = Ui(Function() New VNCScanSettings.clsGroupSettings)
         Assert.True(fresh.GroupExists(g))
-        Assert.Equal({"127.0.0.1", "127.0.0.9", "5901", "lab\admin"}, {fresh.StartIP(g), fresh.EndIP(g), fresh.PortNum(g), fresh.WindowsUserName(g)})
+        Assert.Equal({"127.0.0.1", "127.0.0.9", "5901", "lab\admin", "5902"}, {fresh.StartIP(g), fresh.EndIP(g), fresh.PortNum(g), fresh.WindowsUserName(g), fresh.PortNum(h)})
         Assert.True(fresh.NoBackgroundScan(g))
         Assert.Equal("1000", fresh.TimeOut(g))
+        ' Numbers never stored read as none and as the least colour depth.
+        Assert.Equal({0, 16}, {fresh.SortRank(g), CInt(fresh.RDP_Colors(g))})
     End Sub
 
     ''' <summary>J30 and the rename, move and delete paths of the main window.</summary>

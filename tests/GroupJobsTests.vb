@@ -79,11 +79,12 @@ Public Class GroupJobsTests
         Ui(Sub()
                props.txtGroupName.Text = group
                props.txtPort.Text = "5921"
+               props.cmbTag.Text = "lab"
                props.cmdOK.PerformClick()
            End Sub)
         Assert.False(Ui(Function() props.Visible))
         Assert.Equal(1, Rows(group))
-        Assert.Equal("5921", Ui(Function() GroupSettings.PortNum(group)))
+        Assert.Equal({"5921", "lab"}, Ui(Function() {GroupSettings.PortNum(group), GroupSettings.Tag(group)}))
         Assert.NotNull(Node(0, group))
     End Sub
 

@@ -269,7 +269,7 @@ Public Class ProgramJobsTests
         End Try
     End Sub
 
-    ''' <summary>J06: moving the data root with "copy" copies the data, points the settings and the registry at the new root and asks for a restart.</summary>
+    ''' <summary>J06: a cancelled folder dialog changes nothing; moving the data root with "copy" copies the data, points the settings and the registry at the new root and asks for a restart.</summary>
     <Fact>
     Public Sub DataRoot_MovedWithCopy_TheNewRootHoldsTheDataAndIsRecorded()
         Dim oldRoot As String = SettingsRoot
@@ -283,15 +283,20 @@ Public Class ProgramJobsTests
                                     End Function)
         WaitFor(Function() opts.cmdApply.Enabled)
         ShowPane(opts, 0)
+        Dim choice As String = "Cancel"
         FormHandler = Function(f)
                           Dim dialog As FolderBrowserDialog = TryCast(f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f), FolderBrowserDialog)
                           If dialog Is Nothing Then Return False
-                          dialog.SelectedPath = newRoot
-                          FindButton(f, "OK").PerformClick()
+                          If choice = "OK" Then dialog.SelectedPath = newRoot
+                          FindButton(f, choice).PerformClick()
                           Return True
                       End Function
-        Answers.Enqueue("Yes")
         Try
+            ' A cancelled folder dialog changes nothing.
+            Ui(Sub() opts.cmdChangeRootPath.PerformClick())
+            Assert.False(opts.LocationsChanged)
+            choice = "OK"
+            Answers.Enqueue("Yes")
             Ui(Sub() opts.cmdChangeRootPath.PerformClick())
             Assert.True(opts.LocationsChanged)
             Assert.Equal(New FileInfo(oldDb).Length, New FileInfo(newRoot & "\data\vncscan.mdb").Length)

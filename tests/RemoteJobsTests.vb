@@ -449,12 +449,14 @@ Public Class RemoteJobsTests
         Ui(Sub() wizard.Close())
     End Sub
 
-    ''' <summary>J91: Rename Computer without a login still puts wsname and rename.cmd (which deletes itself) on the computer, runs it and renames the record.</summary>
+    ''' <summary>J91: Rename Computer without a login still puts wsname and rename.cmd (which deletes itself) on the computer, runs it and renames the record;
+    ''' with psexec chosen but not downloaded it says why and keeps the record.</summary>
     <Fact>
     Public Sub J91_RenameComputer_RunsWsnameAndRenamesTheRecord()
         Const host As String = "127.15.91.1"
         Dim c As String = Share(host)
         Dim newName As String = Unique("pc-new")
+        Dim engine As String = Ui(Function() PS.ScriptEngine)
         Try
             Dim group As String = ShowGroup("J91", host)
             Ui(Sub() MainForm.Clients2_8.PerformClick())
@@ -471,7 +473,20 @@ Public Class RemoteJobsTests
             Assert.Contains("beyondexecv2.exe \\" & host & " -h c:\temp\rename.cmd", CommandLog(before))
             WaitFor(Function() MainForm.lstClients.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = newName))
             Assert.Equal(host, Ui(Function() gComputer.IPAddress(newName, group)))
+            ShowAndSelect(group, newName)
+            Dim count As Integer = Messages.Count
+            Ui(Sub()
+                   PS.ScriptEngine = "psexec.exe"
+                   MainForm.Clients2_8.PerformClick()
+                   Dim rename As frmRenameComputer = OpenForms(Of frmRenameComputer)().Single()
+                   rename.txtnew.Text = "pc-never"
+                   rename.cmdRename.PerformClick()
+                   rename.Close()
+               End Sub)
+            Assert.True(Messages.Count > count)
+            Assert.Equal(host, Ui(Function() gComputer.IPAddress(newName, group)))
         Finally
+            Ui(Sub() PS.ScriptEngine = engine)
             Directory.Delete("/" & host, True)
         End Try
     End Sub

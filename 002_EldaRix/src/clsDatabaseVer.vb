@@ -237,7 +237,7 @@ Public Class clsDatabaseVer
             Dim cnn As OleDbConnection = New OleDbConnection(cnnStr)
 
             ' Jet DDL type for a 32-bit integer column.
-            Dim t As String = "ALTER TABLE tblGroups ADD COLUMN SortRank Long Integer"
+            Dim t As String = "ALTER TABLE tblGroups ADD COLUMN SortRank Long"
             Dim tmpCmd As OleDbCommand = New OleDbCommand(t, cnn)
 
             Try

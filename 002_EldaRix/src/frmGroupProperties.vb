@@ -627,6 +627,7 @@ Public Class frmGroupProperties
         txtWordFilter.Text = Replace(txtWordFilter.Text(), "*", "")
         txtExcludes.Text = Replace(txtExcludes.Text(), "*", "")
         GroupSettings.CompanyName(CurrentGroup) = cmbCompany.Text
+        GroupSettings.Tag(CurrentGroup) = cmbTag.Text
         GroupSettings.RDP_Resolution(CurrentGroup) = TrackBar1.Value
         GroupSettings.RDP_FullScreen(CurrentGroup) = chkFullScreen.Checked
         GroupSettings.RDP_CompressData(CurrentGroup) = chkCompression.Checked

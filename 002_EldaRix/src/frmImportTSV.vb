@@ -114,15 +114,20 @@ Public Class frmImportTSV
 
                         Loop
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical)
                     End Try
                 End If
 
 
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
         End If
-        ' This runs on the worker thread; the cross-thread check is off (see Load).
-        Me.Close()
+        ' Closed on the form's own thread, where the main window's Closed handler refills its lists.
+        Try
+            Me.BeginInvoke(New MethodInvoker(AddressOf Close))
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
@@ -136,7 +141,7 @@ Public Class frmImportTSV
     End Sub
 
     Private Sub frmImportCSV_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Turned off so the import thread can update SB1 and close the form.
+        ' Turned off so the import thread can update SB1.
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
         Dim myScanNames() As String = GetScanNames()
         cmbGroups.Items.Clear()

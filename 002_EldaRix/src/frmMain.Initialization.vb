@@ -406,10 +406,8 @@ Partial Public Class frmMain
                         End Try
 
                     Catch ex As Exception
-                        ' A container that fails to build shows the error, and End then stops the
-                        ' whole application at once. The outer Catch is never reached.
+                        ' A container that fails to build shows the error, and the next tab is loaded.
                         MsgBox(ex.ToString)
-                        End
                     End Try
                 Catch ex As Exception
 

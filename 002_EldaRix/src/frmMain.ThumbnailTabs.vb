@@ -197,7 +197,6 @@ Partial Public Class frmMain
 
                 Catch ex As Exception
                     MsgBox(ex.ToString)
-                    End
                 End Try
             End If
 
@@ -294,7 +293,6 @@ Partial Public Class frmMain
 
                 Catch ex As Exception
                     MsgBox(ex.ToString)
-                    End
                 End Try
             End If
 

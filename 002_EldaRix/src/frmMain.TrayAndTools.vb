@@ -259,7 +259,7 @@ Partial Public Class frmMain
             ' The plugin is looked for beside FinalVNCPath, while the viewer is started from
             ' PS.VNCPath.
             Dim plugin As String = Path.GetDirectoryName(FinalVNCPath) & "\msrc4plugin_noreg.dsm"
-            System.Diagnostics.Process.Start(PS.VNCPath, "-listen -dsmplugin " & plugin)
+            System.Diagnostics.Process.Start(PS.VNCPath, "-listen -dsmplugin """ & plugin & """")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

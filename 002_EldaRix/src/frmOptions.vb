@@ -311,7 +311,7 @@ Public Class frmOptions
     Private Sub cmdFindXML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdChangeRootPath.Click
         Dim adminDlg As New System.Windows.Forms.FolderBrowserDialog
         adminDlg.SelectedPath = Environment.SpecialFolder.MyDocuments
-        adminDlg.ShowDialog()
+        If adminDlg.ShowDialog() <> DialogResult.OK OrElse Not IO.Directory.Exists(adminDlg.SelectedPath) Then Exit Sub
         Try
             If IO.Directory.Exists(adminDlg.SelectedPath) Then
                 If txtDataRootPath.Text <> adminDlg.SelectedPath Then

@@ -136,6 +136,10 @@ Public Class frmRenameComputer
                     exe1 = exe1 & " -h c:\temp\rename.cmd"
                     Shell(exe1, AppWinStyle.NormalFocus, True)
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Critical)
+                    Me.Cursor = Cursors.Default
+                    cmdRename.Enabled = True
+                    Exit Sub
                 End Try
 
             gComputer.UseIP(MyComputer, MyGroup) = True

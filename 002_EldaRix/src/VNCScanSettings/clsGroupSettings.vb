@@ -22,9 +22,9 @@ Public Class clsGroupSettings
     ''' </summary>
     Private conn As String
     ''' <summary>
-    ''' This is one flag for the whole instance, not one per group. Once it is True, SetSetting
-    ''' skips the existence check for whatever group it is given. SetSettings always checks again
-    ''' and then sets the flag to True.
+    ''' This is one flag for the whole instance, not one per group, so SetSetting still looks up the
+    ''' group it is given while it is True. SetSettings always checks again and then sets the flag
+    ''' to True.
     ''' </summary>
     Private Exists As Boolean
     Private MyDs As DataSet
@@ -348,10 +348,9 @@ B:
 
     ''' <summary>
     ''' Setting is spliced into the SQL text as a column name, because a column name cannot be a
-    ''' parameter. It must be an existing tblGroups column. A missing group row makes Item(0) throw
-    ''' a non-OleDb exception, which the outer Catch absorbs, so the result is "". A NULL column
-    ''' also gives "". Non-text columns come back through implicit conversion, e.g. a Yes/No True
-    ''' becomes "True".
+    ''' parameter. It must be an existing tblGroups column. A missing group row makes Item(0) throw;
+    ''' that is logged, the reader is closed and the result is "". A NULL column also gives "".
+    ''' Non-text columns come back through implicit conversion, e.g. a Yes/No True becomes "True".
     ''' </summary>
     Public Function GetSetting(ByVal Setting As String, ByVal GroupName As String) As String
         Dim s As String = ""
@@ -396,7 +395,7 @@ B:
                     Else
                         s = oAccessReader.Item(0)
                     End If
-                Catch e As OleDbException
+                Catch e As Exception
                     DW(e.ToString)
                 End Try
             Catch e As OleDbException
@@ -506,7 +505,7 @@ B:
             End Try
             command.Dispose()
         End If
-        ' After a write the group is known to exist, so later SetSetting calls skip the lookup.
+        ' After a write the group is known to exist.
         Exists = True
 
     End Sub
@@ -514,7 +513,7 @@ B:
     ''' <summary>
     ''' Returns without writing when GroupName or Setting is empty. Setting is placed into the SQL
     ''' as a column name, so it must match a tblGroups column. The group row is created first when
-    ''' the Exists flag is False and the group is not found.
+    ''' the group is not found.
     ''' </summary>
     Public Sub SetSetting(ByVal Setting As String, ByVal value As String, ByVal GroupName As String, _
                           Optional ByVal DataType As String = "String")
@@ -522,7 +521,7 @@ B:
 
             Dim bFirst As Boolean = False
             If GroupName = "" Or Setting = "" Then Exit Sub
-            If Not Exists Then
+            If Not Exists OrElse Not GroupExists(GroupName) Then
                 If Not GroupExists(GroupName) Then
                     AddGroup(GroupName)
                 End If
@@ -1242,7 +1241,7 @@ B:
     End Property
     Public Property SortRank(ByVal GroupName As String) As Integer
         Get
-            Return GetSetting("SortRank", GroupName)
+            Return Val(GetSetting("SortRank", GroupName))
         End Get
         Set(ByVal Value As Integer)
             SetSetting("SortRank", Value, GroupName, "Integer")
@@ -1594,7 +1593,7 @@ B:
     End Property
     Public Property RDP_Colors(ByVal GroupName As String) As String
         Get
-            Dim s As Integer = GetSetting("RDP_Colors", GroupName)
+            Dim s As Integer = Val(GetSetting("RDP_Colors", GroupName))
             ' Colour depth is raised to at least 16: "8" returns "16" and "24" stays "24".
             If Val(s) < 16 Then s = 16
             Return s
@@ -1892,6 +1891,7 @@ B:
 
             End While
         End If
+        oAccessReader.Close()
         Return ComputerList
 
     End Function

@@ -79,10 +79,14 @@ Public Class VNCService
 
 
         ' Gives the service 2 seconds to leave the stopped state before its status is read.
-        Thread.Sleep(2000)
-        If mServiceControl.Status = ServiceControllerStatus.Running Or mServiceControl.Status = ServiceControllerStatus.StartPending Then
-            Success = True
-        End If
+        Try
+            Thread.Sleep(2000)
+            If mServiceControl.Status = ServiceControllerStatus.Running Or mServiceControl.Status = ServiceControllerStatus.StartPending Then
+                Success = True
+            End If
+        Catch ex As Exception
+
+        End Try
     End Sub
 
     Private Sub StopThread()
