@@ -197,9 +197,7 @@ Public Class ScanJobsTests
     <Fact>
     Public Sub J71_PingMonitor_ConnectsAfterTheSetReplies()
         Dim g As String = NewGroup("127.14.6.2")
-        ShowAndSelect(g, "127.14.6.2")
-        Ui(Sub() MainForm.PingComputerToolStripMenuItem.PerformClick())
-        Dim p As frmPing = OpenForms(Of frmPing)().Last()
+        Dim p As frmPing = OpenPingMonitor(g, "127.14.6.2")
         Ui(Sub()
                p.txtDelay.Text = "2"
                p.cmbConnectAction.SelectedItem = "VNC Viewer"
@@ -208,6 +206,13 @@ Public Class ScanJobsTests
         WaitFor(Function() New clsConnectionLogs().GetLogs("127.14.6.2", g).Count = 1)
         WaitFor(Function() p.IsDisposed)
     End Sub
+
+    ''' <summary>The ping monitor opened for host, selected in group g.</summary>
+    Private Shared Function OpenPingMonitor(ByVal g As String, ByVal host As String) As frmPing
+        ShowAndSelect(g, host)
+        Ui(Sub() MainForm.PingComputerToolStripMenuItem.PerformClick())
+        Return OpenForms(Of frmPing)().Last()
+    End Function
 
     ''' <summary>
     ''' J72: "Send Wake-on-LAN" sends the magic packet for the stored MAC to the broadcast address of
@@ -429,10 +434,7 @@ Public Class ScanJobsTests
     ''' <summary>J71: a name that does not resolve is pinged on, each try shown as failed.</summary>
     <Fact>
     Public Sub PingMonitor_UnresolvedName_KeepsPinging()
-        Dim g As String = NewGroup("nohost.invalid")
-        ShowAndSelect(g, "nohost.invalid")
-        Ui(Sub() MainForm.PingComputerToolStripMenuItem.PerformClick())
-        Dim p As frmPing = OpenForms(Of frmPing)().Last()
+        Dim p As frmPing = OpenPingMonitor(NewGroup("nohost.invalid"), "nohost.invalid")
         WaitFor(Function() p.lstPingResponse.Items.Cast(Of String)().Count(Function(l) l.EndsWith("FAILED.")) >= 2)
         Ui(Sub() p.Button1.PerformClick())
     End Sub
